@@ -1,0 +1,57 @@
+Partial Class Form_Schema_Elec
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripButton_close_dwg As System.Windows.Forms.ToolStripButton
+    Friend WithEvents LangueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip_Présentations As System.Windows.Forms.StatusStrip
+    Public WithEvents ToolStripProgressBar_DWG As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ToolStripStatusLabel_En_cours As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripComboBox_Liste_presentation As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripMenuItem_opendwg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopierJeuDeBarreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CollerJeuDeBarreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_Indice As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBox_nombre_folio As System.Windows.Forms.CheckBox
+    Friend WithEvents Timer_USB As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem_Inserer_des_départs_types As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBox_Bornes_Type_2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripMenuItem_Descrption_Type_Verif As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents TreeView_Folio As System.Windows.Forms.TreeView
+    Friend WithEvents BottomToolStripPanel As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents TopToolStripPanel As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents RightToolStripPanel As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents LeftToolStripPanel As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents ContentPanel As System.Windows.Forms.ToolStripContentPanel
+    Friend WithEvents CheckBox_MAJ_Sommaire As System.Windows.Forms.CheckBox
+    Friend WithEvents Label_500aaa As System.Windows.Forms.Label
+    Friend WithEvents Button_valider_maj_icc As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_treeview As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents RenomerLeFolioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButton4 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents InsérerUnFolioCarnetDeCâbleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InsérerUnFolioSommaire0À50ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InsérerUnFolioSommaire50À100ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBox_MAJ_Carnet_cables As System.Windows.Forms.CheckBox
+    Friend WithEvents Button_verif_NC As System.Windows.Forms.Button
+    Friend WithEvents Label_100 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_last_indice_folio As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents OutilsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ImprimerPlusieursSchémasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents ToolStripButton_supprimer_folio As ToolStripButton
+    Friend WithEvents UnifilaireOuMultifilaireToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents SaveFileDialog_Excel_XLSX As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog_Excel_XLSX As System.Windows.Forms.OpenFileDialog
+End Class
