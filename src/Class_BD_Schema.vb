@@ -778,7 +778,7 @@ Public Class Class_BD_Schema
 
         ' The argument 1 selects CompareMethod.Text, so "ELEMGEN_" is found in any case and
         ' anywhere in the name, not only at the start.
-        If InStr(Str_Nom_bloc, "ELEMGEN_", 1) <> 0 Then
+        If InStr(Str_Nom_bloc, "ELEMGEN_", CompareMethod.Text) <> 0 Then
             bool_element_trouver = True
         End If
 
@@ -857,16 +857,16 @@ Public Class Class_BD_Schema
 
         ' Also a text comparison. The prefixes are tried in the order DISJ_, INT_, SECT_, AUC_,
         ' and each may sit anywhere in the name.
-        If InStr(Str_Nom_bloc, "DISJ_", 1) <> 0 Then
+        If InStr(Str_Nom_bloc, "DISJ_", CompareMethod.Text) <> 0 Then
             bool_element_trouver = True
         Else
-            If InStr(Str_Nom_bloc, "INT_", 1) <> 0 Then
+            If InStr(Str_Nom_bloc, "INT_", CompareMethod.Text) <> 0 Then
                 bool_element_trouver = True
             Else
-                If InStr(Str_Nom_bloc, "SECT_", 1) <> 0 Then
+                If InStr(Str_Nom_bloc, "SECT_", CompareMethod.Text) <> 0 Then
                     bool_element_trouver = True
                 Else
-                    If InStr(Str_Nom_bloc, "AUC_", 1) <> 0 Then
+                    If InStr(Str_Nom_bloc, "AUC_", CompareMethod.Text) <> 0 Then
                         bool_element_trouver = True
                     End If
                 End If
@@ -1058,16 +1058,16 @@ Public Class Class_BD_Schema
         ' containing DISJ, INT, SEC or AUC, in any case, is classified, and the first hit in that
         ' order wins: a name containing both DISJ and INT returns "Disjoncteur". A name with none
         ' of them returns "".
-        If InStr(Str_Nom_bloc, "DISJ", 1) <> 0 Then
+        If InStr(Str_Nom_bloc, "DISJ", CompareMethod.Text) <> 0 Then
             retour_Type_protection = "Disjoncteur"
         Else
-            If InStr(Str_Nom_bloc, "INT", 1) <> 0 Then
+            If InStr(Str_Nom_bloc, "INT", CompareMethod.Text) <> 0 Then
                 retour_Type_protection = "Interrupteur"
             Else
-                If InStr(Str_Nom_bloc, "SEC", 1) <> 0 Then
+                If InStr(Str_Nom_bloc, "SEC", CompareMethod.Text) <> 0 Then
                     retour_Type_protection = "Sectionneur"
                 Else
-                    If InStr(Str_Nom_bloc, "AUC", 1) <> 0 Then
+                    If InStr(Str_Nom_bloc, "AUC", CompareMethod.Text) <> 0 Then
                         retour_Type_protection = "Aucune"
                     Else
                         'erreur

@@ -187,7 +187,7 @@ Partial Public Class Class_DRANERO_Excel
             ' Parts rows start at sheet row 11, below the header block written in rows 2 to 7.
             oSheet.Rows(11 + cpt_nb_ligne).RowHeight = 100
             'Définition du chemin de l'image
-            Dim adresse_image As String = IO.Path.GetDirectoryName(SaveFileDialog_Excel.FileName) & "\Temp_DRANERO\" & DataGridView_Nomenclature.Item("Column_Nom_Bloc", cpt_nb_ligne).Value & ".jpg"
+            Dim adresse_image As String = IO.Path.GetDirectoryName(SaveFileDialog_Excel.FileName) & "\Temp_DRANERO\".Replace("\", IO.Path.DirectorySeparatorChar) & DataGridView_Nomenclature.Item("Column_Nom_Bloc", cpt_nb_ligne).Value & ".jpg"
 
             Dim bmp_image_1 As Bitmap
             bmp_image_1 = DataGridView_Nomenclature.Item("Column_Image", cpt_nb_ligne).Value

@@ -771,7 +771,7 @@ Public Class Class_DRANERO_Teigha
                 '// Special case when paper view is selected from Ribbon.
                 '// We use model view extents. Proceed only if we are in paper view
                 '// and extents query is Ok
-                If TypeOf pVpObj Is Viewport AndAlso CType(pVpObj, Viewport).Number = 1 Then
+                If TypeOf pVpObj Is Teigha.DatabaseServices.Viewport AndAlso CType(pVpObj, Teigha.DatabaseServices.Viewport).Number = 1 Then
                     '// Some layouts have weird viewport with sizes like 10^19.
                     '// It looks like if no extents defined for viewport. Use layout extents for such ones.
 
@@ -807,7 +807,7 @@ Public Class Class_DRANERO_Teigha
                             If bFirst Then
                                 bFirst = False
                             Else
-                                Using pVP As Viewport = vpid.GetObject(OpenMode.ForRead)
+                                Using pVP As Teigha.DatabaseServices.Viewport = vpid.GetObject(OpenMode.ForRead)
                                 End Using
                             End If
                         Next

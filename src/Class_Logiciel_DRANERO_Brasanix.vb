@@ -17,13 +17,13 @@ Public Class Class_Logiciel_DRANERO_Brasanix
         ' the subfolder under it.
         Verification_et_creation_path_dossier_user(Str_path_fichier)
 
-        Str_path_fichier = "\MyDRANEROBrasaNix"
+        Str_path_fichier = "\MyDRANEROBrasaNix".Replace("\", IO.Path.DirectorySeparatorChar)
 
         Verification_et_creation_path_dossier_user(Str_path_fichier)
 
         ' LocalApplicationData is per user and per machine, so these settings do not roam with the
         ' user profile.
-        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\TABLEAU.ini"
+        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\TABLEAU.ini".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     ''' <summary>
@@ -40,7 +40,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Private Sub Verification_et_creation_path_dossier_user(ByRef Str_fichier As String)
         ''Creation_PathUser
 
-        Dim Path_User As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX" & Str_fichier
+        Dim Path_User As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX".Replace("\", IO.Path.DirectorySeparatorChar) & Str_fichier
 
         ' File.Exists is false for a folder, so CreateDirectory runs on every call; it leaves an
         ' existing folder as it is.
@@ -54,7 +54,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_Schema_Elec_Modele_Dwg() As String
 
         ' Only builds the path; nothing is created or copied here.
-        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\Schéma Elec\Schema Elec.dwg"
+        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\Schéma Elec\Schema Elec.dwg".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     Public Function Path_myplsbrasanix_LICENCE() As String
@@ -65,11 +65,11 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Verification_et_creation_path_dossier_user(Str_path_fichier)
 
-        Str_path_fichier = "\MyDRANEROBrasaNix"
+        Str_path_fichier = "\MyDRANEROBrasaNix".Replace("\", IO.Path.DirectorySeparatorChar)
 
         Verification_et_creation_path_dossier_user(Str_path_fichier)
 
-        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\Licence.ini"
+        Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\Licence.ini".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     ''' <summary>
@@ -94,7 +94,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         'creation fichier ini automatique DRANERO.ini
 
-        Str_path_fichier = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\DRANERO.ini"
+        Str_path_fichier = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DRANERO BRASANIX\MyDRANEROBrasaNix\DRANERO.ini".Replace("\", IO.Path.DirectorySeparatorChar)
 
         ' On first use the user's DRANERO.ini is seeded from the copy shipped next to the
         ' program.
@@ -111,9 +111,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
         'Retourne le path doù se trouve le fichier de licence xml 
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\LICENCE.DRANERO"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\LICENCE.DRANERO".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -121,36 +121,36 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\DRANERO-BrasaNix.dwg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\DRANERO-BrasaNix.dwg".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG() As String
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Schema Elec.dwg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Schema Elec.dwg".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG_UNIFILAIRE() As String
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Unifilaire.dwg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Unifilaire.dwg".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG_EXCEL() As String
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\MODEL-SCHEMA-EXCEL.dwg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\MODEL-SCHEMA-EXCEL.dwg".Replace("\", IO.Path.DirectorySeparatorChar)
 
     End Function
 
@@ -159,9 +159,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\LIGHT.txt"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\LIGHT.txt".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -170,9 +170,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\MODEL-DRANERO-BRASANIX-EXCEL.xlsx"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\MODEL-DRANERO-BRASANIX-EXCEL.xlsx".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -181,9 +181,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Schema Elec Carnet Cables.xlsx"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Schema Elec Carnet Cables.xlsx".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -192,9 +192,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\DRANERO-BrasaNix - Fichier VIDE.xlsx"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\DRANERO-BrasaNix - Fichier VIDE.xlsx".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -203,9 +203,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\SCHEMA ELEC EXCEL.xlsx"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\SCHEMA ELEC EXCEL.xlsx".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -217,9 +217,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Logo.jpg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Logo.jpg".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -228,9 +228,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Logo.jpg"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\Logo.jpg".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function
@@ -242,9 +242,9 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
 
-        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf("\") + 1)
+        Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
-        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\DRANERO.ini"
+        Return Str_final_scriptPath & "Resources\MyDRANEROBrasaNix\Save DRANERO\DRANERO.ini".Replace("\", IO.Path.DirectorySeparatorChar)
 
 
     End Function

@@ -24,7 +24,7 @@ Partial Public Class Class_Outils_Schema
         ' Gray rows in NOM_DEPART mark a new folio. Each one raises the counter, so rows before
         ' the first gray row get "Folio 0".
         For i = 0 To MyDatagridview.RowCount - 1
-            If MyDatagridview.Item("NOM_DEPART", i).Style.BackColor = Color.Gray Then
+            If MyDatagridview.Item("NOM_DEPART", i).Style.BackColor = System.Drawing.Color.Gray Then
                 Int_folio += 1
             End If
             If MyDatagridview.Item("RACCORDEMENT", i).Value = "Gauche" Then
@@ -57,7 +57,7 @@ Partial Public Class Class_Outils_Schema
         ' removed again at the attribute write, so only rows that found no matching slot are
         ' reported.
         For i = 0 To MyDatagridview.RowCount - 1
-            If Not (MyDatagridview.Item("NOM_DEPART", i).Style.BackColor = Color.Gray) Then
+            If Not (MyDatagridview.Item("NOM_DEPART", i).Style.BackColor = System.Drawing.Color.Gray) Then
                 If Not (MyDatagridview.Item("CABLE", i).Value = "") Or Not (MyDatagridview.Item("CABLE", i).Value = Nothing) Then
                     Str_message_fin_traitement += vbNewLine & "Ligne " & i & " - " & MyDatagridview.Item("NOM_DEPART", i).Value & " - " & MyDatagridview.Item("DESCRIPTION", i).Value & " - " & MyDatagridview.Item("REPERE", i).Value
                 End If
@@ -126,7 +126,7 @@ Partial Public Class Class_Outils_Schema
                         End If
                     End If
                     If str_borniers = str_info Then
-                        If Not (MyDatagridview.Item("NOM_DEPART", t).Style.BackColor = Color.Gray) = True Then
+                        If Not (MyDatagridview.Item("NOM_DEPART", t).Style.BackColor = System.Drawing.Color.Gray) = True Then
                             If Not (MyDatagridview.Item("CABLE", t).Value = "") Or Not (MyDatagridview.Item("CABLE", t).Value = Nothing) Then
 
                                 'tous les gaine présent dans le tag gaine 

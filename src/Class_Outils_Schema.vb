@@ -141,7 +141,7 @@ Partial Public Class Class_Outils_Schema
 
                 ' The resized copy is written as Logo.jpg in the drawing's folder at 349 by 60.
                 ' Only Teigha exceptions are caught here, so any other failure reaches the caller.
-                dranero.resizeImage(str_path_image, Path.GetDirectoryName(Str_adresse_DWG) & "\Logo.jpg", 349, 60)
+                dranero.resizeImage(str_path_image, Path.GetDirectoryName(Str_adresse_DWG) & "\Logo.jpg".Replace("\", IO.Path.DirectorySeparatorChar), 349, 60)
             End Using
         Catch ex As Teigha.Runtime.Exception
             MsgBox(My.Resources.Erreur & ex.Message, MsgBoxStyle.Information, "DRANERO-BrasaNix")
@@ -154,24 +154,12 @@ Partial Public Class Class_Outils_Schema
             Using dranero As New Class_Outils()
                 ' Same output as Mise_a_jour_Logo_depuis_fichier, but the source is the model logo
                 ' path.
-                dranero.resizeImage(Str_adresse_logo_MODEL, Path.GetDirectoryName(Str_adresse_DWG) & "\Logo.jpg", 349, 60)
+                dranero.resizeImage(Str_adresse_logo_MODEL, Path.GetDirectoryName(Str_adresse_DWG) & "\Logo.jpg".Replace("\", IO.Path.DirectorySeparatorChar), 349, 60)
             End Using
         Catch ex As Teigha.Runtime.Exception
             MsgBox(My.Resources.Erreur & ex.Message, MsgBoxStyle.Information, "DRANERO-BrasaNix")
         End Try
     End Sub
-    Enum Type_element_a_reperer
-        Protections
-        Bornes
-        Bobine_MX
-        Contacteur
-        Telerupteur
-        Folios
-        PDG
-        Nbre_folios
-        Indice_Folio
-        Bornes_Type_2
-    End Enum
     ''' <summary>
     ''' True when any Column_Name cell equals the block name. Option Compare Text makes the
     ''' comparison ignore case.

@@ -329,7 +329,7 @@ Partial Public Class Form_Schema_Elec
         End Try
     End Sub
 
-    Private Sub Form_Reperer_Schema_Elec_Load(sender As Object, e As EventArgs)
+    Private Sub Form_Reperer_Schema_Elec_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LOAD_LOGICIEL()
     End Sub
 

@@ -190,7 +190,7 @@ Partial Public Class Form_Schema_Elec
 
             ' The logo is looked for as Logo.jpg next to the drawing. A file that cannot be loaded
             ' leaves the picture box unchanged.
-            Dim str_chemin_logo_SCHEMA_ELEC As String = Path.GetDirectoryName(OpenFileDialog_DWG.FileName) & "\Logo.jpg"
+            Dim str_chemin_logo_SCHEMA_ELEC As String = Path.GetDirectoryName(OpenFileDialog_DWG.FileName) & "\Logo.jpg".Replace("\", IO.Path.DirectorySeparatorChar)
 
             If File.Exists(str_chemin_logo_SCHEMA_ELEC) = True Then
                 TextBox_Logo.Text = str_chemin_logo_SCHEMA_ELEC
@@ -400,7 +400,7 @@ Partial Public Class Form_Schema_Elec
             If hDevice Is Nothing = False Then
                 Dim rect As Rectangle = panel1.Bounds
                 hDevice.OnSize(rect)
-                If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then
+                If Me.Bool_ne_plus_afficher_image = False Then
                     hDevice.Update()
                 End If
             End If
@@ -455,7 +455,7 @@ Partial Public Class Form_Schema_Elec
             If hDevice Is Nothing = False Then
                 Dim rect As Rectangle = panel1.Bounds
                 hDevice.OnSize(rect)
-                If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then
+                If Me.Bool_ne_plus_afficher_image = False Then
                     hDevice.Update()
                 End If
             End If

@@ -448,7 +448,7 @@ Partial Public Class Form_Schema_Elec
 
                 ' Bool_afficher_message is read on the type, so it is shared by every instance of
                 ' this form. When it is False, the four updates run without asking.
-                If Form_Schema_Elec.Bool_afficher_message Then
+                If Me.Bool_afficher_message Then
 
                     If MsgBox("Suite à la création d'un nouveau folio souhaitez-vous sur l'ensemble des folios : " + vbCrLf & "- Mettre à jour les repères ?" + vbCrLf & "- Mettre à jour les informations société  ?" + vbCrLf & "- Mettre à jour les informations de l'affaire ?" + vbCrLf & "- Mettre à jour l'ensemble des indices de révisions ?", MsgBoxStyle.YesNo, "DRANERO-BrasaNix") = MsgBoxResult.Yes Then
                         Bool_maj_info = True
@@ -494,7 +494,7 @@ Partial Public Class Form_Schema_Elec
 
                     ' The display is redrawn only when Bool_mise_a_jour_dwg is set and image
                     ' display has not been switched off.
-                    If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then
+                    If Me.Bool_ne_plus_afficher_image = False Then
                         hDevice.Update()
                     End If
 
@@ -581,7 +581,7 @@ Partial Public Class Form_Schema_Elec
         rect = panel1.Bounds
         ' The device is resized to panel1's current bounds before it is redrawn.
         hDevice.OnSize(rect)
-        If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then
+        If Me.Bool_ne_plus_afficher_image = False Then
             hDevice.Update()
         End If
         bool_effacer_ligne = False
@@ -627,7 +627,7 @@ Partial Public Class Form_Schema_Elec
                 ' Bool_arret_affichage is set.
                 Dim rect As System.Drawing.Rectangle = panel1.Bounds
                 hDevice.OnSize(rect)
-                If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then
+                If Me.Bool_ne_plus_afficher_image = False Then
                     hDevice.Update()
                 End If
             End If

@@ -84,63 +84,63 @@ Partial Public Class Form_Schema_Elec
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_numero_plan_Enter(sender As Object, e As EventArgs) Handles TextBox_numero_plan.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_ss_titre_plan_Enter(sender As Object, e As EventArgs) Handles TextBox_ss_titre_plan.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_titre_plan_Enter(sender As Object, e As EventArgs) Handles TextBox_titre_plan.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_ss_titre_affaire_Enter(sender As Object, e As EventArgs) Handles TextBox_ss_titre_affaire.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_titre_affaire_Enter(sender As Object, e As EventArgs) Handles TextBox_titre_affaire.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_service_client_Enter(sender As Object, e As EventArgs) Handles TextBox_service_client.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_nom_client_Enter(sender As Object, e As EventArgs) Handles TextBox_nom_client.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TextBox_numero_affaire_Enter(sender As Object, e As EventArgs) Handles TextBox_numero_affaire.Enter
         If bool_open_dwg = True Then
             Dim rc As Rectangle = panel1.Bounds
             hDevice.OnSize(rc)
-            If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+            If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
         End If
     End Sub
     Private Sub TabControl2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl_Schema.SelectedIndexChanged
@@ -149,7 +149,7 @@ Partial Public Class Form_Schema_Elec
             If bool_modif_Datagridview = True Then
                 Dim rc As Rectangle = panel1.Bounds
                 hDevice.OnSize(rc)
-                If Form_Schema_Elec.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+                If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
             End If
         End If
     End Sub

@@ -161,7 +161,7 @@ Partial Public Class Form_Schema_Elec
             If SaveFileDialog_Excel_XLSX.ShowDialog = DialogResult.OK Then
 
                 If MsgBox(" Confirmer l'EXPORTATION des attributs vers le fichier : " + SaveFileDialog_Excel_XLSX.FileName, MsgBoxStyle.YesNo, "EXPORTATION") = MsgBoxResult.Yes Then
-                    Form_Schema_Elec.Progress_Bar_UP()
+                    Me.Progress_Bar_UP()
 
                     Dim Class_Outils As New Class_Outils
                     ' Checked before the template is copied, because CopyFile with overwrite True
@@ -170,7 +170,7 @@ Partial Public Class Form_Schema_Elec
                     If Class_Outils.FileInUse(SaveFileDialog_Excel_XLSX.FileName) = False Then
                         Try
                             Using cls_teigha As New Class_DRANERO_Teigha
-                                Form_Schema_Elec.Progress_Bar_UP()
+                                Me.Progress_Bar_UP()
                                 Dim Class_BRASANIX As New Class_Logiciel_DRANERO_Brasanix
                                 My.Computer.FileSystem.CopyFile(Class_BRASANIX.Path_CARNET_CABLES_EXCEL, SaveFileDialog_Excel_XLSX.FileName, True)
 

@@ -1,0 +1,21 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, runs them under Mono and Xvfb, prints "N passed, N failed".
+set -uo pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests/Tests.vbproj -c Release -nologo -v q || exit 1
+pkgs="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
+runner="$pkgs/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+export XDG_DATA_HOME="$(mktemp -d)" XDG_CONFIG_HOME="$(mktemp -d)"
+report="$(mktemp --suffix=.xml)"
+xvfb-run -a -s "-screen 0 1600x1000x24" mono "$runner" tests/bin/Release/net48/Tests.dll -noshadow -parallel none -xml "$report" "$@"
+python3 - "$report" <<'PY'
+import sys, xml.etree.ElementTree as ET
+try:
+    r = ET.parse(sys.argv[1]).getroot()
+except Exception:
+    print("0 passed, 1 failed"); sys.exit(1)
+p = sum(int(a.get("passed", 0)) for a in r.iter("assembly"))
+f = sum(int(a.get("failed", 0)) + int(a.get("errors", 0) or 0) for a in r.iter("assembly"))
+print(f"{p} passed, {f} failed")
+sys.exit(1 if f or p == 0 else 0)
+PY
