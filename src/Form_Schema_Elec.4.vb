@@ -321,10 +321,9 @@ Partial Public Class Form_Schema_Elec
 #Region "Fermer application"
 
     ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler. Setting e.Cancel
-    ''' keeps the form open when the user cancels or the save fails.
+    ''' Setting e.Cancel keeps the form open when the user cancels or the save fails.
     ''' </summary>
-    Private Sub Form_Schema_Elec_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form_Schema_Elec_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         Dim Msg_resultat As MsgBoxResult = Proposer_Enregistrement()
 
@@ -379,10 +378,7 @@ Partial Public Class Form_Schema_Elec
     End Sub
 
 
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler.
-    ''' </summary>
-    Private Sub Form_Reperer_Schema_Elec_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub Form_Reperer_Schema_Elec_MouseWheel(sender As Object, e As MouseEventArgs) Handles MyBase.MouseWheel
         Using Class_DRANERO_Navigatio_Plan_var As New Class_DRANERO_Navigation_Plan
 
             Class_DRANERO_Navigatio_Plan_var.Form_MouseWheel(Me, hDevice, panel1, e)
@@ -392,10 +388,10 @@ Partial Public Class Form_Schema_Elec
     End Sub
 
     ''' <summary>
-    ''' There is no Handles clause. The device is resized to the panel's current bounds before each
+    ''' The device is resized to the panel's current bounds before each
     ''' redraw, and nothing is drawn while Bool_mise_a_jour_dwg is False.
     ''' </summary>
-    Private Sub Form_Reperer_Schema_Elec_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Form_Reperer_Schema_Elec_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
         If Bool_mise_a_jour_dwg = True Then
             If hDevice Is Nothing = False Then
                 Dim rect As Rectangle = panel1.Bounds

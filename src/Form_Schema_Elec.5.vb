@@ -671,4 +671,151 @@ Partial Public Class Form_Schema_Elec
 #End Region
 
 
+#Region "Evènements de la fenêtre"
+
+    Private Sub QuitterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuitterToolStripMenuItem.Click
+        ' La demande d'enregistrement est faite par FormClosing.
+        Me.Close()
+    End Sub
+
+    Private Sub ToolStripButton_close_dwg_Click(sender As Object, e As EventArgs) Handles ToolStripButton_close_dwg.Click
+        If bool_open_dwg = True Then
+            If Proposer_Enregistrement() = MsgBoxResult.Cancel Then Exit Sub
+            Femerture_fichier_dwg_mais_pas_du_logiciel()
+        End If
+    End Sub
+
+    Private Sub EnregistrerSousToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnregistrerSousToolStripMenuItem.Click
+        If bool_open_dwg = True Then
+            Save_AS_DWG()
+        End If
+    End Sub
+
+    Private Sub Button_Note_de_calcul_Click(sender As Object, e As EventArgs) Handles Button_Note_de_calcul.Click
+        If bool_open_dwg = True Then
+            Note_de_calcul_Model_DRANERO()
+        End If
+    End Sub
+
+    Private Sub AideToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AideToolStripMenuItem.Click
+        TabControl_Schema.SelectedTab = TabPage_Aide
+    End Sub
+
+    Private Sub Button_copier_Click(sender As Object, e As EventArgs) Handles Button_copier.Click
+        ' Clipboard.SetText refuse une chaîne vide.
+        If TextBox_Key.Text <> "" Then
+            Clipboard.SetText(TextBox_Key.Text)
+        End If
+    End Sub
+
+    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
+        If bool_open_dwg = True Then
+            Bool_modification_du_dwg = True
+            Création_folios_ou_pdg_ou_sommaire_ou_carnet_cables(Class_Outils_Schema.Type_element_a_reperer.info_armoire, 1)
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItem_Descrption_Type_Verif_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_Descrption_Type_Verif.Click
+        If ToolStripMenuItem_Descrption_Type_Verif.Checked = False Then
+            ToolStripMenuItem_Descrption_Type_Verif.Checked = True
+            Verifier_description_egale_type(True)
+        Else
+            ToolStripMenuItem_Descrption_Type_Verif.Checked = False
+            For i = 0 To DataGridView_Départs.RowCount - 1
+                If DataGridView_Départs.Item("TYPE_PROTECTION", i).Style.BackColor = System.Drawing.Color.LightCoral Then
+                    DataGridView_Départs.Item("TYPE_PROTECTION", i).Style.BackColor = DataGridView_Départs.Item("DESCRIPTION", i).Style.BackColor
+                End If
+            Next i
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItem_Inserer_des_départs_types_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_Inserer_des_départs_types.Click
+        ToolStripMenuItem_Inserer_des_départs_types.Checked = Not ToolStripMenuItem_Inserer_des_départs_types.Checked
+    End Sub
+
+    Private Sub ToolStripComboBox_Liste_presentation_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox_Liste_presentation.SelectedIndexChanged
+        If db Is Nothing Then Exit Sub
+        HostApplicationServices.WorkingDatabase = db
+        LayoutManager.Current.CurrentLayout = ToolStripComboBox_Liste_presentation.Text
+        Using Class_Teigha As New Class_DRANERO_Teigha
+            Class_Teigha.initializeGraphics(panel1, db, hDevice)
+        End Using
+        If Me.Bool_ne_plus_afficher_image = False AndAlso hDevice IsNot Nothing Then hDevice.Update()
+    End Sub
+
+    Private Sub DataGridView_Départs_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridView_Départs.DataError
+        e.Cancel = True
+    End Sub
+
+    ''' <summary>
+    ''' 3 est Ctrl+C, 22 Ctrl+V, 24 Ctrl+X, comme dans la fenêtre des jeux de barres.
+    ''' </summary>
+    Private Sub DataGridView_Départs_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DataGridView_Départs.KeyPress
+        Dim My_Class_outils As New Class_Outils
+        DataGridView_Départs.RefreshEdit()
+        If e.KeyChar = Chr(3) Then My_Class_outils.Copier_Datagridview(DataGridView_Départs, nbre_de_copie, liste_copier)
+        If e.KeyChar = Chr(22) Then My_Class_outils.Coller_Datagridview(DataGridView_Départs, nbre_de_copie, liste_copier, False)
+        If e.KeyChar = Chr(24) Then
+            My_Class_outils.Copier_Datagridview(DataGridView_Départs, nbre_de_copie, liste_copier)
+            My_Class_outils.Suppresion_valeur_cellule_Datagridview(DataGridView_Départs)
+        End If
+    End Sub
+
+    Private Sub DataGridView_Départs_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView_Départs.KeyDown
+        If e.KeyData = Keys.Delete Then
+            If MsgBox("Souhaitez vous effacer les cellules sélectionnées ?", vbYesNo, "DRANERO-BrasaNix") = vbYes Then
+                Dim My_Class_outils As New Class_Outils
+                My_Class_outils.Suppresion_valeur_cellule_Datagridview(DataGridView_Départs)
+            End If
+        End If
+    End Sub
+
+    Private Sub DataGridView_Indice_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DataGridView_Indice.KeyPress
+        Dim My_Class_outils As New Class_Outils
+        DataGridView_Indice.RefreshEdit()
+        If e.KeyChar = Chr(3) Then My_Class_outils.Copier_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice)
+        If e.KeyChar = Chr(22) Then My_Class_outils.Coller_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice, False)
+        If e.KeyChar = Chr(24) Then
+            My_Class_outils.Copier_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice)
+            My_Class_outils.Suppresion_valeur_cellule_Datagridview(DataGridView_Indice)
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
+        Dim My_Class_outils As New Class_Outils
+        My_Class_outils.Copier_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice)
+    End Sub
+
+    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+        Dim My_Class_outils As New Class_Outils
+        My_Class_outils.Coller_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice, False)
+    End Sub
+
+    Private Sub DataGridView_Départs_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView_Départs.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    ''' <summary>
+    ''' Reçoit une ligne de câble glissée depuis l'import du plan d'implantation : repère, section,
+    ''' type, description, puissance, longueur, commentaire, dans cet ordre.
+    ''' </summary>
+    Private Sub DataGridView_Départs_DragDrop(sender As Object, e As DragEventArgs) Handles DataGridView_Départs.DragDrop
+        Dim cable() As Object = TryCast(e.Data.GetData(DataFormats.FileDrop), Object())
+        If cable Is Nothing OrElse cable.Length < 7 Then Exit Sub
+        Dim pt As System.Drawing.Point = DataGridView_Départs.PointToClient(New System.Drawing.Point(e.X, e.Y))
+        Dim Int_Row As Integer = DataGridView_Départs.HitTest(pt.X, pt.Y).RowIndex
+        If Int_Row < 0 Then Exit Sub
+        ' Les lignes grises sont les folios et les jeux de barres.
+        If DataGridView_Départs.Item("NOM_DEPART", Int_Row).Style.BackColor = System.Drawing.Color.Gray Then Exit Sub
+        If cable(2) IsNot Nothing AndAlso TYPE_CABLE.Items.Contains(cable(2)) = False Then TYPE_CABLE.Items.Add(cable(2))
+        Dim Colonnes() As String = {"NOM_DEPART", "CABLE", "TYPE_CABLE", "DESCRIPTION", "PUISSANCE", "LONGUEUR", "COMMENTAIRE"}
+        For i = 0 To 6
+            DataGridView_Départs.Item(Colonnes(i), Int_Row).Value = cable(i)
+        Next
+        Bool_modification_du_dwg = True
+        My_Form_Import_depuis_plan.Verification_départ_importe(DataGridView_Départs)
+    End Sub
+
+#End Region
+
 End Class

@@ -607,7 +607,7 @@ Partial Public Class Form_Schema_Elec
         Open()
     End Sub
 
-    Private Sub Form_Schema_Elec_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub Form_Schema_Elec_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Using Class_DRANERO_Teigha = New Class_DRANERO_Teigha
             Class_DRANERO_Teigha.Arret_Teigha(hDevice, db, services)
         End Using

@@ -9,7 +9,7 @@ Imports System.Data.OleDb
 Partial Public Class Form_Schema_Elec
     Inherits System.Windows.Forms.Form
 
-    Public Sub Open_fichier_AUTOCAD()
+    Public Sub Open_fichier_AUTOCAD() Handles ToolStripMenuItem_opendwg.Click
         If bool_open_dwg = True Then
             ' Cancel in the save prompt stops everything. Any other answer continues.
             If Proposer_Enregistrement() = MsgBoxResult.Cancel Then

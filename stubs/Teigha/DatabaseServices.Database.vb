@@ -80,20 +80,30 @@ Namespace Teigha.DatabaseServices
 
         ' ----- Structure of a drawing -----
 
-        Private Sub CreerSquelette()
+        ''' <summary>
+        ''' Creates the tables, the dictionaries and the saved view. numeros gives their six handles
+        ''' (as written by FormatDessin), so that they keep them from one save to the next.
+        ''' </summary>
+        Private Sub CreerSquelette(Optional numeros As Long() = Nothing)
+            Dim h As Func(Of Integer, Long) = Function(i) If(numeros IsNot Nothing AndAlso i < numeros.Length, numeros(i), 0L)
             m_blocs = New BlockTable()
-            Enregistrer(m_blocs, Nothing)
+            Enregistrer(m_blocs, Nothing, h(0))
             m_calques = New LayerTable()
-            Enregistrer(m_calques, Nothing)
+            Enregistrer(m_calques, Nothing, h(1))
             m_vports = New ViewportTable()
-            Enregistrer(m_vports, Nothing)
+            Enregistrer(m_vports, Nothing, h(2))
             m_dicoNomme = New DBDictionary()
-            Enregistrer(m_dicoNomme, Nothing)
+            Enregistrer(m_dicoNomme, Nothing, h(3))
             m_dicoLayouts = New DBDictionary()
-            m_dicoNomme.Definir("ACAD_LAYOUT", Enregistrer(m_dicoLayouts, m_dicoNomme))
+            m_dicoNomme.Definir("ACAD_LAYOUT", Enregistrer(m_dicoLayouts, m_dicoNomme, h(4)))
             m_vueActive = New ViewportTableRecord() With {.m_nom = "*Active"}
-            m_vports.Ajouter(m_vueActive)
+            m_vports.Ajouter(m_vueActive, h(5))
         End Sub
+
+        ''' <summary>Handles of the objects made by CreerSquelette, in its order.</summary>
+        Friend Function HandlesStructure() As Long()
+            Return {m_blocs.m_handle, m_calques.m_handle, m_vports.m_handle, m_dicoNomme.m_handle, m_dicoLayouts.m_handle, m_vueActive.m_handle}
+        End Function
 
         ''' <summary>Adds what every drawing has when it is missing: layer "0", model space, layout "Model".</summary>
         Friend Sub CompleterDessin()
@@ -154,13 +164,15 @@ Namespace Teigha.DatabaseServices
             Dim idL As ObjectId = Enregistrer(lay, m_dicoLayouts, handle)
             m_dicoLayouts.Definir(nom, idL)
             btr.m_layout = idL
-            If avecFenetre Then
-                ' The paper itself (A4 landscape), as viewport number 1.
-                btr.AppendEntity(New Viewport() With {.m_numero = 1, .m_centre = New Point3d(148.5, 105, 0), .m_largeur = 297, .m_hauteur = 210,
-                    .m_centreVue = New Point2d(148.5, 105), .m_hauteurVue = 210})
-            End If
+            If avecFenetre Then AjouterFenetrePapier(btr)
             Return lay
         End Function
+
+        ''' <summary>The paper itself (A4 landscape), as viewport number 1 of a paper space.</summary>
+        Friend Shared Sub AjouterFenetrePapier(espace As BlockTableRecord)
+            espace.AppendEntity(New Viewport() With {.m_numero = 1, .m_centre = New Point3d(148.5, 105, 0), .m_largeur = 297, .m_hauteur = 210,
+                .m_centreVue = New Point2d(148.5, 105), .m_hauteurVue = 210})
+        End Sub
 
         ''' <summary>Copy of an entity appended to space, moved by transform (a reference brings its attributes).</summary>
         Friend Function CopierEntite(source As Entity, espace As BlockTableRecord, transform As Matrix3d?) As Entity
@@ -328,12 +340,12 @@ Namespace Teigha.DatabaseServices
         End Sub
 
         ''' <summary>An empty drawing for the reader: the structure objects numbered from graine.</summary>
-        Friend Shared Function CreerPourLecture(graine As Long) As Database
+        Friend Shared Function CreerPourLecture(graine As Long, handlesStructure As Long()) As Database
             Dim db As New Database(True, False)
             db.m_objets = New Dictionary(Of Long, DBObject)
             db.m_graine = Math.Max(1, graine)
             db.m_layoutCourant = "Model"
-            db.CreerSquelette()
+            db.CreerSquelette(handlesStructure)
             Return db
         End Function
 
@@ -555,6 +567,7 @@ Namespace Teigha.DatabaseServices
             If Db.ChercherLayout(nom) IsNot Nothing Then Throw New Erreur(Statut.DuplicateKey, "Layout already exists: " & nom)
         End Sub
 
+        ''' <summary>Setting an unknown layout name raises eKeyNotFound.</summary>
         Public Property CurrentLayout As String
             Get
                 Dim l As Layout = Db.ChercherLayout(Db.m_layoutCourant)

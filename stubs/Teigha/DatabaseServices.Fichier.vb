@@ -7,7 +7,9 @@
 '     TEIGHA-STANDIN-DWG 1
 ' and the rest is one XML element <drawing>:
 '
-'   <drawing version="AC1032" handseed="5A" currentlayout="Model">    (all three optional)
+'   <drawing version="AC1032" handseed="5A" currentlayout="Model" tables="1 2 3 4 5 6">
+'                     (all optional; tables = handles of the block, layer and view tables, the
+'                     named-objects and layout dictionaries and the saved view, in that order)
 '     <layer name="0" color="7" off="false" frozen="false"/>           layers (any number)
 '     <view center="x,y" height="h" width="w"/>                         saved model view (optional)
 '     <block name="NAME" base="x,y,z" size="x1,y1,x2,y2" xref="false">  block definitions
@@ -39,9 +41,11 @@
 ' again. "size" of a block is the box of the geometry the stand-in does not keep (lines, arcs); a
 ' reference's extents are that box and its entities' boxes, placed by the reference (a unit box when
 ' the block has neither). Paper layouts get the spaces "*Paper_Space", "*Paper_Space0", ... in tab
-' order. Rotations are in radians. Dynamic property codes: 1 text (visibility), 40 real, 70 short,
-' 90 integer. XData codes 1040-1042 are reals, 1070 a short, 1071 an integer, the others text.
-' Unknown elements, unknown block names and bad numbers raise eDwgNeedsRecovery with the line.
+' order; a paper layout without a viewport gets its paper viewport (number 1, A4 landscape). Points are "x,y" or "x,y,z"; scale is "s" or "sx,sy,sz"; rotations are in radians. Dynamic
+' property codes: 1 text (visibility), 40 real, 70 short, 90 integer. XData codes 1040-1042 are
+' reals, 1070 a short, 1071 an integer, the others text. Unknown elements, unknown block or dynamic
+' property names and bad numbers raise eDwgNeedsRecovery with the line; a file whose first line is
+' not the one above raises eBadDwgHeader, a missing file eFileNotFound.
 
 Imports System.Globalization
 Imports System.Text
@@ -160,7 +164,26 @@ Namespace Teigha.DatabaseServices
                     graine = Math.Max(graine, HandleAttr(e, nom) + 1)
                 Next
             Next
-            Dim db As Database = Database.CreerPourLecture(graine)
+            ' Handles of the tables and dictionaries, as a saved file gives them.
+            Dim handlesTables As Long() = Nothing
+            If Not String.IsNullOrEmpty(Attr(racine, "tables")) Then
+                Dim parties As String() = Attr(racine, "tables").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                Dim utilises As New HashSet(Of Long)
+                For Each e In racine.DescendantsAndSelf()
+                    For Each nom In {"handle", "blockhandle", "layouthandle"}
+                        utilises.Add(HandleAttr(e, nom))
+                    Next
+                Next
+                handlesTables = New Long(parties.Length - 1) {}
+                For i As Integer = 0 To parties.Length - 1
+                    If Not Long.TryParse(parties(i), NumberStyles.HexNumber, Inv, handlesTables(i)) OrElse handlesTables(i) <= 0 OrElse
+                        utilises.Contains(handlesTables(i)) OrElse Array.IndexOf(handlesTables, handlesTables(i)) < i Then
+                        Throw Abimee(racine.Attribute("tables"), "Bad or already used handle in tables: " & parties(i))
+                    End If
+                    graine = Math.Max(graine, handlesTables(i) + 1)
+                Next
+            End If
+            Dim db As Database = Database.CreerPourLecture(graine, handlesTables)
             Dim version As DwgVersion
             If [Enum].TryParse(Attr(racine, "version"), version) Then db.m_version = version
             If Attr(racine, "currentlayout") IsNot Nothing Then db.m_layoutCourant = Attr(racine, "currentlayout")
@@ -234,6 +257,10 @@ Namespace Teigha.DatabaseServices
                     Dim ref As BlockReference = TryCast(ent, BlockReference)
                     If ref IsNot Nothing Then LireContenuReference(db, ref, e)
                 Next
+            Next
+            ' Like every layout of the SDK, a paper layout has at least its paper viewport.
+            For Each l In db.LayoutsTries()
+                If Not Database.EstModele(l) AndAlso l.Espace IsNot Nothing AndAlso l.GetViewports().Count = 0 Then Database.AjouterFenetrePapier(l.Espace)
             Next
             db.CompleterDessin()
             Return db
@@ -381,7 +408,8 @@ Namespace Teigha.DatabaseServices
             Dim racine As New XElement("drawing",
                 New XAttribute("version", version.ToString()),
                 New XAttribute("handseed", db.m_graine.ToString("X")),
-                New XAttribute("currentlayout", db.m_layoutCourant))
+                New XAttribute("currentlayout", db.m_layoutCourant),
+                New XAttribute("tables", String.Join(" ", db.HandlesStructure().Select(Function(h) h.ToString("X")))))
             For Each oid As ObjectId In db.m_calques.m_enregistrements
                 Dim r As LayerTableRecord = DirectCast(oid.Objet, LayerTableRecord)
                 If r.m_efface Then Continue For

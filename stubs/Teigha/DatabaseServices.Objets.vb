@@ -56,14 +56,6 @@ Namespace Teigha.DatabaseServices
             Return m_valeur.ToString("X")
         End Function
 
-        Public Shared Operator =(a As Handle, b As Handle) As Boolean
-            Return a.m_valeur = b.m_valeur
-        End Operator
-
-        Public Shared Operator <>(a As Handle, b As Handle) As Boolean
-            Return a.m_valeur <> b.m_valeur
-        End Operator
-
         Public Overrides Function Equals(obj As Object) As Boolean
             Return TypeOf obj Is Handle AndAlso DirectCast(obj, Handle).m_valeur = m_valeur
         End Function
@@ -204,15 +196,11 @@ Namespace Teigha.DatabaseServices
         End Property
 
         ''' <summary>A copy of the extended data, or Nothing when the object has none.</summary>
-        Public Property XData As ResultBuffer
+        Public ReadOnly Property XData As ResultBuffer
             Get
                 If m_xdata Is Nothing OrElse m_xdata.Count = 0 Then Return Nothing
                 Return New ResultBuffer(m_xdata.ToArray())
             End Get
-            Set(value As ResultBuffer)
-                Modif()
-                m_xdata = If(value Is Nothing, Nothing, New List(Of TypedValue)(value.Valeurs))
-            End Set
         End Property
 
         Public Sub [Erase]()
@@ -1277,7 +1265,7 @@ Namespace Teigha.DatabaseServices
         Private ReadOnly m_cle As String
         Private ReadOnly m_valeur As ObjectId
 
-        Public Sub New(key As String, value As ObjectId)
+        Friend Sub New(key As String, value As ObjectId)
             m_cle = key
             m_valeur = value
         End Sub
@@ -1422,7 +1410,7 @@ Namespace Teigha.DatabaseServices
                 For Each oid As ObjectId In ids
                     If DirectCast(oid.Objet, Viewport).m_numero > 1 Then Return oid
                 Next
-                If ids.Count > 0 Then Return ids(0)
+                If ids.Count > 0 Then Return ids.First()
                 Return New ObjectId()
             End Get
         End Property
@@ -1451,12 +1439,6 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Integer) As ObjectId
-            Get
-                Return m_ids(index)
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator(Of ObjectId) Implements IEnumerable(Of ObjectId).GetEnumerator
             Return m_ids.GetEnumerator()
         End Function
@@ -1473,7 +1455,7 @@ Namespace Teigha.DatabaseServices
         Private ReadOnly m_code As Short
         Private ReadOnly m_valeur As Object
 
-        Public Sub New(typeCode As Integer, value As Object)
+        Friend Sub New(typeCode As Integer, value As Object)
             m_code = CShort(typeCode)
             m_valeur = value
         End Sub
@@ -1497,7 +1479,7 @@ Namespace Teigha.DatabaseServices
 
         Friend ReadOnly Valeurs As New List(Of TypedValue)
 
-        Public Sub New(ParamArray values As TypedValue())
+        Friend Sub New(ParamArray values As TypedValue())
             If values IsNot Nothing Then Valeurs.AddRange(values)
         End Sub
 

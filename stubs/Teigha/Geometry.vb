@@ -27,16 +27,10 @@ Namespace Teigha.Geometry
             End Get
         End Property
 
-        Public Shared Operator =(a As Point2d, b As Point2d) As Boolean
-            Return a.m_x = b.m_x AndAlso a.m_y = b.m_y
-        End Operator
-
-        Public Shared Operator <>(a As Point2d, b As Point2d) As Boolean
-            Return Not a = b
-        End Operator
-
         Public Overrides Function Equals(obj As Object) As Boolean
-            Return TypeOf obj Is Point2d AndAlso DirectCast(obj, Point2d) = Me
+            If Not TypeOf obj Is Point2d Then Return False
+            Dim p As Point2d = DirectCast(obj, Point2d)
+            Return p.m_x = m_x AndAlso p.m_y = m_y
         End Function
 
         Public Overrides Function GetHashCode() As Integer
@@ -83,24 +77,8 @@ Namespace Teigha.Geometry
             End Get
         End Property
 
-        Public Shared Operator +(a As Vector3d, b As Vector3d) As Vector3d
-            Return New Vector3d(a.m_x + b.m_x, a.m_y + b.m_y, a.m_z + b.m_z)
-        End Operator
-
-        Public Shared Operator -(a As Vector3d, b As Vector3d) As Vector3d
-            Return New Vector3d(a.m_x - b.m_x, a.m_y - b.m_y, a.m_z - b.m_z)
-        End Operator
-
         Public Shared Operator -(a As Vector3d) As Vector3d
             Return New Vector3d(-a.m_x, -a.m_y, -a.m_z)
-        End Operator
-
-        Public Shared Operator *(a As Vector3d, s As Double) As Vector3d
-            Return New Vector3d(a.m_x * s, a.m_y * s, a.m_z * s)
-        End Operator
-
-        Public Shared Operator *(s As Double, a As Vector3d) As Vector3d
-            Return a * s
         End Operator
 
         Public Shared Operator /(a As Vector3d, s As Double) As Vector3d
@@ -111,16 +89,10 @@ Namespace Teigha.Geometry
             Return m.AppliquerVecteur(v)
         End Operator
 
-        Public Shared Operator =(a As Vector3d, b As Vector3d) As Boolean
-            Return a.m_x = b.m_x AndAlso a.m_y = b.m_y AndAlso a.m_z = b.m_z
-        End Operator
-
-        Public Shared Operator <>(a As Vector3d, b As Vector3d) As Boolean
-            Return Not a = b
-        End Operator
-
         Public Overrides Function Equals(obj As Object) As Boolean
-            Return TypeOf obj Is Vector3d AndAlso DirectCast(obj, Vector3d) = Me
+            If Not TypeOf obj Is Vector3d Then Return False
+            Dim v As Vector3d = DirectCast(obj, Vector3d)
+            Return v.m_x = m_x AndAlso v.m_y = m_y AndAlso v.m_z = m_z
         End Function
 
         Public Overrides Function GetHashCode() As Integer
@@ -194,10 +166,6 @@ Namespace Teigha.Geometry
 
         Public Shared Operator +(a As Point3d, v As Vector3d) As Point3d
             Return New Point3d(a.m_x + v.X, a.m_y + v.Y, a.m_z + v.Z)
-        End Operator
-
-        Public Shared Operator -(a As Point3d, v As Vector3d) As Point3d
-            Return New Point3d(a.m_x - v.X, a.m_y - v.Y, a.m_z - v.Z)
         End Operator
 
         Public Shared Operator *(m As Matrix3d, p As Point3d) As Point3d
@@ -374,7 +342,7 @@ Namespace Teigha.Geometry
         Private m_min As Point3d
         Private m_max As Point3d
 
-        Public Sub New(min As Point3d, max As Point3d)
+        Friend Sub New(min As Point3d, max As Point3d)
             m_min = min
             m_max = max
         End Sub
@@ -485,12 +453,6 @@ Namespace Teigha.Geometry
             Set(value As Point3d)
                 m_points(index) = value
             End Set
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_points.Count
-            End Get
         End Property
 
         Public Function GetEnumerator() As IEnumerator(Of Point3d) Implements IEnumerable(Of Point3d).GetEnumerator

@@ -78,11 +78,11 @@ Namespace Teigha.Runtime
 
         Private ReadOnly m_statut As ErrorStatus
 
-        Public Sub New(status As ErrorStatus)
+        Friend Sub New(status As ErrorStatus)
             Me.New(status, "e" & status.ToString())
         End Sub
 
-        Public Sub New(status As ErrorStatus, message As String)
+        Friend Sub New(status As ErrorStatus, message As String)
             MyBase.New(message)
             m_statut = status
         End Sub
