@@ -169,6 +169,7 @@ Partial Class Form_Schema_Elec
         Me.REPERE_ACCESSOIRE_PROTECTION = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.RACCORDEMENT = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.REPERE_RACCORDEMENT = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column_Nom_bornier = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ContextMenuStrip_depart = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripMenuItem_dupliquer_amont = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem_dupliquer_aval = New System.Windows.Forms.ToolStripMenuItem()
@@ -1135,7 +1136,7 @@ Partial Class Form_Schema_Elec
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.DataGridView_Départs.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle6
         Me.DataGridView_Départs.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView_Départs.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.HANDLE_DEPART, Me.HANDLE_CONDUCTEUR, Me.HANDLE_PROTECTION, Me.HANDLE_ACCESSOIRE_PROTECTION, Me.HANDLE_APRES_PROT, Me.HANDLE_RACCORDEMENT, Me.HANDLE_AMONT_RAC, Me.NOM_DEPART, Me.DESCRIPTION, Me.TYPE_CABLE, Me.CABLE, Me.PUISSANCE, Me.LONGUEUR, Me.COMMENTAIRE, Me.TYPE_PROTECTION, Me.PROTECTION, Me.REPERE, Me.INTENSITE, Me.DIFFERENTIEL, Me.TYPE, Me.TYPE_2, Me.TYPE_3, Me.AMONT_RAC, Me.APRES_PROT, Me.REPERE_APRES_PROT, Me.ACCESSOIRE_PROTECTION, Me.REPERE_ACCESSOIRE_PROTECTION, Me.RACCORDEMENT, Me.REPERE_RACCORDEMENT})
+        Me.DataGridView_Départs.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.HANDLE_DEPART, Me.HANDLE_CONDUCTEUR, Me.HANDLE_PROTECTION, Me.HANDLE_ACCESSOIRE_PROTECTION, Me.HANDLE_APRES_PROT, Me.HANDLE_RACCORDEMENT, Me.HANDLE_AMONT_RAC, Me.NOM_DEPART, Me.DESCRIPTION, Me.TYPE_CABLE, Me.CABLE, Me.PUISSANCE, Me.LONGUEUR, Me.COMMENTAIRE, Me.TYPE_PROTECTION, Me.PROTECTION, Me.REPERE, Me.INTENSITE, Me.DIFFERENTIEL, Me.TYPE, Me.TYPE_2, Me.TYPE_3, Me.AMONT_RAC, Me.APRES_PROT, Me.REPERE_APRES_PROT, Me.ACCESSOIRE_PROTECTION, Me.REPERE_ACCESSOIRE_PROTECTION, Me.RACCORDEMENT, Me.REPERE_RACCORDEMENT, Me.Column_Nom_bornier})
         Me.DataGridView_Départs.ContextMenuStrip = Me.ContextMenuStrip_depart
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
@@ -1414,6 +1415,8 @@ Partial Class Form_Schema_Elec
         resources.ApplyResources(Me.REPERE_RACCORDEMENT, "REPERE_RACCORDEMENT")
         Me.REPERE_RACCORDEMENT.Name = "REPERE_RACCORDEMENT"
         Me.REPERE_RACCORDEMENT.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        Me.Column_Nom_bornier.HeaderText = "Nom bornier"
+        Me.Column_Nom_bornier.Name = "Column_Nom_bornier"
         '
         'ContextMenuStrip_depart
         '

@@ -51,6 +51,7 @@ Partial Public Class Form_Schema_Elec
     Friend WithEvents REPERE_ACCESSOIRE_PROTECTION As DataGridViewTextBoxColumn
     Friend WithEvents RACCORDEMENT As DataGridViewComboBoxColumn
     Friend WithEvents REPERE_RACCORDEMENT As DataGridViewTextBoxColumn
+    Friend WithEvents Column_Nom_bornier As DataGridViewTextBoxColumn
     Friend WithEvents ToolStripButton_Exporter_Excel_schema As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
     Friend WithEvents ToolStripButton_imoorter_excel As System.Windows.Forms.ToolStripButton
@@ -81,7 +82,7 @@ Partial Public Class Form_Schema_Elec
     Public db As Teigha.DatabaseServices.Database      'Contient tous les objets dans chaque fichier. En DWG : contient un 'block' avec le nom du fichier pour designer le modele et un 'layout' par presentation
     Dim lm As Teigha.DatabaseServices.LayoutManager 'LayoutManager nous permet d'acceder a une disposition facilement. Peux aussi tout retrouver manuellement (ajouter des accesseur au besoin)
 
-    Public Undo_Datagridview_SCHEMA As Class_Undo_Redo
+    Public Undo_Datagridview_SCHEMA As New Class_Undo_Redo
     ''' <summary>
     ''' Defaults to 0, the index of the first row, so a value of 0 does not mean "unset".
     ''' </summary>
@@ -95,12 +96,11 @@ Partial Public Class Form_Schema_Elec
     Dim Bool_modification_du_dwg As Boolean 'la variable pour savoir si le dwf est modifier ou pas
 
     ''' <summary>
-    ''' These form references stay Nothing until an instance is assigned. Closing a form shown with
-    ''' Show disposes it while the field still points at it, so check IsDisposed as well as Nothing
-    ''' before reusing one.
+    ''' These forms are created with the main window. Closing a form shown with Show disposes it
+    ''' while the field still points at it, so check IsDisposed before reusing one.
     ''' </summary>
-    Public My_Form_Conception_AUTO As Form_AUTO
-    Public My_Form_Carnet_cable As Form_Carnet_cables
+    Public My_Form_Conception_AUTO As New Form_AUTO
+    Public My_Form_Carnet_cable As New Form_Carnet_cables
 
     ''' <summary>
     ''' Typed As Object, so any value can be stored and its shape is checked only at run time.
@@ -133,9 +133,9 @@ Partial Public Class Form_Schema_Elec
     Dim bool_Import_plan_implantations As Boolean
 
     Dim bool_effacer_ligne As Boolean
-    Dim My_Form_Import_depuis_plan As Form_Import_Depuis_Plan_Dimplantations
-    Public My_Form_Parametre As Form_Parametre_Schema
-    Public My_Form_JALRINIA As Dialog_Interface_jalrinia_concet
+    Dim My_Form_Import_depuis_plan As New Form_Import_Depuis_Plan_Dimplantations
+    Public My_Form_Parametre As New Form_Parametre_Schema
+    Public My_Form_JALRINIA As New Dialog_Interface_jalrinia_concet
 
 #End Region
 
