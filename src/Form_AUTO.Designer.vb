@@ -1067,7 +1067,7 @@ Partial Class Form_AUTO
         '
         Me.Column_Check_affichage.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
         Me.Column_Check_affichage.FillWeight = 180.0!
-        Me.Column_Check_affichage.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Column_Check_affichage.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         resources.ApplyResources(Me.Column_Check_affichage, "Column_Check_affichage")
         Me.Column_Check_affichage.Name = "Column_Check_affichage"
         Me.Column_Check_affichage.ReadOnly = True

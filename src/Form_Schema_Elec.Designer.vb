@@ -512,6 +512,7 @@ Partial Class Form_Schema_Elec
         Me.TreeView_Folio.ImageList = Me.ImageList_Applications
         Me.TreeView_Folio.Name = "TreeView_Folio"
         Me.TreeView_Folio.Nodes.AddRange(New System.Windows.Forms.TreeNode() {CType(resources.GetObject("TreeView_Folio.Nodes"), System.Windows.Forms.TreeNode)})
+        Me.TreeView_Folio.Nodes(0).Name = "Noeud_Folios"
         Me.TreeView_Folio.ShowPlusMinus = False
         Me.TreeView_Folio.ShowRootLines = False
         '
