@@ -461,7 +461,9 @@ Partial Public Class Form_AUTO
                     int_compteur_depart = int_compteur_depart + 1
                 End If
             Next
-            DataGridView_Protection.Item("Column_Nbr_depart", y).Value = int_compteur_depart
+            ' Written only when it changes: Mono raises CellValueChanged even for an equal value, which
+            ' would call MAJ_ALL_JDB again without end.
+            If Not Equals(DataGridView_Protection.Item("Column_Nbr_depart", y).Value, int_compteur_depart) Then DataGridView_Protection.Item("Column_Nbr_depart", y).Value = int_compteur_depart
         Next
     End Sub
     ''' <summary>

@@ -100,7 +100,8 @@ Namespace Global.System.Data.OleDb
             For c = 0 To header.Count - 1
                 If table.Columns.Contains(header(c).Text) Then Continue For
                 ' A column whose every value is an unquoted number is numeric, as Jet would type it.
-                Dim numeric = records.Skip(1).All(Function(r) c >= r.Count OrElse r(c).Text = "" OrElse (Not r(c).Quoted AndAlso IsNumber(r(c).Text)))
+                Dim k = c
+                Dim numeric = records.Skip(1).All(Function(r) k >= r.Count OrElse r(k).Text = "" OrElse (Not r(k).Quoted AndAlso IsNumber(r(k).Text)))
                 table.Columns.Add(header(c).Text, If(numeric, GetType(Double), GetType(String)))
             Next
             For Each r In records.Skip(1)

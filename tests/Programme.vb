@@ -1,0 +1,60 @@
+Imports System.Reflection
+
+' The program behind its licence gate: the main window with what LOAD_LOGICIEL does after a
+' granted login, and a copy of a shipped model opened as the user's schematic.
+Public Module Programme
+
+    Private Prepare As Boolean
+
+    Public ReadOnly Property Fenetre As Form_Schema_Elec
+        Get
+            Return DordeZa.My.MyProject.Forms.Form_Schema_Elec
+        End Get
+    End Property
+
+    ''' <summary>The program's Resources\MyDRANEROBrasaNix folder beside its exe.</summary>
+    Public ReadOnly Property Ressources As String
+        Get
+            Return Path.Combine(Path.GetDirectoryName(GetType(Form_Schema_Elec).Assembly.Location), "Resources", "MyDRANEROBrasaNix")
+        End Get
+    End Property
+
+    Public Function Nouveau_dossier() As String
+        Dim d = Path.Combine(Path.GetTempPath(), "dordeza-tests", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>Calls a member that the program keeps Private.</summary>
+    Public Function Appeler(cible As Object, nom As String, ParamArray args As Object()) As Object
+        Dim m = cible.GetType().GetMethod(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        Try
+            Return m.Invoke(cible, args)
+        Catch ex As TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
+        End Try
+    End Function
+
+    Public Function Champ(cible As Object, nom As String) As Object
+        Return cible.GetType().GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(cible)
+    End Function
+
+    ''' <summary>Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") and returns its path.</summary>
+    Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg") As String
+        Dim f = Fenetre
+        If Not Prepare Then
+            Appeler(f, "MAJ_Indice_Revision")
+            Appeler(f, "Intialiser_logiciel")
+            Prepare = True
+        End If
+        Dim chemin = Path.Combine(Nouveau_dossier(), "Schema.dwg")
+        File.Copy(Path.Combine(Ressources, "Save DRANERO", modele), chemin)
+        Dim ok As Boolean
+        f.Lancement_application(ok, chemin, chemin)
+        Assert.True(ok)
+        f.bool_open_dwg = True
+        Return chemin
+    End Function
+
+End Module
