@@ -74,8 +74,10 @@ Partial Public Class Class_DRANERO_Excel
     End Sub
 
     ''' <summary>
-    ''' Only updates rows already in the grid. Sheet rows whose column A matches no HANDLE are
-    ''' ignored, and no row is ever added.
+    ''' With bool_creer_colonne the grid is filled from the sheet as export_tableau_dans_excel
+    ''' writes it: one column per header text of row 1, one row per sheet row down to the first
+    ''' empty one. Otherwise only updates rows already in the grid. Sheet rows whose column A
+    ''' matches no HANDLE are ignored, and no row is ever added.
     ''' </summary>
     Public Sub Importer_tableau_depuis_excel(ByRef MyDatagridview As DataGridView, ByVal adresse_open_excel As String, bool_creer_colonne As Boolean)
         On Error Resume Next
@@ -88,6 +90,30 @@ Partial Public Class Class_DRANERO_Excel
         oSheet = oWB.ActiveSheet
 
         Dim bool_valeur_not_vide As String = "Non Vide"
+        If bool_creer_colonne = True Then
+            ' Column Names are made as Ajouter_colonne makes them from a header text. Cells are read
+            ' into variables first, so that a failed read ends the loops.
+            Dim Str_entete As String = oSheet.Cells(1, 1).Value
+            Do Until Str_entete = ""
+                MyDatagridview.Columns.Add(Replace(Str_entete.ToUpper, " ", "_"), Str_entete)
+                Str_entete = ""
+                Str_entete = oSheet.Cells(1, MyDatagridview.ColumnCount + 1).Value
+            Loop
+            Dim Int_ligne_excel As Integer = 2
+            Dim Bool_ligne_vide As Boolean = False
+            Do Until Bool_ligne_vide = True
+                Bool_ligne_vide = True
+                Dim Tab_valeurs(MyDatagridview.ColumnCount - 1) As Object
+                For j As Integer = 0 To MyDatagridview.ColumnCount - 1
+                    Tab_valeurs(j) = oSheet.Cells(Int_ligne_excel, j + 1).Value
+                    If Not (Tab_valeurs(j) = Nothing) Then Bool_ligne_vide = False
+                Next
+                If Bool_ligne_vide = False Then MyDatagridview.Rows.Add(Tab_valeurs)
+                Int_ligne_excel += 1
+            Loop
+            ' The rows are all new, so the HANDLE update below has nothing to do.
+            bool_valeur_not_vide = ""
+        End If
         Dim bool_test_fin_colonne As Boolean = False
         Dim var_contenu_cell As String
         Dim n As Integer = 1

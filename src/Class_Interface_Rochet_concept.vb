@@ -228,7 +228,11 @@ Public Class Class_Interface_Rochet_concept
                 ' 210 by 297 is A4 in millimetres.
                 bool_resultat_ok = OCPDF.Export_All_Folios_PDF(Form_Schema_Elec.db, Str_Path_Fichier_PDF, 210, 297, Form_Schema_Elec.ToolStripComboBox_Liste_presentation)
             End Using
-            System.Diagnostics.Process.Start(Str_Path_Fichier_PDF)
+            ' Without a program registered for PDF files nothing is shown, and the batch goes on.
+            Try
+                System.Diagnostics.Process.Start(Str_Path_Fichier_PDF)
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
         Else
             MsgBox("Fichier PDF en cours d'utilisation, nous ne pouvons pas écraser le fichier", MsgBoxStyle.Information, "DRANERO-BrasaNix")
         End If

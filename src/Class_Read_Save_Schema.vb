@@ -404,7 +404,7 @@ Partial Public Class Class_Read_Save_Schema
             ' Lire la BD et remplir les combos
             Insertion_attributs_dans_combobox(db, "DRANERO_APRES_LA_PROTECTION_0", DataGridView_Departs.Columns("Column_Aval"), False)
             Insertion_attributs_dans_combobox(db, "DRANERO_ACCESSOIRE_0", DataGridView_Departs.Columns("Column_ACCESSOIRE_PROTECTION"), False)
-            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_0", DataGridView_Departs.Columns("PROTECTION"), False)
+            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_0", DataGridView_Departs.Columns("Protection"), False)
 
             'la colonne sur l'interface est la même mais les données de la BD changent. 
             Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_0", DataGridView_JDB.Columns("Column_JDB_protection"), False)
@@ -417,10 +417,10 @@ Partial Public Class Class_Read_Save_Schema
             Insertion_attributs_dans_combobox(db, "DRANERO_APRES_LA_PROTECTION_4", DataGridView_Departs.Columns("Column_Aval"), False)
 
             'la colonne sur l'interface est la même mais les données de la BD changent. 
-            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_1", DataGridView_Departs.Columns("PROTECTION"), False)
-            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_2", DataGridView_Departs.Columns("PROTECTION"), False)
-            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_3", DataGridView_Departs.Columns("PROTECTION"), False)
-            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_4", DataGridView_Departs.Columns("PROTECTION"), False)
+            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_1", DataGridView_Departs.Columns("Protection"), False)
+            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_2", DataGridView_Departs.Columns("Protection"), False)
+            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_3", DataGridView_Departs.Columns("Protection"), False)
+            Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_4", DataGridView_Departs.Columns("Protection"), False)
 
             Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_1", DataGridView_JDB.Columns("Column_JDB_protection"), False)
             Insertion_attributs_dans_combobox(db, "DRANERO_PROTECTION_2", DataGridView_JDB.Columns("Column_JDB_protection"), False)

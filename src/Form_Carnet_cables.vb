@@ -66,7 +66,7 @@ Public Class Form_Carnet_cables
         '--------------------------------------------------------------------------------------
         'Importer toutes les infos sur les départs ici Carnet Cables:
         '--------------------------------------------------------------------------------------
-        If DataGridView_Prov.Rows.Count - 1 > 0 Then
+        If DataGridView_Prov.Rows.Count > 0 Then
             ' These fixed Names are needed because the copy below addresses cells by Name. A
             ' column that is already present keeps its current header.
             Ajouter_colonne_dranero("Column_Reperer", "Repère câble")
@@ -456,8 +456,8 @@ Public Class Form_Carnet_cables
                 Dim Bool_Add_datagridview_Depart As Boolean = False
 
                 ' In full import, rows hidden by the column filter are skipped, so the filter
-                ' limits what is sent.
-                If DataGridView_Carnet_Cables.Rows(int_ligne).Visible = True Then
+                ' limits what is sent. The grid's new-row placeholder is no cable.
+                If DataGridView_Carnet_Cables.Rows(int_ligne).Visible = True And DataGridView_Carnet_Cables.Rows(int_ligne).IsNewRow = False Then
                     Bool_Add_datagridview_Depart = True
                 End If
 

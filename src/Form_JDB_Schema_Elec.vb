@@ -119,9 +119,9 @@ Public Class Form_JDB_Schema_Elec
             combo_jdb_haut.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
             combo_jdb_haut.DisplayStyleForCurrentCellOnly = True
             combo_jdb_haut.FlatStyle = FlatStyle.System
-            ' Each row gets its own combo cell in place of the column's default cell, so row 0 can
-            ' list the top-level board blocks while rows 1 to 4 list the downstream ones.
-            DataGridView_JDB.Item(Column_Type_JDB.Index, 0) = combo_jdb_haut
+            ' Each row fills its own combo cell, so row 0 can list the top-level board blocks while
+            ' rows 1 to 4 list the downstream ones.
+            combo_jdb_haut = DataGridView_JDB.Item(Column_Type_JDB.Index, 0)
             DataGridView_JDB.Item("Column_Niveau", 0).Value = "Niveau Haut"
             ' Row 0 is fixed at "Niveau Haut" and read-only, so no other row can take that level
             ' without failing the single-top check.
@@ -142,7 +142,7 @@ Public Class Form_JDB_Schema_Elec
             Change.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
             Change.DisplayStyleForCurrentCellOnly = True
             Change.FlatStyle = FlatStyle.System
-            DataGridView_JDB.Item(Column_Type_JDB.Index, 1) = Change
+            Change = DataGridView_JDB.Item(Column_Type_JDB.Index, 1)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", Change, False)
             Else
@@ -157,7 +157,7 @@ Public Class Form_JDB_Schema_Elec
             combo_jdb_aval.DisplayStyleForCurrentCellOnly = True
             combo_jdb_aval.FlatStyle = FlatStyle.System
 
-            DataGridView_JDB.Item(Column_Type_JDB.Index, 2) = combo_jdb_aval
+            combo_jdb_aval = DataGridView_JDB.Item(Column_Type_JDB.Index, 2)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval, False)
             Else
@@ -171,7 +171,7 @@ Public Class Form_JDB_Schema_Elec
             combo_jdb_aval_arriver_folio.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
             combo_jdb_aval_arriver_folio.DisplayStyleForCurrentCellOnly = True
             combo_jdb_aval_arriver_folio.FlatStyle = FlatStyle.System
-            DataGridView_JDB.Item(Column_Type_JDB.Index, 3) = combo_jdb_aval_arriver_folio
+            combo_jdb_aval_arriver_folio = DataGridView_JDB.Item(Column_Type_JDB.Index, 3)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval_arriver_folio, False)
             Else
@@ -185,7 +185,7 @@ Public Class Form_JDB_Schema_Elec
             combo_jdb_nom_jdb.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
             combo_jdb_nom_jdb.DisplayStyleForCurrentCellOnly = True
             combo_jdb_nom_jdb.FlatStyle = FlatStyle.System
-            DataGridView_JDB.Item(Column_Type_JDB.Index, 4) = combo_jdb_nom_jdb
+            combo_jdb_nom_jdb = DataGridView_JDB.Item(Column_Type_JDB.Index, 4)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_nom_jdb, False)
             Else

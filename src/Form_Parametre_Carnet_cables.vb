@@ -74,7 +74,7 @@ Public Class Form_Parametre_Carnet_cables
             ' If the stored path is missing or not a readable image, the key is reset to the model
             ' logo. The picture box is not refilled in this call.
             PictureBox_Logo.Image = Image.FromFile(Data_Ini_data.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO"))
-        Catch ex As Exception
+        Catch ex As System.Exception
             Effacer_Logo()
         End Try
 

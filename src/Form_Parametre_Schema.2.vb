@@ -44,7 +44,7 @@ Partial Public Class Form_Parametre_Schema
 
     End Sub
 
-    Private Sub Form_Parametre_Schema_Load(sender As Object, e As EventArgs)
+    Private Sub Form_Parametre_Schema_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Intialiser_informations()
 
         ' The sorting choice for terminal strips is shown only when the main form's e-mail
@@ -168,7 +168,7 @@ Partial Public Class Form_Parametre_Schema
     ''' Closing is cancelled and the form only hidden, so this instance and its edits survive and
     ''' can be shown again; the restart notice appears on every close.
     ''' </summary>
-    Private Sub Form_Parametre_Schema_Closing(sender As Object, e As CancelEventArgs)
+    Private Sub Form_Parametre_Schema_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         MsgBox("Merci de rédemarrer l'application pour prise en compte", MsgBoxStyle.Information, "DRANERO-BrasaNix")
         e.Cancel = True
         Me.Hide()

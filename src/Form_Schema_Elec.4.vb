@@ -70,6 +70,8 @@ Partial Public Class Form_Schema_Elec
 
 
             Dim Bool_fermer_appli_declare As Boolean = False
+            ' Reset_appli remet Bool_New_fichier_dwg à False : la valeur est gardée pour la fin.
+            Dim Bool_nouveau_fichier As Boolean = Bool_New_fichier_dwg
 
             Reset_appli()
 
@@ -173,9 +175,9 @@ Partial Public Class Form_Schema_Elec
                 Class_teigha_Var.Creation_Bac_DRANERO_File_DWG(OpenFileDialog_DWG.FileName)
             End Using
 
-            ' The company details prompt only appears for a brand new file that was not built from
+            ' The company details are written only into a brand new file that was not built from
             ' Excel.
-            If Bool_New_fichier_dwg = True And bool_schema_depuis_excel = False Then
+            If Bool_nouveau_fichier = True And bool_schema_depuis_excel = False Then
                 Indique_renseigne_sur_nouveau_fichier_info_societe()
             End If
 

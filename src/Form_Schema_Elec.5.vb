@@ -364,11 +364,11 @@ Partial Public Class Form_Schema_Elec
 
 
 
-                ' Any level-1 node whose text is "Page de garde" blocks a new cover page. Under
-                ' Option Compare Text the match ignores case, so "PAGE DE GARDE" also counts.
+                ' A cover page is listed in the tree as "Folio 000 - Page de garde"
+                ' (Insere_les_elements_dans_treeview); such a level-1 node blocks a new one.
                 For i As Integer = 0 To TreeView_Folio.Nodes.Count - 1
                     For j As Integer = 0 To TreeView_Folio.Nodes(i).Nodes.Count - 1
-                        If CStr(TreeView_Folio.Nodes(i).Nodes(j).Text) = "Page de garde" Then
+                        If CStr(TreeView_Folio.Nodes(i).Nodes(j).Text) = "Folio 000 - Page de garde" Then
                             MsgBox("Une page de garde est déjà présente dans votre dessin, une seule page de garde n'est autorisée", vbInformation, "DRANERO-BrasaNix")
                             Exit Sub
                         End If
@@ -737,6 +737,8 @@ Partial Public Class Form_Schema_Elec
         If db Is Nothing Then Exit Sub
         HostApplicationServices.WorkingDatabase = db
         LayoutManager.Current.CurrentLayout = ToolStripComboBox_Liste_presentation.Text
+        ' L'ancien périphérique montre l'ancienne présentation : il est libéré avant d'en créer un autre.
+        If hDevice IsNot Nothing Then hDevice.Dispose()
         Using Class_Teigha As New Class_DRANERO_Teigha
             Class_Teigha.initializeGraphics(panel1, db, hDevice)
         End Using
@@ -791,6 +793,77 @@ Partial Public Class Form_Schema_Elec
         My_Class_outils.Coller_Datagridview(DataGridView_Indice, nbre_de_copie_Indice, liste_copier_Indice, False)
     End Sub
 
+    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
+        Dim My_Class_outils As New Class_Outils
+        My_Class_outils.Suppresion_valeur_cellule_Datagridview(DataGridView_Indice)
+    End Sub
+
+    ''' <summary>
+    ''' Retient le folio de la ligne grise « Jeux de barres » sélectionnée : son jeu de barres sera
+    ''' collé sur un autre folio.
+    ''' </summary>
+    Private Sub CopierJeuDeBarreToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopierJeuDeBarreToolStripMenuItem.Click
+        If bool_open_dwg = False Then Exit Sub
+        If DataGridView_Départs.SelectedCells.Count <> 1 Then
+            MsgBox(My.Resources.Veuillez_sélectionner_une_seul, MsgBoxStyle.Information, "DRANERO-BrasaNix")
+            Exit Sub
+        End If
+        Dim Int_Row As Integer = DataGridView_Départs.SelectedCells(0).RowIndex
+        If DataGridView_Départs.Item("NOM_DEPART", Int_Row).Style.BackColor = System.Drawing.Color.Gray Then
+            Str_HANDLE_JDB_Copier = DataGridView_Départs.Item("HANDLE_DEPART", Int_Row).Value
+        Else
+            MsgBox(My.Resources.Impossible_de_copier_ce_type_d, MsgBoxStyle.Information, "DRANERO-BrasaNix")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Colle le jeu de barres copié sur le folio de la ligne grise sélectionnée. Les lignes des deux
+    ''' folios sont lues comme pour la fenêtre des jeux de barres, puis celles du folio copié sont
+    ''' reportées cellule par cellule dans la fenêtre (non affichée) du folio cible : ses modifications
+    ''' de cellule insèrent ou remplacent les blocs, comme si l'utilisateur les saisissait.
+    ''' </summary>
+    Private Sub CollerJeuDeBarreToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CollerJeuDeBarreToolStripMenuItem.Click
+        If bool_open_dwg = False Or String.IsNullOrEmpty(Str_HANDLE_JDB_Copier) Then Exit Sub
+        If DataGridView_Départs.SelectedCells.Count <> 1 Then
+            MsgBox(My.Resources.Veuillez_sélectionner_une_seul, MsgBoxStyle.Information, "DRANERO-BrasaNix")
+            Exit Sub
+        End If
+        Dim Int_Row As Integer = DataGridView_Départs.SelectedCells(0).RowIndex
+        If DataGridView_Départs.Item("NOM_DEPART", Int_Row).Style.BackColor <> System.Drawing.Color.Gray Then
+            MsgBox("Merci de sélectionner la ligne « Jeux de barres » du folio", MsgBoxStyle.Information, "DRANERO-BrasaNix")
+            Exit Sub
+        End If
+        Dim Str_handle_cible As String = DataGridView_Départs.Item("HANDLE_DEPART", Int_Row).Value
+
+        ' Le niveau et le type de protection passent avant le jeu de barres, qui en dépend ; le jeu de
+        ' barres avant sa protection et ses accessoires.
+        Dim Colonnes() As String = {"Column_Niveau", "Column_Couleur", "TYPE_PROTECTION", "Column_Type_JDB", "PROTECTION", "DIFFERENTIEL", "ACCESSOIRE_PROTECTION", "Column_Acc_JDB",
+                                    "REPERE", "INTENSITE", "TYPE", "TYPE_2", "TYPE_3", "REPERE_ACCESSOIRE_PROTECTION", "REPERE_ACC_JDB", "Column_Nom_JDB"}
+        Using Form_source As New Form_JDB_Schema_Elec(Str_HANDLE_JDB_Copier), Form_cible As New Form_JDB_Schema_Elec(Str_handle_cible)
+            Using My_Class_Read_Save_Schema As New Class_Read_Save_Schema
+                My_Class_Read_Save_Schema.Read_Schema_pour_remplir_datagridview_JDB(db, Str_HANDLE_JDB_Copier, Form_source, Nothing)
+                My_Class_Read_Save_Schema.Read_Schema_pour_remplir_datagridview_JDB(db, Str_handle_cible, Form_cible, Nothing)
+            End Using
+            For i = 0 To Form_source.DataGridView_JDB.RowCount - 1
+                For Each Str_colonne As String In Colonnes
+                    If Form_cible.DataGridView_JDB.Item(Str_colonne, i).ReadOnly = False Then
+                        Form_cible.DataGridView_JDB.Item(Str_colonne, i).Value = Form_source.DataGridView_JDB.Item(Str_colonne, i).Value
+                    End If
+                Next
+            Next
+        End Using
+        Bool_modification_du_dwg = True
+
+        bool_modif_Datagridview = False
+        Using My_Class_Read_Save_Schema As New Class_Read_Save_Schema
+            My_Class_Read_Save_Schema.Read_Schema_pour_remplir_datagridview_départ(db, DataGridView_Départs)
+        End Using
+        bool_modif_Datagridview = True
+
+        hDevice.OnSize(panel1.Bounds)
+        If Me.Bool_ne_plus_afficher_image = False Then hDevice.Update()
+    End Sub
+
     Private Sub DataGridView_Départs_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView_Départs.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
@@ -814,6 +887,23 @@ Partial Public Class Form_Schema_Elec
         Next
         Bool_modification_du_dwg = True
         My_Form_Import_depuis_plan.Verification_départ_importe(DataGridView_Départs)
+    End Sub
+
+    Private Sub panel1_DragEnter(sender As Object, e As DragEventArgs) Handles panel1.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    ''' <summary>
+    ''' Opens a DWG dropped on the preview, as Open does with a file chosen in the dialog.
+    ''' </summary>
+    Private Sub panel1_DragDrop(sender As Object, e As DragEventArgs) Handles panel1.DragDrop
+        Dim Fichiers() As String = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
+        If Fichiers Is Nothing OrElse Fichiers.Length = 0 OrElse Not Fichiers(0).EndsWith(".dwg", StringComparison.OrdinalIgnoreCase) Then Exit Sub
+        If Proposer_Enregistrement() = MsgBoxResult.Cancel Then Exit Sub
+        Bool_New_fichier_dwg = False
+        Dim Bool_ok As Boolean = False
+        Lancement_application(Bool_ok, Fichiers(0), Fichiers(0))
+        If Bool_ok = True Then bool_open_dwg = True
     End Sub
 
 #End Region

@@ -19,7 +19,12 @@ Partial Public Class Form_Schema_Elec
             ' Answering No leaves the current drawing loaded. Yes hands the current file to the
             ' shell's default application, then the form switches to a new empty drawing.
             If MsgBox("Souhaitez vous ouvrir le fichier DWG dans votre logiciel de dessin ?", MsgBoxStyle.YesNo, "DRANERO-BrasaNix") = MsgBoxResult.Yes Then
-                Call Process.Start(OpenFileDialog_DWG.FileName)
+                ' Sans logiciel associé aux fichiers DWG, le fichier est tout de même libéré ci-dessous.
+                Try
+                    Call Process.Start(OpenFileDialog_DWG.FileName)
+                Catch ex As System.ComponentModel.Win32Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "DRANERO-BrasaNix")
+                End Try
             Else
                 Exit Sub
             End If
@@ -451,7 +456,7 @@ Partial Public Class Form_Schema_Elec
 
         Dim My_form As New Dialog_Configurer
 
-        Dialog_Configurer.ShowDialog()
+        My_form.ShowDialog()
 
     End Sub
 

@@ -66,11 +66,12 @@ Partial Public Class Form_Schema_Elec
     Dim services As Teigha.Runtime.Services
 
     ''' <summary>
-    ''' Public so other forms can read and set these values. The Booleans start False and the Double
-    ''' starts at 0 until something assigns them.
+    ''' Public so other forms can read and set these values. Bool_mise_a_jour_dwg starts True (the
+    ''' preview is redrawn; the automatic designs turn it off while they work, then on again); the
+    ''' other Booleans start False and the Double starts at 0 until something assigns them.
     ''' </summary>
     Public Bool_afficher_message As Boolean
-    Public Bool_mise_a_jour_dwg As Boolean
+    Public Bool_mise_a_jour_dwg As Boolean = True
     Public Bool_ne_plus_afficher_image As Boolean
     Public Double_debut_schema As Double
 

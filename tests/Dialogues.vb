@@ -119,4 +119,12 @@ Public Module Dialogues
                End Sub
     End Function
 
+    ''' <summary>
+    ''' Mono shows the same form again when a file dialog is opened a second time: the windows already answered and
+    ''' hidden now are forgotten, so that the next answers reach them.
+    ''' </summary>
+    Public Sub Oublier_fenetres_fermees()
+        Traitees.RemoveWhere(Function(f) Not f.Visible)
+    End Sub
+
 End Module
