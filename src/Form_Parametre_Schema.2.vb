@@ -44,7 +44,7 @@ Partial Public Class Form_Parametre_Schema
 
     End Sub
 
-    Private Sub Form_Parametre_Schema_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form_Parametre_Schema_Load(sender As Object, e As EventArgs)
         Intialiser_informations()
 
         ' The sorting choice for terminal strips is shown only when the main form's e-mail

@@ -7,7 +7,7 @@ pkgs="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
 runner="$pkgs/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export XDG_DATA_HOME="$(mktemp -d)" XDG_CONFIG_HOME="$(mktemp -d)"
 report="$(mktemp --suffix=.xml)"
-xvfb-run -a -s "-screen 0 1600x1000x24" mono "$runner" tests/bin/Release/net48/Tests.dll -noshadow -parallel none -xml "$report" "$@"
+xvfb-run -a -s "-screen 0 1600x1000x24" mono "$runner" tests/bin/Release/net48/Tests.dll -noshadow -appdomains denied -parallel none -xml "$report" "$@"
 python3 - "$report" <<'PY'
 import sys, xml.etree.ElementTree as ET
 try:
