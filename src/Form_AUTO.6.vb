@@ -105,7 +105,7 @@ Partial Public Class Form_AUTO
         trie_avant_conception()
     End Sub
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Dim reponse As Object
         reponse = MsgBox("SOuhaitez vous créer un nouveau fichier DWG ?", MsgBoxStyle.OkCancel, "DRANERO-BrasaNix")
         If reponse = vbOK Then
@@ -402,7 +402,7 @@ suite_code:
 
                 Else
                     Dim valeur_puissance_en_W As Integer = ConvertirPuissanceEnW(valeur_puissance)
-                    If IsNumeric(valeur_puissance_en_W) Then
+                    If valeur_puissance_en_W <> -1 Then
                         'cas ou puissance est définie
                         DataGridView_Départs.Item("INTENSITE", row_départ).Value = CalculerProtection(valeur_puissance_en_W, DataGridView_Départs.Item("TYPE_PROTECTION", row_départ).Value)
                     End If

@@ -42,7 +42,7 @@ Public Class Form_Choix_nouveau
     End Sub
 
 
-    Private Sub PictureBox_excel_Click(sender As Object, e As EventArgs) Handles PictureBox_excel.Click
+    Private Sub PictureBox_excel_Click(sender As Object, e As EventArgs) Handles PictureBox_excel.Click, Button1.Click
         Bool_Excel = True
         Me.Close()
     End Sub

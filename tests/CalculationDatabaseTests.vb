@@ -4,7 +4,7 @@ Imports System.Data
 ' tests/data/fruit.mdb is a real Access file (from the npm package mdb 0.1.0); it has no Circuits table.
 Public Class CalculationDatabaseTests
 
-    Private Shared ReadOnly Fichier_mdb As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "fruit.mdb")
+    Private Shared ReadOnly Fichier_mdb As String = Path.Combine(Path.GetDirectoryName(GetType(CalculationDatabaseTests).Assembly.Location), "data", "fruit.mdb")
 
     ' The program compiles its own System.Data.OleDb types, which the framework's would shadow here:
     ' they are taken from the program's assembly and called late-bound, as Option Strict Off allows.

@@ -127,4 +127,10 @@ Public Module Dialogues
         Traitees.RemoveWhere(Function(f) Not f.Visible)
     End Sub
 
+    ''' <summary>Drops the answers still queued (a step failed before its windows opened), so that the windows opened
+    ''' next are not answered with them.</summary>
+    Public Sub Oublier_reponses()
+        Reponses.Clear()
+    End Sub
+
 End Module

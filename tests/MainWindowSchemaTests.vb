@@ -6,7 +6,7 @@ Imports Teigha.DatabaseServices
 ' read back from the saved drawing, the written workbooks and the grids.
 Public Class MainWindowSchemaTests
 
-    Private Shared ReadOnly Fichier_mdb As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "fruit.mdb")
+    Private Shared ReadOnly Fichier_mdb As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowSchemaTests).Assembly.Location), "data", "fruit.mdb")
 
     ''' <summary>One block reference of model space, as read back from a drawing file.</summary>
     Private Class Bloc

@@ -262,6 +262,7 @@ Public Class SettingsBusbarBatchTests
                                          Dim defaut = New Class_Logiciel_DRANERO_Brasanix().Path_Logo_Modele_DRANERO()
                                          Assert.Equal(defaut, Lire_INI("SOCIETE", "INFO-LOGO"))
                                          Assert.Equal(defaut, p.TextBox_Path_Logo.Text)
+                                         Assert.Equal(Drawing.Image.FromFile(defaut).Size, p.PictureBox_Logo.Image.Size)
                                          Assert.Empty(Sans_reponse)
                                      Finally
                                          p.Hide()
