@@ -383,9 +383,9 @@ Public Class Class_Conception_Auto
             Form_Schema_Elec.Compteur_modifie_couleur(Form_Schema_Elec.db, Str_HANDLE_depart_en_cours_renvoi, CInt(Str_couleur_compteur))
             If Int_decallage_ligne_en_cours < Int_nombre_de_ligne_par_folio Then
             Else
-                ' No continuation folio is opened after the last meter, judged by the
-                ' Column_compteurs count, so the boards that follow decide where they start.
-                If Not i = (My_Form_Automatique.Column_compteurs.Items.Count - 1) Then
+                ' No continuation folio is opened after the last meter, so the boards that
+                ' follow decide where they start.
+                If Not i = (My_Form_Automatique.ListBox_compteurs.Items.Count - 1) Then
                     INSERER_FOLIO_et_MAJ_Handle_folio_en_cours_et_ligne_en_cours("Les compteurs")
                     Inserer_JDB_GENERAL("JDB GENERAL")
                 End If
