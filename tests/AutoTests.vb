@@ -495,8 +495,7 @@ Public Class AutoTests
                                    ' Everything changed, then the project opened back.
                                    w.Initialiser()
                                    Oublier_fenetres_fermees()
-                                   Repondre(Bouton("No"), Fichier(projet))
-                                   w.SaveFileDialog_DRANERO.FileName = projet
+                                   Repondre(Fichier(projet))
                                    w.OuvrirToolStripButton1.PerformClick()
                                    Assert.Equal("AFF-A13", w.TextBox_numero_affaire.Text)
                                    Assert.Equal("TGBT", w.TextBox_depuis.Text)
@@ -544,6 +543,8 @@ Public Class AutoTests
                      End If
                      Dim nouveau = Path.Combine(Nouveau_dossier(), "Nouveau.dwg")
                      Assistant(Sub(w)
+                                   ' The open drawing is saved first, so New has nothing to offer to save.
+                                   Fenetre.Save()
                                    Oublier_fenetres_fermees()
                                    Repondre(Bouton("OK"), Fichier(nouveau))
                                    w.ToolStripButton1.PerformClick()
@@ -553,6 +554,8 @@ Public Class AutoTests
                      Assert.Equal(nouveau, Fenetre.OpenFileDialog_DWG.FileName)
                      Assert.True(Fenetre.bool_open_dwg)
                      Assert.Contains(Blocs(nouveau), Function(b) b.Key = "FDP_FOLIO")
+                     ' Saved, so that the new drawing leaves no change pending for the next tests.
+                     Fenetre.Save()
                  End Sub)
     End Sub
 
