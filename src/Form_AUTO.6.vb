@@ -328,7 +328,7 @@ suite_code:
 
             If Descriptif.Contains("BAES") Then
 
-                Dim nom As String = DataGridView_Départs.Item("NOM_DEPART", row1).Value.ToString()
+                Dim nom As String = DataGridView_Départs.Item("NOM_DEPART", row1).Value
 
                 ' Emergency-light circuits without a cable stay in the circuit grid.
                 If Not DataGridView_Départs.Item("CABLE", row1).Value = Nothing Then

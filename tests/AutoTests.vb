@@ -16,11 +16,11 @@ Public Class AutoTests
     ''' again when Conception_auto shows the window back.
     ''' </summary>
     Private Shared Sub Demarrage_passe()
-        Static fait As Boolean
-        If fait Then Exit Sub
+        Static fenetre_demarree As Form_Schema_Elec
+        If fenetre_demarree Is Fenetre Then Exit Sub
         Dim chargement = GetType(Form_Schema_Elec).GetMethod("Form_Reperer_Schema_Elec_Load", BindingFlags.NonPublic Or BindingFlags.Instance)
         RemoveHandler Fenetre.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), Fenetre, chargement), EventHandler)
-        fait = True
+        fenetre_demarree = Fenetre
     End Sub
 
     ''' <summary>
@@ -422,8 +422,9 @@ Public Class AutoTests
                                    g("PUISSANCE", four).Value = "10kW"
                                    Dim moteur = Depart(w, "", "M1", "Moteur", "", "5G16")
                                    g("PUISSANCE", moteur).Value = "3x6kW"
-                                   Dim armoire = Depart(w, "", "TD1", "Armoire atelier", "", "5G10 CR1")
-                                   Dim baes = Depart(w, "", "BAES1", "BAES hall", "", "2x1.5")
+                                   Depart(w, "", "TD1", "Armoire atelier", "", "5G10 CR1")
+                                   Depart(w, "", "BAES1", "BAES hall", "", "2x1.5")
+                                   Depart(w, "", Nothing, "BAES quai", "", "2x1.5")
                                    w.ToolStripButton_ia_saisie_auto.PerformClick()
                                    Assert.Equal({"PC1", "F1", "M1", "TD1"}, Valeurs(g, "NOM_DEPART"))
                                    Assert.Equal({"Mono", "Tétra", "Tétra", "Tétra"}, Valeurs(g, "TYPE_PROTECTION"))
@@ -433,7 +434,9 @@ Public Class AutoTests
                                    ' 18 kW: 32.5 A, 40A and over 14 kW sent to JDB GENERAL, as the cabinet is; no power, no rating.
                                    Assert.Equal({"16A", "20A", "40A", ""}, Valeurs(g, "INTENSITE"))
                                    Assert.Equal({"", "", "JDB GENERAL", "JDB GENERAL"}, Valeurs(g, "Column_JDB_du_depart"))
-                                   Assert.Equal({"BAES1"}, Valeurs(w.DataGridView_BAES, "Column_BAES_Nom"))
+                                   ' The emergency lights move to their table, the one without a name too (read from the bottom up).
+                                   Assert.Equal({"", "BAES1"}, Valeurs(w.DataGridView_BAES, "Column_BAES_Nom"))
+                                   Assert.Equal({"BAES quai", "BAES hall"}, Valeurs(w.DataGridView_BAES, "Column_BAES_Description"))
                                End Sub)
                      Assert.Empty(Sans_reponse)
                  End Sub)
@@ -463,6 +466,7 @@ Public Class AutoTests
                                    End Using
                                    g.Rows.Clear()
                                    Oublier_fenetres_fermees()
+                                   ' The workbook, "the table will be cleared" OK, then "import done".
                                    Repondre(Fichier(xlsx), Bouton("OK"), Bouton("OK"))
                                    w.ToolStripButton_ATTRIBUTS_Importer_Excel.PerformClick()
                                    Assert.Equal({"C1", "D2"}, Valeurs(g, "NOM_DEPART"))
@@ -492,7 +496,7 @@ Public Class AutoTests
                                    Repondre(Fichier(projet), Bouton("OK"))
                                    w.EnregistrerToolStripButton.PerformClick()
                                    Assert.True(File.Exists(projet))
-                                   ' Everything changed, then the project opened back.
+                                   ' The wizard reset, then the project opened back.
                                    w.Initialiser()
                                    Oublier_fenetres_fermees()
                                    Repondre(Fichier(projet))
@@ -536,6 +540,7 @@ Public Class AutoTests
     <Fact>
     Public Sub A15_new_creates_a_drawing_from_the_user_model()
         Executer(Sub()
+                     ' The user's model, made at the first start (Dialog_Configurer), is there.
                      Dim logiciel As New Class_Logiciel_DRANERO_Brasanix
                      If Not File.Exists(logiciel.Path_Schema_Elec_Modele_Dwg) Then
                          Directory.CreateDirectory(Path.GetDirectoryName(logiciel.Path_Schema_Elec_Modele_Dwg))
@@ -580,6 +585,7 @@ Public Class AutoTests
                                    Dim c = Fenetre.My_Form_Carnet_cable
                                    Assert.True(c.Visible)
                                    Oublier_fenetres_fermees()
+                                   ' The workbook, "the table will be cleared" OK, then "import done".
                                    Repondre(Fichier(xlsx), Bouton("OK"), Bouton("OK"))
                                    c.ToolStripButton_importer_excel.PerformClick()
                                    Dim g = c.DataGridView_Carnet_Cables
