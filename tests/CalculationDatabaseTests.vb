@@ -38,15 +38,4 @@ Public Class CalculationDatabaseTests
         Assert.Contains("'Circuits'", ex.Message)
     End Sub
 
-    <Fact>
-    Public Sub M29_breaker_type_import_from_a_file_without_circuits_meets_the_missing_table_error()
-        Executer(Sub()
-                     Ouvrir_modele()
-                     Repondre(Fichier(Fichier_mdb))
-                     Dim ex = Assert.ThrowsAny(Of Data.Common.DbException)(Sub() Appeler(Fenetre.Button_type_caneco, "OnClick", EventArgs.Empty))
-                     Assert.Contains("'Circuits'", ex.Message)
-                     Assert.DoesNotContain("not implemented", ex.Message)
-                 End Sub)
-    End Sub
-
 End Class

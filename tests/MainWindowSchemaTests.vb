@@ -22,6 +22,16 @@ Public Class MainWindowSchemaTests
         End Function
     End Class
 
+    ''' <summary>Opens a copy of the multi-line model, the user's INI set to the same model.</summary>
+    Private Shared Function Ouvrir() As String
+        Call New Class_Fichier_Ini().Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "UNIFILAIRE", "False")
+        Return Ouvrir_modele("Schema Elec.dwg")
+    End Function
+
+    Private Shared Function Premiere_feuille(chemin As String) As IXLWorksheet
+        Return New XLWorkbook(chemin).Worksheet(1)
+    End Function
+
     Private Shared Function Blocs(chemin As String) As List(Of Bloc)
         Dim liste As New List(Of Bloc)
         Using db As New Database(False, False)
@@ -92,7 +102,7 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M15_folios_of_every_kind_are_inserted_into_the_drawing()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      Dim avant = Blocs(chemin)
                      Dim folios = f.TreeView_Folio.Nodes("Noeud_Folios").Nodes.Count
@@ -129,7 +139,7 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M16_a_folio_is_deleted_and_another_renamed_from_the_folio_tree()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      f.ToolStripTextBox_Nbre_folio.Text = "2"
                      f.Nouveau_FOLIO_ToolStripButton_Ajouter.PerformClick()
@@ -154,7 +164,7 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M17_project_company_and_cabinet_info_go_into_the_title_blocks()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      f.TextBox_numero_affaire.Text = "AFF-2024-17"
                      f.TextBox_nom_client.Text = "Mairie de Lyon"
@@ -185,12 +195,13 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M18_the_chosen_logo_is_resized_beside_the_drawing()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      Dim source = Path.Combine(Nouveau_dossier(), "societe.png")
                      Using image As New Bitmap(698, 120)
                          image.Save(source, Imaging.ImageFormat.Png)
                      End Using
+                     Oublier_fenetres_fermees()
                      Repondre(Fichier(source))
                      Cliquer(f.Button_parcourir_logo)
                      Assert.Equal(source, f.TextBox_Logo.Text)
@@ -211,7 +222,7 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M19_revision_rows_are_copied_pasted_cleared_and_written_into_the_title_blocks()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      Dim g = f.DataGridView_Indice
                      g.Item("Column_Date", 0).Value = "01/02/2024"
@@ -251,7 +262,7 @@ Public Class MainWindowSchemaTests
     <Fact>
     Public Sub M20_feeder_grid_edits_reach_the_drawing_by_cell_menu_and_keyboard()
         Executer(Sub()
-                     Dim chemin = Ouvrir_modele()
+                     Dim chemin = Ouvrir()
                      Dim f = Fenetre
                      Dim g = f.DataGridView_Départs
                      Dim d0 = Depart(0), d1 = Depart(1), d2 = Depart(2), d3 = Depart(3), d4 = Depart(4)
@@ -303,6 +314,316 @@ Public Class MainWindowSchemaTests
                      Assert.Equal({"", ""}, {Attribut(d2, "NOM_DEPART"), Attribut(d2, "CABLE")})
                      Assert.Equal("ECL-1", Attribut(d3, "NOM_DEPART"))
                      Assert.Equal({"", ""}, {Attribut(d4, "NOM_DEPART"), Attribut(d4, "CABLE")})
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M21_busbars_are_edited_for_a_folio_then_copied_onto_another_folio()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     f.ToolStripTextBox_Nbre_folio.Text = "1"
+                     f.Nouveau_FOLIO_ToolStripButton_Ajouter.PerformClick()
+                     Dim source = g.Item("HANDLE_DEPART", Ligne_JDB(0)).Value
+                     Dim cible = g.Item("HANDLE_DEPART", Ligne_JDB(1)).Value
+                     ' The grey row's button opens the busbar editor of its folio: a lower busbar with its protection.
+                     Repondre(Remplir(Of Form_JDB_Schema_Elec)(Sub(d)
+                                                                   d.DataGridView_JDB.Item("Column_Niveau", 1).Value = "Niveau Bas"
+                                                                   d.DataGridView_JDB.Item("TYPE_PROTECTION", 1).Value = "Tri"
+                                                                   d.DataGridView_JDB.Item("Column_Type_JDB", 1).Value = "Protection et renvoi"
+                                                                   d.DataGridView_JDB.Item("Column_Nom_JDB", 1).Value = "JDB-A"
+                                                               End Sub))
+                     Appeler(g, "OnCellClick", New DataGridViewCellEventArgs(g.Columns("DESCRIPTION").Index, Ligne_JDB(0)))
+                     ' A feeder row is refused; the first folio's busbars are copied, then pasted on the second folio.
+                     Selectionner(g, "NOM_DEPART", Depart(0))
+                     Repondre(Bouton("OK"))
+                     f.CopierJeuDeBarreToolStripMenuItem.PerformClick()
+                     Assert.Contains("Impossible de copier ce type de ligne", Messages)
+                     Selectionner(g, "NOM_DEPART", Ligne_JDB(0))
+                     f.CopierJeuDeBarreToolStripMenuItem.PerformClick()
+                     Selectionner(g, "NOM_DEPART", Ligne_JDB(1))
+                     f.CollerJeuDeBarreToolStripMenuItem.PerformClick()
+                     Dim apres = Enregistrer_et_relire(chemin)
+                     Dim Sur = Function(folio As Object)
+                                   Dim x = Par_handle(apres, folio).X
+                                   Return apres.Where(Function(b) b.X >= x AndAlso b.X < x + 420 AndAlso b.Y > 150).
+                                                Select(Function(b) b.Nom & "|" & b.Visibilite & "|" & b.Attribut("REPERE-JDB")).OrderBy(Function(t) t).ToList()
+                               End Function
+                     Assert.Equal({"DRANERO_JDB_ACCESSOIRE_3|Renvoi aval|", "DRANERO_JDB_AVAL_3|Protection et renvoi|JDB-A", "DRANERO_PROTECTION_3|Disjoncteur|"}, Sur(source))
+                     Assert.Equal(Sur(source), Sur(cible))
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M22_duplicates_and_type_mismatches_are_marked_and_standard_feeders_fill_in()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     Dim d0 = Depart(0), d1 = Depart(1), d2 = Depart(2), d3 = Depart(3)
+                     g.Item("NOM_DEPART", d0).Value = "PC-1"
+                     g.Item("NOM_DEPART", d1).Value = "PC-1"
+                     Repondre(Bouton("OK"))
+                     f.ToolStripMenuItem_Doublon.PerformClick()
+                     Assert.Equal({Color.LightCoral, Color.LightCoral}, {g.Item("NOM_DEPART", d0).Style.BackColor, g.Item("NOM_DEPART", d1).Style.BackColor})
+                     f.ToolStripMenuItem_Doublon.PerformClick()
+                     Assert.NotEqual(Color.LightCoral, g.Item("NOM_DEPART", d0).Style.BackColor)
+                     ' Standard feeders (option on): the protection type alone fills in the protection and its connections.
+                     Assert.True(f.ToolStripMenuItem_Inserer_des_départs_types.Checked)
+                     g.Item("TYPE_PROTECTION", d2).Value = "Mono"
+                     g.Item("COMMENTAIRE", d2).Value = "Prise triphasée"
+                     Assert.Equal({"Disjoncteur", "Aucun", "Sur JDB Aval"}, {g.Item("PROTECTION", d2).Value, g.Item("APRES_PROT", d2).Value, g.Item("AMONT_RAC", d2).Value})
+                     Repondre(Bouton("OK"))
+                     f.ToolStripMenuItem_Descrption_Type_Verif.PerformClick()
+                     Assert.Equal(Color.LightCoral, g.Item("TYPE_PROTECTION", d2).Style.BackColor)
+                     Assert.Contains("Erreur type de protection trouvée, indiqué en rouge dans le tableau", Messages)
+                     f.ToolStripMenuItem_Descrption_Type_Verif.PerformClick()
+                     Assert.NotEqual(Color.LightCoral, g.Item("TYPE_PROTECTION", d2).Style.BackColor)
+                     ' Option off: the type is set alone.
+                     f.ToolStripMenuItem_Inserer_des_départs_types.PerformClick()
+                     g.Item("TYPE_PROTECTION", d3).Value = "Tri"
+                     f.ToolStripMenuItem_Inserer_des_départs_types.PerformClick()
+                     Assert.True(f.ToolStripMenuItem_Inserer_des_départs_types.Checked)
+                     Assert.Equal("", If(g.Item("PROTECTION", d3).Value, ""))
+                     Dim apres = Enregistrer_et_relire(chemin)
+                     Dim protection = Par_handle(apres, g.Item("HANDLE_PROTECTION", d2).Value)
+                     Assert.Equal({"DRANERO_PROTECTION_2", "Disjoncteur"}, {protection.Nom, protection.Visibilite})
+                     Assert.Equal("", If(g.Item("HANDLE_PROTECTION", d3).Value, ""))
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M23_cables_of_a_layout_plan_are_dropped_onto_the_feeder_grid()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     Dim plan = Path.Combine(Nouveau_dossier(), "Plan RDC.dwg")
+                     File.WriteAllText(plan, "TEIGHA-STANDIN-DWG 1" & vbLf &
+                         "<drawing><block name=""ELEM_DEPART"" size=""0,0,40,40"">" &
+                         "<attdef tag=""NOM_DEPART""/><attdef tag=""CABLE""/><attdef tag=""TYPE_CABLE""/><attdef tag=""DESCRIPTION1""/>" &
+                         "<attdef tag=""PUISSANCE""/><attdef tag=""LONGUEUR""/><attdef tag=""COMMENTAIRE1""/></block><modelspace>" &
+                         "<insert block=""ELEM_DEPART"" position=""100,100,0""><attrib tag=""NOM_DEPART"" text=""PC-CUISINE""/><attrib tag=""CABLE"" text=""3G2.5""/>" &
+                         "<attrib tag=""TYPE_CABLE"" text=""U1000R2V""/><attrib tag=""DESCRIPTION1"" text=""Prises cuisine""/><attrib tag=""PUISSANCE"" text=""3500W""/>" &
+                         "<attrib tag=""LONGUEUR"" text=""25m""/><attrib tag=""COMMENTAIRE1"" text=""Plan de travail""/></insert>" &
+                         "<insert block=""ELEM_DEPART"" position=""200,100,0""><attrib tag=""NOM_DEPART"" text=""ECL-SALON""/><attrib tag=""CABLE"" text=""3G1.5""/></insert>" &
+                         "</modelspace></drawing>")
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(plan))
+                     f.ToolStripMenuItem_open_verif.PerformClick()
+                     Dim import = DirectCast(Champ(f, "My_Form_Import_depuis_plan"), Form_Import_Depuis_Plan_Dimplantations)
+                     Try
+                         Assert.True(import.Visible)
+                         Dim cables = import.DataGridView_Carnet_Cables
+                         Dim ligne = Enumerable.Range(0, cables.RowCount).Single(Function(r) CStr(cables.Item("Column_Reperer", r).Value) = "PC-CUISINE")
+                         ' The drag source's payload: seven values under FileDrop.
+                         Dim valeurs As Object() = {"Column_Reperer", "Column_Section", "Column_Type", "Column_Description", "Column_Puissance", "Column_Longueur", "Column_Commentaire"}.
+                             Select(Function(c) cables.Item(c, ligne).Value).ToArray()
+                         Dim donnees As New DataObject()
+                         donnees.SetData(DataFormats.FileDrop, valeurs)
+                         Dim d0 = Depart(0)
+                         Dim cellule = g.GetCellDisplayRectangle(g.Columns("NOM_DEPART").Index, d0, False)
+                         Dim ecran = g.PointToScreen(New Point(cellule.X + 3, cellule.Y + 3))
+                         Dim glisser As New DragEventArgs(donnees, 0, ecran.X, ecran.Y, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.None)
+                         Appeler(g, "OnDragEnter", glisser)
+                         Assert.Equal(DragDropEffects.Copy, glisser.Effect)
+                         Appeler(g, "OnDragDrop", glisser)
+                         Assert.Equal(Color.LightCoral, cables.Item("Column_Reperer", ligne).Style.BackColor)
+                         Dim bloc_depart = Par_handle(Enregistrer_et_relire(chemin), g.Item("HANDLE_DEPART", d0).Value)
+                         Assert.Equal({"PC-CUISINE", "3G2.5", "U1000R2V", "Prises cuisine", "3500W", "25m", "Plan de travail"},
+                                      {"NOM_DEPART", "CABLE", "TYPE_CABLE", "DESCRIPTION1", "PUISSANCE", "LONGUEUR", "COMMENTAIRE1"}.Select(Function(t) bloc_depart.Attribut(t)).ToArray())
+                     Finally
+                         import.Hide()
+                     End Try
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M24_feeders_exported_to_excel_come_back_into_the_drawing()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     Dim d0 = Depart(0), d1 = Depart(1)
+                     g.Item("NOM_DEPART", d0).Value = "ECL-1"
+                     Dim classeur = Path.Combine(Nouveau_dossier(), "Départs.xlsx")
+                     ' Nothing opens workbooks here: the program says so and keeps the file.
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(classeur), Bouton("OK"))
+                     f.ToolStripButton_Exporter_Excel_schema.PerformClick()
+                     Using wb As New XLWorkbook(classeur)
+                         Dim feuille = wb.Worksheet("BD_DRANERO")
+                         Dim colonnes = feuille.Row(1).CellsUsed().ToDictionary(Function(c) c.GetString(), Function(c) c.Address.ColumnNumber)
+                         Dim ligne = feuille.RowsUsed().Single(Function(r) r.Cell(colonnes("HANDLE_DEPART")).GetString() = CStr(g.Item("HANDLE_DEPART", d0).Value))
+                         Assert.Equal("ECL-1", ligne.Cell(colonnes("NOM_DEPART")).GetString())
+                         ligne.Cell(colonnes("NOM_DEPART")).Value = "ECL-2"
+                         ligne.Cell(colonnes("CABLE")).Value = "3G1.5"
+                         feuille.RowsUsed().Single(Function(r) r.Cell(colonnes("HANDLE_DEPART")).GetString() = CStr(g.Item("HANDLE_DEPART", d1).Value)).Cell(colonnes("NOM_DEPART")).Value = "PC-1"
+                         wb.Save()
+                     End Using
+                     Oublier_fenetres_fermees()
+                     Repondre(Bouton("Yes"), Fichier(classeur), Bouton("OK"))
+                     f.ToolStripButton_imoorter_excel.PerformClick()
+                     Assert.Contains("Import terminé.", Messages)
+                     Dim apres = Enregistrer_et_relire(chemin)
+                     Dim b0 = Par_handle(apres, g.Item("HANDLE_DEPART", d0).Value)
+                     Assert.Equal({"ECL-2", "3G1.5"}, {b0.Attribut("NOM_DEPART"), b0.Attribut("CABLE")})
+                     Assert.Equal("PC-1", Par_handle(apres, g.Item("HANDLE_DEPART", d1).Value).Attribut("NOM_DEPART"))
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M25_marking_numbers_the_folios_and_the_protections()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     f.ToolStripTextBox_Nbre_folio.Text = "1"
+                     f.InsérerUnFolioSommaire0À50ToolStripMenuItem.PerformClick()
+                     g.Item("TYPE_PROTECTION", Depart(0)).Value = "Tri"
+                     g.Item("TYPE_PROTECTION", Depart(1)).Value = "Mono"
+                     Cliquer(f.Button_cocher)
+                     Repondre(Bouton("OK"))
+                     Cliquer(f.Button_Valider_reperer)
+                     Dim apres = Enregistrer_et_relire(chemin)
+                     Assert.Equal({"1|2", "2|2"}, apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("FOLIO") & "|" & b.Attribut("NBRF")).ToArray())
+                     Assert.Equal({"1Q1", "1Q2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_PROTECTION_")).OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("REPERE")).ToArray())
+                     Assert.Equal({"1", "2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_RACCORDEMENT_AVAL_")).OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("NUMERO")).ToArray())
+                     Dim sommaire = apres.Single(Function(b) b.Nom = "DRANERO_SOMMAIRE")
+                     Assert.Equal({"Page de garde", "0", "0"}, {sommaire.Attribut("FOLIO_000"), sommaire.Attribut("INDICE_001"), sommaire.Attribut("INDICE_002")})
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M26_one_layout_is_made_per_folio()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     f.ToolStripTextBox_Nbre_folio.Text = "2"
+                     f.Nouveau_FOLIO_ToolStripButton_Ajouter.PerformClick()
+                     Repondre(Bouton("OK"))
+                     Cliquer(f.Button_creation_presentation)
+                     f.EnregistrerToolStripButton.PerformClick()
+                     Dim noms As New List(Of String)
+                     Using db As New Database(False, False)
+                         db.ReadDwgFile(chemin, FileOpenMode.OpenForReadAndAllShare, False, "")
+                         Using tr = db.TransactionManager.StartTransaction()
+                             For Each entree As DBDictionaryEntry In CType(tr.GetObject(db.LayoutDictionaryId, OpenMode.ForRead), DBDictionary)
+                                 noms.Add(entree.Key)
+                             Next
+                         End Using
+                     End Using
+                     Assert.Equal({"Folio 0", "Folio 1", "Folio 2", "Folio 3", "Model"}, noms.OrderBy(Function(n) n).ToArray())
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M27_the_cable_schedule_is_written_to_excel()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     g.Item("NOM_DEPART", Depart(0)).Value = "ECL-1"
+                     g.Item("CABLE", Depart(0)).Value = "3G1.5"
+                     g.Item("NOM_DEPART", Depart(1)).Value = "PC-1"
+                     Dim classeur = Path.Combine(Nouveau_dossier(), "Carnet.xlsx")
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(classeur), Bouton("No"))
+                     Cliquer(f.Button_Creation_carnet_cable)
+                     Dim feuille = Premiere_feuille(classeur)
+                     Assert.Equal({"ECL-1", "3G1.5", "PC-1", ""}, {feuille.Cell(11, 1).GetString(), feuille.Cell(11, 4).GetString(), feuille.Cell(12, 1).GetString(), feuille.Cell(13, 1).GetString()})
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M28_the_calculation_note_is_written_then_checked_against_a_database_without_circuits()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     Dim g = f.DataGridView_Départs
+                     g.Item("NOM_DEPART", Depart(0)).Value = "PC-1"
+                     g.Item("TYPE_PROTECTION", Depart(0)).Value = "Tri"
+                     g.Item("PUISSANCE", Depart(0)).Value = "9kW"
+                     Dim note = Path.Combine(Nouveau_dossier(), "Note.xlsx")
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(note), Bouton("No"))
+                     Cliquer(f.Button_Note_de_calcul)
+                     Dim feuille = Premiere_feuille(note)
+                     Assert.Equal({"PC-1", "3P+PE", "9kW"}, {feuille.Cell(1, 1).GetString(), feuille.Cell(1, 3).GetString(), feuille.Cell(1, 5).GetString()})
+                     ' Check: the database has no Circuits table; the read error is passed over and every feeder is not found.
+                     Dim verification = Path.Combine(Nouveau_dossier(), "Vérification.xlsx")
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(verification), Fichier(Fichier_mdb), Bouton("No"))
+                     Cliquer(f.Button_verif_NC)
+                     Assert.DoesNotContain(Messages, Function(m) m.StartsWith(DordeZa.My.Resources.Erreur_lors_de_la_création_du_))
+                     feuille = Premiere_feuille(verification)
+                     Assert.Equal({"REPERE DWG", "PC-1", "INTROUVABLE", "ERREUR"}, {feuille.Cell(1, 1).GetString(), feuille.Cell(2, 1).GetString(), feuille.Cell(2, 7).GetString(), feuille.Cell(2, 12).GetString()})
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M29_importing_breaker_types_from_a_database_without_circuits_fails_naming_the_table()
+        Executer(Sub()
+                     Ouvrir()
+                     Dim f = Fenetre
+                     Fenetre.DataGridView_Départs.Item("NOM_DEPART", Depart(0)).Value = "PC-1"
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(Fichier_mdb))
+                     Dim ex = Assert.ThrowsAny(Of Data.Common.DbException)(Sub() Cliquer(f.Button_type_caneco))
+                     Assert.Contains("'Circuits'", ex.Message)
+                     Assert.Equal("", If(Fenetre.DataGridView_Départs.Item("TYPE", Depart(0)).Value, ""))
+                     Assert.Empty(Sans_reponse)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M30_the_toolbar_opens_the_automatic_design_which_generates_the_schematic()
+        Executer(Sub()
+                     Dim chemin = Ouvrir()
+                     Dim f = Fenetre
+                     ' The tests run behind the gate: the window's Load is the login. Conception_auto hides the window and
+                     ' shows it again, which must not start the login here.
+                     Dim connexion = DirectCast([Delegate].CreateDelegate(GetType(EventHandler), f, "Form_Reperer_Schema_Elec_Load"), EventHandler)
+                     RemoveHandler f.Load, connexion
+                     Dim messages_avant = f.Bool_afficher_message
+                     Dim assistant As Form_AUTO = Nothing
+                     Try
+                         ' The wizard as the start-up leaves it (default boards), no PDF; "Générer" is clicked once it is up.
+                         f.My_Form_Conception_AUTO.Initialiser()
+                         Oublier_fenetres_fermees()
+                         Repondre(Sub(d)
+                                      assistant = DirectCast(d, Form_AUTO)
+                                      assistant.CheckBox_imprimer_elec.Checked = False
+                                      d.BeginInvoke(CType(Sub() Cliquer(assistant.Button_Générer), MethodInvoker))
+                                  End Sub, Bouton("OK"), Bouton("No"), Bouton("OK"), Bouton("OK"))
+                         f.ToolStripButton_conception_auto.PerformClick()
+                         Assert.Same(f.My_Form_Conception_AUTO, assistant)
+                         Assert.True(f.Visible)
+                         Assert.Equal("Taitement terminé", Messages.Last())
+                     Finally
+                         f.Hide()
+                         f.Bool_afficher_message = messages_avant
+                         If assistant IsNot Nothing Then assistant.CheckBox_imprimer_elec.Checked = True
+                         AddHandler f.Load, connexion
+                     End Try
+                     ' The generation saved the drawing: its folios, named after the wizard's boards, fill the summary.
+                     Dim apres = Blocs(chemin)
+                     Dim folios = apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.X).ToList()
+                     Assert.Equal(14, folios.Count)
+                     Assert.All(folios, Sub(b) Assert.Equal("14", b.Attribut("NBRF")))
+                     Assert.Equal({"Sommaire", "AMONT GENERAL", "Arrivée armoire"}, folios.Take(3).Select(Function(b) b.Attribut("NOMFOLIO")).ToArray())
+                     Dim sommaire = apres.Single(Function(b) b.Nom = "DRANERO_SOMMAIRE")
+                     Assert.Equal({"Page de garde", "Sommaire", "AMONT GENERAL"}, {sommaire.Attribut("FOLIO_000"), sommaire.Attribut("FOLIO_001"), sommaire.Attribut("FOLIO_002")})
                      Assert.Empty(Sans_reponse)
                  End Sub)
     End Sub
