@@ -57,8 +57,6 @@ Public Module Dialogues
     End Sub
 
     Private Sub Tic(sender As Object, e As EventArgs)
-        ' A window closed since it was answered may be shown again (Mono reuses its file dialogs).
-        Traitees.RemoveWhere(Function(f) Not f.Visible)
         Dim modale = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not Traitees.Contains(f))
         If modale Is Nothing Then Exit Sub
         Traitees.Add(modale)
