@@ -65,6 +65,7 @@ Partial Class Form_Carnet_cables
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripButton_verifier_depart_importer = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton_parametre_carnet = New System.Windows.Forms.ToolStripButton()
         Me.OpenFileDialog_DWG = New System.Windows.Forms.OpenFileDialog()
         Me.SaveFileDialog_Excel_XLSX = New System.Windows.Forms.SaveFileDialog()
         Me.OpenFileDialog_Excel_XLSX = New System.Windows.Forms.OpenFileDialog()
@@ -206,7 +207,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OuvrirToolStripButton, Me.ToolStripSeparator4, Me.ToolStripButton_effacer_carnet, Me.ToolStripSeparator2, Me.ToolStripButton_exporter_excel, Me.ToolStripSeparator3, Me.ToolStripButton_importer_excel, Me.ToolStripSeparator1, Me.ToolStripButton_taille_colonne_carnet, Me.ToolStripSeparator5, Me.ToolStripButton_importer_lensemble_des_departs, Me.ToolStripSeparator10, Me.ToolStripButton_creer_colonne, Me.ToolStripSeparator9, Me.ToolStripButton_filtrer_arret, Me.ToolStripLabel1, Me.ToolStripComboBox_colonne, Me.ToolStripLabel_tenant, Me.ToolStripComboBox_tenant, Me.ToolStripSeparator6, Me.ToolStripButton_verifier_depart_importer, Me.ToolStripSeparator8})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OuvrirToolStripButton, Me.ToolStripSeparator4, Me.ToolStripButton_effacer_carnet, Me.ToolStripSeparator2, Me.ToolStripButton_exporter_excel, Me.ToolStripSeparator3, Me.ToolStripButton_importer_excel, Me.ToolStripSeparator1, Me.ToolStripButton_taille_colonne_carnet, Me.ToolStripSeparator5, Me.ToolStripButton_importer_lensemble_des_departs, Me.ToolStripSeparator10, Me.ToolStripButton_creer_colonne, Me.ToolStripSeparator9, Me.ToolStripButton_filtrer_arret, Me.ToolStripLabel1, Me.ToolStripComboBox_colonne, Me.ToolStripLabel_tenant, Me.ToolStripComboBox_tenant, Me.ToolStripSeparator6, Me.ToolStripButton_verifier_depart_importer, Me.ToolStripSeparator8, Me.ToolStripButton_parametre_carnet})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(1383, 25)
@@ -367,6 +368,11 @@ Partial Class Form_Carnet_cables
         Me.ToolStripSeparator8.Size = New System.Drawing.Size(6, 25)
         Me.ToolStripSeparator8.Visible = False
         '
+        'ToolStripButton_parametre_carnet
+        '
+        Me.ToolStripButton_parametre_carnet.Name = "ToolStripButton_parametre_carnet"
+        Me.ToolStripButton_parametre_carnet.Text = "Paramètres"
+        '
         'OpenFileDialog_DWG
         '
         Me.OpenFileDialog_DWG.Filter = "Fichiers DWG(*.dwg)|*.dwg"
@@ -473,6 +479,7 @@ Partial Class Form_Carnet_cables
     Friend WithEvents ToolStripButton_creer_colonne As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_parametre_carnet As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton_importer_lensemble_des_departs As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel

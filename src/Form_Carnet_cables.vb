@@ -765,6 +765,10 @@ Public Class Form_Carnet_cables
 
     End Sub
 
+    Private Sub ToolStripButton_parametre_carnet_Click(sender As Object, e As EventArgs) Handles ToolStripButton_parametre_carnet.Click
+        Form_Parametre_Carnet_cables.Show()
+    End Sub
+
     Private Sub ToolStripButton_creer_colonne_Click(sender As Object, e As EventArgs) Handles ToolStripButton_creer_colonne.Click
         Ajouter_colonne()
     End Sub

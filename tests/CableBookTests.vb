@@ -312,8 +312,10 @@ Public Class CableBookTests
                      Using image As New Bitmap(40, 20)
                          image.Save(logo, Imaging.ImageFormat.Jpeg)
                      End Using
-                     Dim p As New Form_Parametre_Carnet_cables
-                     p.Show()
+                     ' Opened from the cable book's toolbar.
+                     Dim c = Carnet()
+                     c.ToolStripButton_parametre_carnet.PerformClick()
+                     Dim p = Application.OpenForms.OfType(Of Form_Parametre_Carnet_cables)().Single()
                      p.TextBox_Nom_Société.Text = "Elec K9"
                      p.TextBox_Ville.Text = "Lyon"
                      Repondre(Bouton("OK"))
@@ -322,8 +324,8 @@ Public Class CableBookTests
                      Repondre(Bouton("OK"))
                      p.Button_Annuler.PerformClick()
                      Assert.True(p.IsDisposed)
-                     p = New Form_Parametre_Carnet_cables
-                     p.Show()
+                     c.ToolStripButton_parametre_carnet.PerformClick()
+                     p = Application.OpenForms.OfType(Of Form_Parametre_Carnet_cables)().Single()
                      Assert.Equal("Elec K9", p.TextBox_Nom_Société.Text)
                      Assert.Equal("Lyon", p.TextBox_Ville.Text)
                      Repondre(Fichier(logo))
@@ -350,7 +352,7 @@ Public Class CableBookTests
                      Dim r0 = lignes(0).Index
                      Assert.Equal({"MON_ETIQUETTE_CABLE", "NUM", "Repère câble"}, {0, 1, 3}.Select(Function(k) ini.Function_Read_Valeur_Fichier_INI_XML("CARNET-CABLES-MYBLOC", "ROW" & r0 & "-" & k)))
                      ' The cable book built from a drawing of these blocks now follows the mapping.
-                     Dim c = Carnet()
+                     c = Carnet()
                      Importer_plan(c, dwg)
                      Assert.Equal({"K9-C1"}, Valeurs(c.DataGridView_Carnet_Cables, "Column_Reperer"))
                      Assert.Equal({"3G4"}, Valeurs(c.DataGridView_Carnet_Cables, "Column_Section"))
