@@ -33,10 +33,6 @@ Public Class MainWindowFileTests
         Return copie
     End Function
 
-    Private Shared Sub Modifie(f As Form_Schema_Elec, valeur As Boolean)
-        GetType(Form_Schema_Elec).GetField("Bool_modification_du_dwg", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, valeur)
-    End Sub
-
     ''' <summary>Writes a project number into the title blocks with the project tab's button (a change to save).</summary>
     Private Shared Sub Changer_affaire(f As Form_Schema_Elec, numero As String)
         f.TextBox_numero_affaire.Text = numero

@@ -40,6 +40,11 @@ Public Module Programme
         Return cible.GetType().GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(cible)
     End Function
 
+    ''' <summary>Marks the main window's drawing as changed or not (the question "save?" depends on it).</summary>
+    Public Sub Modifie(f As Form_Schema_Elec, valeur As Boolean)
+        GetType(Form_Schema_Elec).GetField("Bool_modification_du_dwg", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, valeur)
+    End Sub
+
     ''' <summary>Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") and returns its path.</summary>
     Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg") As String
         Dim f = Fenetre

@@ -28,6 +28,8 @@ Public Class StartTests
     <Fact>
     Public Sub S3_behind_the_gate_the_missing_model_is_made_from_the_chosen_single_line_model()
         Executer(Sub()
+                     ' As at the start, no drawing holds unsaved changes (earlier tests share the main window).
+                     Modifie(Fenetre, False)
                      Dim logiciel As New Class_Logiciel_DRANERO_Brasanix
                      If File.Exists(logiciel.Path_Schema_Elec_Modele_Dwg) Then File.Delete(logiciel.Path_Schema_Elec_Modele_Dwg)
                      Repondre(Sub(d)
