@@ -93,33 +93,7 @@ Public Class AutoTests
         Appeler(g, "OnKeyPress", New KeyPressEventArgs(c))
     End Sub
 
-    ''' <summary>Every block reference of the saved drawing's model space: name and non-empty attributes.</summary>
-    Private Shared Function Blocs(chemin As String) As List(Of KeyValuePair(Of String, Dictionary(Of String, String)))
-        Dim liste As New List(Of KeyValuePair(Of String, Dictionary(Of String, String)))
-        Using db As New Database(False, False)
-            db.ReadDwgFile(chemin, FileOpenMode.OpenForReadAndAllShare, False, "")
-            Using tr = db.TransactionManager.StartTransaction()
-                Dim bt = CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)
-                Dim ms = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord)
-                For Each id As ObjectId In ms
-                    Dim br = TryCast(tr.GetObject(id, OpenMode.ForRead), BlockReference)
-                    If br Is Nothing Then Continue For
-                    Dim attributs As New Dictionary(Of String, String)
-                    For Each aid As ObjectId In br.AttributeCollection
-                        Dim a = CType(tr.GetObject(aid, OpenMode.ForRead), AttributeReference)
-                        If a.TextString <> "" Then attributs(a.Tag) = a.TextString
-                    Next
-                    liste.Add(New KeyValuePair(Of String, Dictionary(Of String, String))(br.Name, attributs))
-                Next
-            End Using
-        End Using
-        Return liste
-    End Function
 
-    Private Shared Function Attribut(b As KeyValuePair(Of String, Dictionary(Of String, String)), tag As String) As String
-        Dim v As String = Nothing
-        Return If(b.Value.TryGetValue(tag, v), v, "")
-    End Function
 
 #End Region
 
@@ -137,7 +111,7 @@ Public Class AutoTests
                                             End Sub)
                      ' The blocks inserted to read them are gone again.
                      Fenetre.Save()
-                     Assert.DoesNotContain(Blocs(chemin), Function(b) b.Key.StartsWith("DRANERO_APRES_LA_PROTECTION") OrElse b.Key.StartsWith("DRANERO_PROTECTION"))
+                     Assert.DoesNotContain(Blocs(chemin), Function(b) b.Nom.StartsWith("DRANERO_APRES_LA_PROTECTION") OrElse b.Nom.StartsWith("DRANERO_PROTECTION"))
                      Assert.Empty(Sans_reponse)
                  End Sub)
     End Sub
@@ -558,7 +532,7 @@ Public Class AutoTests
                      Assert.True(File.Exists(nouveau))
                      Assert.Equal(nouveau, Fenetre.OpenFileDialog_DWG.FileName)
                      Assert.True(Fenetre.bool_open_dwg)
-                     Assert.Contains(Blocs(nouveau), Function(b) b.Key = "FDP_FOLIO")
+                     Assert.Contains(Blocs(nouveau), Function(b) b.Nom = "FDP_FOLIO")
                      ' Saved, so that the new drawing leaves no change pending for the next tests.
                      Fenetre.Save()
                  End Sub)
@@ -691,28 +665,28 @@ Public Class AutoTests
                      ' The PDF is written, then handed to the program registered for it (none under Mono).
                      Assert.IsType(Of ComponentModel.Win32Exception)(refus)
                      Dim b = Blocs(chemin)
-                     Dim pdg = b.Single(Function(x) x.Key = "FDP_PDG")
-                     Assert.Equal("AFF-A18", Attribut(pdg, "NUMAFF"))
-                     Assert.Equal("Client A18", Attribut(pdg, "NOMCLIENT"))
-                     Assert.Equal("Groupe scolaire", Attribut(pdg, "TITREAFFAIRE"))
-                     Assert.Equal("TNS", Attribut(pdg, "REGIME"))
-                     Assert.Equal("IK07", Attribut(pdg, "IK1"))
-                     Assert.Equal("Création", Attribut(pdg, "MODIFA"))
-                     Assert.Equal("JD", Attribut(pdg, "NOMDESSA"))
-                     Dim folios = b.Where(Function(x) x.Key = "FDP_FOLIO").Select(Function(x) Attribut(x, "NOMFOLIO")).ToArray()
+                     Dim pdg = b.Single(Function(x) x.Nom = "FDP_PDG")
+                     Assert.Equal("AFF-A18", pdg.Attribut("NUMAFF"))
+                     Assert.Equal("Client A18", pdg.Attribut("NOMCLIENT"))
+                     Assert.Equal("Groupe scolaire", pdg.Attribut("TITREAFFAIRE"))
+                     Assert.Equal("TNS", pdg.Attribut("REGIME"))
+                     Assert.Equal("IK07", pdg.Attribut("IK1"))
+                     Assert.Equal("Création", pdg.Attribut("MODIFA"))
+                     Assert.Equal("JD", pdg.Attribut("NOMDESSA"))
+                     Dim folios = b.Where(Function(x) x.Nom = "FDP_FOLIO").Select(Function(x) x.Attribut("NOMFOLIO")).ToArray()
                      Assert.Equal({"Sommaire", "AMONT GENERAL", "Arrivée armoire", "Eclairages 1 Public"}, folios.Take(4))
                      Assert.Contains("Eclairages 1 Public", folios)
                      Assert.Contains("RELAYAGE", folios)
                      Assert.Contains("Carnet de cables", folios)
-                     Dim departs = b.Where(Function(x) x.Key = "ELEM_DEPART" AndAlso Attribut(x, "NOM_DEPART") <> "").ToArray()
-                     Assert.Equal({"PAC", "TD1", "ECL1", "BAES1"}, departs.Select(Function(x) Attribut(x, "NOM_DEPART")))
-                     Assert.Equal({"5G6", "5G10", "3G1.5", "2x1.5"}, departs.Select(Function(x) Attribut(x, "CABLE")))
-                     Assert.Contains(b, Function(x) x.Key.StartsWith("DRANERO_JDB_HAUT") AndAlso Attribut(x, "REPERE-JDB") = "TGBT A18")
-                     Assert.Contains(b, Function(x) x.Key.StartsWith("DRANERO_JDB_HAUT") AndAlso Attribut(x, "REPERE-JDB") = "JDB GENERAL - COMPTEUR : Eclairages")
-                     Assert.Contains(b, Function(x) x.Key.StartsWith("DRANERO_PROTECTION") AndAlso Attribut(x, "INTENSITE") = "63A")
-                     Assert.Contains(b, Function(x) x.Key.StartsWith("DRANERO_PROTECTION") AndAlso Attribut(x, "INTENSITE") = "40A")
-                     Dim carnet = b.Single(Function(x) x.Key = "DRANERO_CARNET_CABLES")
-                     Assert.Equal({"BAES1", "ECL1", "PAC", "TD1"}, Enumerable.Range(0, 4).Select(Function(i) Attribut(carnet, "REP_00" & i)))
+                     Dim departs = b.Where(Function(x) x.Nom = "ELEM_DEPART" AndAlso x.Attribut("NOM_DEPART") <> "").ToArray()
+                     Assert.Equal({"PAC", "TD1", "ECL1", "BAES1"}, departs.Select(Function(x) x.Attribut("NOM_DEPART")))
+                     Assert.Equal({"5G6", "5G10", "3G1.5", "2x1.5"}, departs.Select(Function(x) x.Attribut("CABLE")))
+                     Assert.Contains(b, Function(x) x.Nom.StartsWith("DRANERO_JDB_HAUT") AndAlso x.Attribut("REPERE-JDB") = "TGBT A18")
+                     Assert.Contains(b, Function(x) x.Nom.StartsWith("DRANERO_JDB_HAUT") AndAlso x.Attribut("REPERE-JDB") = "JDB GENERAL - COMPTEUR : Eclairages")
+                     Assert.Contains(b, Function(x) x.Nom.StartsWith("DRANERO_PROTECTION") AndAlso x.Attribut("INTENSITE") = "63A")
+                     Assert.Contains(b, Function(x) x.Nom.StartsWith("DRANERO_PROTECTION") AndAlso x.Attribut("INTENSITE") = "40A")
+                     Dim carnet = b.Single(Function(x) x.Nom = "DRANERO_CARNET_CABLES")
+                     Assert.Equal({"BAES1", "ECL1", "PAC", "TD1"}, Enumerable.Range(0, 4).Select(Function(i) carnet.Attribut("REP_00" & i)))
                      ' The files beside the drawing.
                      Dim pdf = Path.ChangeExtension(chemin, ".pdf")
                      Assert.StartsWith("%PDF", File.ReadAllText(pdf))
@@ -775,10 +749,10 @@ Public Class AutoTests
                                End Sub)
                      Dim b = Blocs(chemin)
                      ' The nine meters take rows 1 to 9 of one "Les compteurs" folio; the boards follow on their own folios.
-                     Dim folios = b.Where(Function(x) x.Key = "FDP_FOLIO").Select(Function(x) Attribut(x, "NOMFOLIO")).ToArray()
+                     Dim folios = b.Where(Function(x) x.Nom = "FDP_FOLIO").Select(Function(x) x.Attribut("NOMFOLIO")).ToArray()
                      Assert.Equal(1, folios.Count(Function(n) n = "Les compteurs"))
                      Assert.Equal("Eclairages 1 Public", folios(Array.IndexOf(folios, "Les compteurs") + 1))
-                     Assert.Contains(b, Function(x) x.Key = "ELEM_DEPART" AndAlso Attribut(x, "DESCRIPTION3") = "M9")
+                     Assert.Contains(b, Function(x) x.Nom = "ELEM_DEPART" AndAlso x.Attribut("DESCRIPTION3") = "M9")
                      Assert.Contains("Taitement terminé", Messages)
                  End Sub)
     End Sub

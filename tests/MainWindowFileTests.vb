@@ -19,18 +19,9 @@ Public Class MainWindowFileTests
 
     ''' <summary>Opens a copy of a model as Ouvrir_modele does, with no change pending from an earlier test.</summary>
     Private Shared Function Ouvrir(Optional f As Form_Schema_Elec = Nothing) As String
-        If f Is Nothing Then
-            Dim chemin = Ouvrir_modele()
-            Modifie(Fenetre, False)
-            Return chemin
-        End If
-        Dim copie = Path.Combine(Nouveau_dossier(), "Schema.dwg")
-        File.Copy(Path.Combine(Ressources, "Save DRANERO", "Schema Elec.dwg"), copie)
-        Dim ok As Boolean
-        f.Lancement_application(ok, copie, copie)
-        Assert.True(ok)
-        f.bool_open_dwg = True
-        Return copie
+        Dim chemin = Ouvrir_modele(f:=f)
+        If f Is Nothing Then Modifie(Fenetre, False)
+        Return chemin
     End Function
 
     ''' <summary>Writes a project number into the title blocks with the project tab's button (a change to save).</summary>

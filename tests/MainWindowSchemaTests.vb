@@ -8,19 +8,6 @@ Public Class MainWindowSchemaTests
 
     Private Shared ReadOnly Fichier_mdb As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowSchemaTests).Assembly.Location), "data", "fruit.mdb")
 
-    ''' <summary>One block reference of model space, as read back from a drawing file.</summary>
-    Private Class Bloc
-        Public Nom As String
-        Public Handle As String
-        Public X As Double
-        Public Y As Double
-        Public Visibilite As String
-        Public ReadOnly Attributs As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Public Function Attribut(tag As String) As String
-            Dim v As String = Nothing
-            Return If(Attributs.TryGetValue(tag, v), v, Nothing)
-        End Function
-    End Class
 
     ''' <summary>Opens a copy of the multi-line model, the user's INI set to the same model.</summary>
     Private Shared Function Ouvrir() As String
@@ -32,31 +19,6 @@ Public Class MainWindowSchemaTests
         Return New XLWorkbook(chemin).Worksheet(1)
     End Function
 
-    Private Shared Function Blocs(chemin As String) As List(Of Bloc)
-        Dim liste As New List(Of Bloc)
-        Using db As New Database(False, False)
-            db.ReadDwgFile(chemin, FileOpenMode.OpenForReadAndAllShare, False, "")
-            Using tr = db.TransactionManager.StartTransaction()
-                Dim bt = CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)
-                Dim ms = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord)
-                For Each id As ObjectId In ms
-                    Dim br = TryCast(tr.GetObject(id, OpenMode.ForRead), BlockReference)
-                    If br Is Nothing Then Continue For
-                    Dim b As New Bloc With {.Nom = br.Name, .Handle = br.Handle.ToString(), .X = br.Position.X, .Y = br.Position.Y}
-                    For Each p As DynamicBlockReferenceProperty In br.DynamicBlockReferencePropertyCollection
-                        If p.PropertyTypeCode = 1 Then b.Visibilite = CStr(p.Value)
-                    Next
-                    For Each aid As ObjectId In br.AttributeCollection
-                        Dim a = CType(tr.GetObject(aid, OpenMode.ForRead), AttributeReference)
-                        b.Attributs(a.Tag) = a.TextString
-                    Next
-                    liste.Add(b)
-                Next
-                tr.Commit()
-            End Using
-        End Using
-        Return liste
-    End Function
 
     ''' <summary>Saves the open drawing with the toolbar button and reads its blocks back.</summary>
     Private Shared Function Enregistrer_et_relire(chemin As String) As List(Of Bloc)
@@ -347,8 +309,8 @@ Public Class MainWindowSchemaTests
                      f.CollerJeuDeBarreToolStripMenuItem.PerformClick()
                      Dim apres = Enregistrer_et_relire(chemin)
                      Dim Sur = Function(folio As Object)
-                                   Dim x = Par_handle(apres, folio).X
-                                   Return apres.Where(Function(b) b.X >= x AndAlso b.X < x + 420 AndAlso b.Y > 150).
+                                   Dim x = Par_handle(apres, folio).Position.X
+                                   Return apres.Where(Function(b) b.Position.X >= x AndAlso b.Position.X < x + 420 AndAlso b.Position.Y > 150).
                                                 Select(Function(b) b.Nom & "|" & b.Visibilite & "|" & b.Attribut("REPERE-JDB")).OrderBy(Function(t) t).ToList()
                                End Function
                      Assert.Equal({"DRANERO_JDB_ACCESSOIRE_3|Renvoi aval|", "DRANERO_JDB_AVAL_3|Protection et renvoi|JDB-A", "DRANERO_PROTECTION_3|Disjoncteur|"}, Sur(source))
@@ -492,9 +454,9 @@ Public Class MainWindowSchemaTests
                      Repondre(Bouton("OK"))
                      Cliquer(f.Button_Valider_reperer)
                      Dim apres = Enregistrer_et_relire(chemin)
-                     Assert.Equal({"1|2", "2|2"}, apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("FOLIO") & "|" & b.Attribut("NBRF")).ToArray())
-                     Assert.Equal({"1Q1", "1Q2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_PROTECTION_")).OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("REPERE")).ToArray())
-                     Assert.Equal({"1", "2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_RACCORDEMENT_AVAL_")).OrderBy(Function(b) b.X).Select(Function(b) b.Attribut("NUMERO")).ToArray())
+                     Assert.Equal({"1|2", "2|2"}, apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.Position.X).Select(Function(b) b.Attribut("FOLIO") & "|" & b.Attribut("NBRF")).ToArray())
+                     Assert.Equal({"1Q1", "1Q2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_PROTECTION_")).OrderBy(Function(b) b.Position.X).Select(Function(b) b.Attribut("REPERE")).ToArray())
+                     Assert.Equal({"1", "2"}, apres.Where(Function(b) b.Nom.StartsWith("DRANERO_RACCORDEMENT_AVAL_")).OrderBy(Function(b) b.Position.X).Select(Function(b) b.Attribut("NUMERO")).ToArray())
                      Dim sommaire = apres.Single(Function(b) b.Nom = "DRANERO_SOMMAIRE")
                      Assert.Equal({"Page de garde", "0", "0"}, {sommaire.Attribut("FOLIO_000"), sommaire.Attribut("INDICE_001"), sommaire.Attribut("INDICE_002")})
                      Assert.Empty(Sans_reponse)
@@ -618,7 +580,7 @@ Public Class MainWindowSchemaTests
                      End Try
                      ' The generation saved the drawing: its folios, named after the wizard's boards, fill the summary.
                      Dim apres = Blocs(chemin)
-                     Dim folios = apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.X).ToList()
+                     Dim folios = apres.Where(Function(b) b.Nom = "FDP_FOLIO").OrderBy(Function(b) b.Position.X).ToList()
                      Assert.Equal(14, folios.Count)
                      Assert.All(folios, Sub(b) Assert.Equal("14", b.Attribut("NBRF")))
                      Assert.Equal({"Sommaire", "AMONT GENERAL", "Arrivée armoire"}, folios.Take(3).Select(Function(b) b.Attribut("NOMFOLIO")).ToArray())

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports Teigha.DatabaseServices
 
 ' The program behind its licence gate: the main window with what LOAD_LOGICIEL does after a
 ' granted login, and a copy of a shipped model opened as the user's schematic.
@@ -40,18 +41,65 @@ Public Module Programme
         Return cible.GetType().GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(cible)
     End Function
 
+    ''' <summary>One block reference of a drawing's model space, as read back from its file.</summary>
+    Public Class Bloc
+        Public Nom As String
+        Public Handle As String
+        Public Position As Teigha.Geometry.Point3d
+        ''' <summary>The dynamic property of type code 1 (visibility state).</summary>
+        Public Visibilite As String
+        Public ReadOnly Proprietes As New Dictionary(Of String, Object)
+        Public ReadOnly Attributs As New Dictionary(Of String, String)
+        Public Function Attribut(tag As String) As String
+            Dim v As String = Nothing
+            Return If(Attributs.TryGetValue(tag, v), v, Nothing)
+        End Function
+    End Class
+
+    Public Function Blocs(chemin As String) As List(Of Bloc)
+        Dim liste As New List(Of Bloc)
+        Using db As New Database(False, False)
+            db.ReadDwgFile(chemin, FileOpenMode.OpenForReadAndAllShare, False, "")
+            Using tr = db.TransactionManager.StartTransaction()
+                Dim bt = CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)
+                Dim ms = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord)
+                For Each id As ObjectId In ms
+                    Dim br = TryCast(tr.GetObject(id, OpenMode.ForRead), BlockReference)
+                    If br Is Nothing Then Continue For
+                    Dim b As New Bloc With {.Nom = br.Name, .Handle = br.Handle.ToString(), .Position = br.Position}
+                    For Each p As DynamicBlockReferenceProperty In br.DynamicBlockReferencePropertyCollection
+                        b.Proprietes(p.PropertyName) = p.Value
+                        If p.PropertyTypeCode = 1 Then b.Visibilite = CStr(p.Value)
+                    Next
+                    For Each aid As ObjectId In br.AttributeCollection
+                        Dim a = CType(tr.GetObject(aid, OpenMode.ForRead), AttributeReference)
+                        b.Attributs(a.Tag) = a.TextString
+                    Next
+                    liste.Add(b)
+                Next
+                tr.Commit()
+            End Using
+        End Using
+        Return liste
+    End Function
+
     ''' <summary>Marks the main window's drawing as changed or not (the question "save?" depends on it).</summary>
     Public Sub Modifie(f As Form_Schema_Elec, valeur As Boolean)
         GetType(Form_Schema_Elec).GetField("Bool_modification_du_dwg", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, valeur)
     End Sub
 
-    ''' <summary>Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") and returns its path.</summary>
-    Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg") As String
-        Dim f = Fenetre
-        If Not Prepare Then
-            Appeler(f, "MAJ_Indice_Revision")
-            Appeler(f, "Intialiser_logiciel")
-            Prepare = True
+    ''' <summary>
+    ''' Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") in the main window, or in the window f,
+    ''' and returns its path.
+    ''' </summary>
+    Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg", Optional f As Form_Schema_Elec = Nothing) As String
+        If f Is Nothing Then
+            f = Fenetre
+            If Not Prepare Then
+                Appeler(f, "MAJ_Indice_Revision")
+                Appeler(f, "Intialiser_logiciel")
+                Prepare = True
+            End If
         End If
         Dim chemin = Path.Combine(Nouveau_dossier(), "Schema.dwg")
         File.Copy(Path.Combine(Ressources, "Save DRANERO", modele), chemin)

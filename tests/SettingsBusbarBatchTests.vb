@@ -34,38 +34,7 @@ Public Class SettingsBusbarBatchTests
         Return Fenetre.My_Form_Parametre
     End Function
 
-    ''' <summary>A block reference of a saved drawing: name, position, dynamic properties, attributes.</summary>
-    Private Class Bloc
-        Public Nom As String
-        Public Position As Teigha.Geometry.Point3d
-        Public ReadOnly Proprietes As New Dictionary(Of String, Object)
-        Public ReadOnly Attributs As New Dictionary(Of String, String)
-    End Class
 
-    Private Shared Function Blocs(chemin As String) As List(Of Bloc)
-        Dim liste As New List(Of Bloc)
-        Using db As New Database(False, False)
-            db.ReadDwgFile(chemin, FileOpenMode.OpenForReadAndAllShare, False, "")
-            Using tr = db.TransactionManager.StartTransaction()
-                Dim table As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
-                Dim espace As BlockTableRecord = tr.GetObject(table(BlockTableRecord.ModelSpace), OpenMode.ForRead)
-                For Each id As ObjectId In espace
-                    Dim r = TryCast(tr.GetObject(id, OpenMode.ForRead), BlockReference)
-                    If r Is Nothing Then Continue For
-                    Dim b As New Bloc With {.Nom = r.Name, .Position = r.Position}
-                    For Each p As DynamicBlockReferenceProperty In r.DynamicBlockReferencePropertyCollection
-                        b.Proprietes(p.PropertyName) = p.Value
-                    Next
-                    For Each a_id As ObjectId In r.AttributeCollection
-                        Dim a As AttributeReference = tr.GetObject(a_id, OpenMode.ForRead)
-                        b.Attributs(a.Tag) = a.TextString
-                    Next
-                    liste.Add(b)
-                Next
-            End Using
-        End Using
-        Return liste
-    End Function
 
     ''' <summary>
     ''' Opens a copy of the multi-line model, then the busbar editor of its folio as the user does (DESCRIPTION button
