@@ -393,7 +393,7 @@ Public Class AutoTests
                                    Dim prises = Depart(w, "", "PC1", "Prises bureau", "", "3G2.5")
                                    g("PUISSANCE", prises).Value = "1000W"
                                    Dim four = Depart(w, "", "F1", "Four", "", "5G6 AR2V")
-                                   g("PUISSANCE", four).Value = "10kW"
+                                   g("PUISSANCE", four).Value = "12.5kW"
                                    Dim moteur = Depart(w, "", "M1", "Moteur", "", "5G16")
                                    g("PUISSANCE", moteur).Value = "3x6kW"
                                    Depart(w, "", "TD1", "Armoire atelier", "", "5G10 CR1")
@@ -404,9 +404,10 @@ Public Class AutoTests
                                    Assert.Equal({"Mono", "Tétra", "Tétra", "Tétra"}, Valeurs(g, "TYPE_PROTECTION"))
                                    Assert.Equal({"Disjoncteur", "Disjoncteur", "Disjoncteur", "Disjoncteur"}, Valeurs(g, "Protection"))
                                    Assert.Equal({"U-1000 R2V", "U-1000 AR2V", "U-1000 R2V", "CR1"}, Valeurs(g, "TYPE_CABLE"))
-                                   ' 1000 W / (230 V x 0.8) = 5.4 A: 10A, raised to 16A for sockets; 10 kW tetra: 18 A, 20A;
+                                   ' 1000 W / (230 V x 0.8) = 5.4 A: 10A, raised to 16A for sockets; 12.5 kW tetra (the dot read as the
+                                   ' French decimal comma): 22.6 A, 25A;
                                    ' 18 kW: 32.5 A, 40A and over 14 kW sent to JDB GENERAL, as the cabinet is; no power, no rating.
-                                   Assert.Equal({"16A", "20A", "40A", ""}, Valeurs(g, "INTENSITE"))
+                                   Assert.Equal({"16A", "25A", "40A", ""}, Valeurs(g, "INTENSITE"))
                                    Assert.Equal({"", "", "JDB GENERAL", "JDB GENERAL"}, Valeurs(g, "Column_JDB_du_depart"))
                                    ' The emergency lights move to their table, the one without a name too (read from the bottom up).
                                    Assert.Equal({"", "BAES1"}, Valeurs(w.DataGridView_BAES, "Column_BAES_Nom"))
