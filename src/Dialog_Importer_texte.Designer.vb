@@ -116,7 +116,6 @@ Partial Class Dialog_Importer_texte
         'CheckBox_doublon_calques
         '
         Me.CheckBox_doublon_calques.AutoSize = True
-        Me.CheckBox_doublon_calques.Enabled = False
         Me.CheckBox_doublon_calques.Location = New System.Drawing.Point(32, 310)
         Me.CheckBox_doublon_calques.Name = "CheckBox_doublon_calques"
         Me.CheckBox_doublon_calques.Size = New System.Drawing.Size(330, 17)

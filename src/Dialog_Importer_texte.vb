@@ -16,12 +16,4 @@ Public Class Dialog_Importer_texte
         Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' The layer option only refines the duplicate test, which runs only when CheckBox_doublon is
-    ''' checked, so it is offered only then.
-    ''' </summary>
-    Private Sub CheckBox_doublon_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_doublon.CheckedChanged
-        CheckBox_doublon_calques.Enabled = CheckBox_doublon.Checked
-    End Sub
-
 End Class

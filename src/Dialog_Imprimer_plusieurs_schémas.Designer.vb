@@ -29,7 +29,6 @@ Partial Class Dialog_Imprimer_plusieurs_schémas
         Me.DataGridView_Liste = New System.Windows.Forms.DataGridView()
         Me.Column_LIEN = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Button_Ajouter = New System.Windows.Forms.Button()
-        Me.Button_Retirer = New System.Windows.Forms.Button()
         Me.GroupBox_traitements = New System.Windows.Forms.GroupBox()
         Me.CheckBox_Reperer = New System.Windows.Forms.CheckBox()
         Me.CheckBox_Présentations = New System.Windows.Forms.CheckBox()
@@ -119,11 +118,10 @@ Partial Class Dialog_Imprimer_plusieurs_schémas
         Me.Label_Liste.Name = "Label_Liste"
         Me.Label_Liste.Size = New System.Drawing.Size(440, 13)
         Me.Label_Liste.TabIndex = 0
-        Me.Label_Liste.Text = "Schémas à traiter (glisser/déposer des fichiers DWG dans la liste ou bouton Ajouter) :"
+        Me.Label_Liste.Text = "Schémas à traiter (bouton Ajouter) :"
         '
         'DataGridView_Liste
         '
-        Me.DataGridView_Liste.AllowDrop = True
         Me.DataGridView_Liste.AllowUserToAddRows = False
         Me.DataGridView_Liste.AllowUserToResizeRows = False
         Me.DataGridView_Liste.BackgroundColor = System.Drawing.SystemColors.ControlLightLight
@@ -152,15 +150,6 @@ Partial Class Dialog_Imprimer_plusieurs_schémas
         Me.Button_Ajouter.TabIndex = 2
         Me.Button_Ajouter.Text = "Ajouter des fichiers DWG..."
         Me.Button_Ajouter.UseVisualStyleBackColor = True
-        '
-        'Button_Retirer
-        '
-        Me.Button_Retirer.Location = New System.Drawing.Point(202, 370)
-        Me.Button_Retirer.Name = "Button_Retirer"
-        Me.Button_Retirer.Size = New System.Drawing.Size(180, 23)
-        Me.Button_Retirer.TabIndex = 3
-        Me.Button_Retirer.Text = "Retirer les fichiers sélectionnés"
-        Me.Button_Retirer.UseVisualStyleBackColor = True
         '
         'GroupBox_traitements
         '
@@ -513,7 +502,6 @@ Partial Class Dialog_Imprimer_plusieurs_schémas
         Me.Controls.Add(Me.Label_Liste)
         Me.Controls.Add(Me.DataGridView_Liste)
         Me.Controls.Add(Me.Button_Ajouter)
-        Me.Controls.Add(Me.Button_Retirer)
         Me.Controls.Add(Me.GroupBox_traitements)
         Me.Controls.Add(Me.GroupBox_societe)
         Me.Controls.Add(Me.GroupBox_affaire)
@@ -548,7 +536,6 @@ Partial Class Dialog_Imprimer_plusieurs_schémas
     Friend WithEvents DataGridView_Liste As DataGridView
     Friend WithEvents Column_LIEN As DataGridViewTextBoxColumn
     Friend WithEvents Button_Ajouter As Button
-    Friend WithEvents Button_Retirer As Button
     Friend WithEvents GroupBox_traitements As GroupBox
     Friend WithEvents CheckBox_Reperer As CheckBox
     Friend WithEvents CheckBox_Présentations As CheckBox

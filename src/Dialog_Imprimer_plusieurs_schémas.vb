@@ -4,7 +4,7 @@ Imports System.IO
 ''' <summary>
 ''' Lists the folio drawings to update and print one after another, with the options the caller
 ''' (Form_Schema_Elec.Imprimer_plusieurs_plans) applies to each of them. Column_LIEN holds each
-''' drawing's full path. Files are added with the Ajouter button or by dropping them on the list.
+''' drawing's full path. Files are added with the Ajouter button.
 ''' </summary>
 Public Class Dialog_Imprimer_plusieurs_schémas
 
@@ -39,33 +39,6 @@ Public Class Dialog_Imprimer_plusieurs_schémas
         For Each Str_fichier As String In OpenFileDialog_DWG.FileNames
             Ajouter_fichier(Str_fichier)
         Next
-    End Sub
-
-    Private Sub Button_Retirer_Click(sender As Object, e As EventArgs) Handles Button_Retirer.Click
-        ' The rows are collected first, since removing them changes SelectedRows.
-        Dim Liste_lignes As New List(Of DataGridViewRow)
-        For Each Ligne As DataGridViewRow In DataGridView_Liste.SelectedRows
-            Liste_lignes.Add(Ligne)
-        Next
-        For Each Ligne As DataGridViewRow In Liste_lignes
-            DataGridView_Liste.Rows.Remove(Ligne)
-        Next
-    End Sub
-
-    Private Sub DataGridView_Liste_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView_Liste.DragEnter
-        ' Only file drops get an effect; anything else is refused before DragDrop fires.
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            e.Effect = DragDropEffects.Copy
-        End If
-    End Sub
-
-    Private Sub DataGridView_Liste_DragDrop(sender As Object, e As DragEventArgs) Handles DataGridView_Liste.DragDrop
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            Dim MyFiles() As String = e.Data.GetData(DataFormats.FileDrop)
-            For Each Str_fichier As String In MyFiles
-                Ajouter_fichier(Str_fichier)
-            Next
-        End If
     End Sub
 
 End Class

@@ -45,24 +45,19 @@ Public Class Dialog_correspondance_tableau
         DataGridView_sauvegarde.Columns.Add("Column_texte_Import", "Column_texte_Import")
         DataGridView_sauvegarde.Columns.Add("Column_NAME_Import", "Column_NAME_Import")
 
-        Try
-            Dim Fichier_INI As New Class_Fichier_Ini
-            Fichier_INI.Function_Open_DATAGRDIVEIW_Fichier_CORRESPONDANCE_TABLEAU(Str_path_fichier, "TABLEAU", DataGridView_sauvegarde)
+        Dim Fichier_INI As New Class_Fichier_Ini
+        Fichier_INI.Function_Open_DATAGRDIVEIW_Fichier_CORRESPONDANCE_TABLEAU(Str_path_fichier, "TABLEAU", DataGridView_sauvegarde)
 
-            For Int_ligne_sauvegarde As Integer = 0 To DataGridView_sauvegarde.RowCount - 1
-                Dim Str_champ As String = CStr(DataGridView_sauvegarde.Item("Column_texte_Departs", Int_ligne_sauvegarde).Value)
-                Dim Str_colonne As String = CStr(DataGridView_sauvegarde.Item("Column_texte_Import", Int_ligne_sauvegarde).Value)
-                For Int_ligne As Integer = 0 To DataGridView_correspondance.RowCount - 1
-                    If CStr(DataGridView_correspondance.Item("Column_texte_Departs", Int_ligne).Value) = Str_champ Then
-                        DataGridView_correspondance.Item("Column_texte_Import", Int_ligne).Value = Str_colonne
-                    End If
-                Next
+        For Int_ligne_sauvegarde As Integer = 0 To DataGridView_sauvegarde.RowCount - 1
+            Dim Str_champ As String = CStr(DataGridView_sauvegarde.Item("Column_texte_Departs", Int_ligne_sauvegarde).Value)
+            Dim Str_colonne As String = CStr(DataGridView_sauvegarde.Item("Column_texte_Import", Int_ligne_sauvegarde).Value)
+            For Int_ligne As Integer = 0 To DataGridView_correspondance.RowCount - 1
+                If CStr(DataGridView_correspondance.Item("Column_texte_Departs", Int_ligne).Value) = Str_champ Then
+                    DataGridView_correspondance.Item("Column_texte_Import", Int_ligne).Value = Str_colonne
+                End If
             Next
-        Catch ex As Exception
-            ' An unreadable file is ignored: the fields keep no choice and the user picks them.
-        Finally
-            DataGridView_sauvegarde.Dispose()
-        End Try
+        Next
+        DataGridView_sauvegarde.Dispose()
     End Sub
 
     ''' <summary>
@@ -102,18 +97,13 @@ Public Class Dialog_correspondance_tableau
     End Sub
 
     ''' <summary>
-    ''' The confirmed mapping becomes the default for the next import. A failed save is reported
-    ''' but does not stop the import.
+    ''' The confirmed mapping becomes the default for the next import.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         DataGridView_correspondance.EndEdit()
 
-        Try
-            Dim Fichier_INI As New Class_Fichier_Ini
-            Fichier_INI.Creer_fichier_Correspondance_tableau(DataGridView_correspondance)
-        Catch ex As Exception
-            MsgBox("Impossible d'enregistrer la correspondance par défaut" & vbNewLine & ex.Message, MsgBoxStyle.Information, "DRANERO-BrasaNix")
-        End Try
+        Dim Fichier_INI As New Class_Fichier_Ini
+        Fichier_INI.Creer_fichier_Correspondance_tableau(DataGridView_correspondance)
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

@@ -4,16 +4,7 @@
 ''' </summary>
 Public Class Dialog_recherch_remplace
 
-    ''' <summary>
-    ''' The caller passes the search text to String.Replace, which refuses an empty string, so OK
-    ''' is accepted only once a text to search for has been typed.
-    ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If TextBox_rechercher.Text = "" Then
-            MsgBox("Merci de saisir le texte à rechercher", MsgBoxStyle.Information, "DRANERO-BrasaNix")
-            TextBox_rechercher.Focus()
-            Exit Sub
-        End If
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

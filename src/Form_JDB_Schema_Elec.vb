@@ -115,13 +115,10 @@ Public Class Form_JDB_Schema_Elec
         DataGridView_JDB.Item("HANDLE_DEPART", 4).Value = Str_handle_folio
         Using classe As New Class_Read_Save_Schema
 
-            Dim combo_jdb_haut As New DataGridViewComboBoxCell
-            combo_jdb_haut.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
-            combo_jdb_haut.DisplayStyleForCurrentCellOnly = True
-            combo_jdb_haut.FlatStyle = FlatStyle.System
             ' Each row fills its own combo cell, so row 0 can list the top-level board blocks while
             ' rows 1 to 4 list the downstream ones.
-            combo_jdb_haut = DataGridView_JDB.Item(Column_Type_JDB.Index, 0)
+            ' The grid's own cells are filled: under Mono a cell assigned into a row is inserted, not replaced.
+            Dim combo_jdb_haut As DataGridViewComboBoxCell = DataGridView_JDB.Item(Column_Type_JDB.Index, 0)
             DataGridView_JDB.Item("Column_Niveau", 0).Value = "Niveau Haut"
             ' Row 0 is fixed at "Niveau Haut" and read-only, so no other row can take that level
             ' without failing the single-top check.
@@ -138,11 +135,7 @@ Public Class Form_JDB_Schema_Elec
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_HAUT_4", combo_jdb_haut, False)
             End If
 
-            Dim Change As New DataGridViewComboBoxCell
-            Change.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
-            Change.DisplayStyleForCurrentCellOnly = True
-            Change.FlatStyle = FlatStyle.System
-            Change = DataGridView_JDB.Item(Column_Type_JDB.Index, 1)
+            Dim Change As DataGridViewComboBoxCell = DataGridView_JDB.Item(Column_Type_JDB.Index, 1)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", Change, False)
             Else
@@ -152,12 +145,7 @@ Public Class Form_JDB_Schema_Elec
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", Change, False)
             End If
 
-            Dim combo_jdb_aval As New DataGridViewComboBoxCell
-            combo_jdb_aval.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
-            combo_jdb_aval.DisplayStyleForCurrentCellOnly = True
-            combo_jdb_aval.FlatStyle = FlatStyle.System
-
-            combo_jdb_aval = DataGridView_JDB.Item(Column_Type_JDB.Index, 2)
+            Dim combo_jdb_aval As DataGridViewComboBoxCell = DataGridView_JDB.Item(Column_Type_JDB.Index, 2)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval, False)
             Else
@@ -167,11 +155,7 @@ Public Class Form_JDB_Schema_Elec
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", combo_jdb_aval, False)
             End If
 
-            Dim combo_jdb_aval_arriver_folio As New DataGridViewComboBoxCell
-            combo_jdb_aval_arriver_folio.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
-            combo_jdb_aval_arriver_folio.DisplayStyleForCurrentCellOnly = True
-            combo_jdb_aval_arriver_folio.FlatStyle = FlatStyle.System
-            combo_jdb_aval_arriver_folio = DataGridView_JDB.Item(Column_Type_JDB.Index, 3)
+            Dim combo_jdb_aval_arriver_folio As DataGridViewComboBoxCell = DataGridView_JDB.Item(Column_Type_JDB.Index, 3)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval_arriver_folio, False)
             Else
@@ -181,11 +165,7 @@ Public Class Form_JDB_Schema_Elec
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", combo_jdb_aval_arriver_folio, False)
             End If
 
-            Dim combo_jdb_nom_jdb As New DataGridViewComboBoxCell
-            combo_jdb_nom_jdb.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
-            combo_jdb_nom_jdb.DisplayStyleForCurrentCellOnly = True
-            combo_jdb_nom_jdb.FlatStyle = FlatStyle.System
-            combo_jdb_nom_jdb = DataGridView_JDB.Item(Column_Type_JDB.Index, 4)
+            Dim combo_jdb_nom_jdb As DataGridViewComboBoxCell = DataGridView_JDB.Item(Column_Type_JDB.Index, 4)
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_nom_jdb, False)
             Else

@@ -446,8 +446,7 @@ Partial Public Class Form_Schema_Elec
 
                 Bool_maj_info = False
 
-                ' Bool_afficher_message is read on the type, so it is shared by every instance of
-                ' this form. When it is False, the four updates run without asking.
+                ' When Bool_afficher_message is False, the four updates run without asking.
                 If Me.Bool_afficher_message Then
 
                     If MsgBox("Suite à la création d'un nouveau folio souhaitez-vous sur l'ensemble des folios : " + vbCrLf & "- Mettre à jour les repères ?" + vbCrLf & "- Mettre à jour les informations société  ?" + vbCrLf & "- Mettre à jour les informations de l'affaire ?" + vbCrLf & "- Mettre à jour l'ensemble des indices de révisions ?", MsgBoxStyle.YesNo, "DRANERO-BrasaNix") = MsgBoxResult.Yes Then

@@ -27,10 +27,7 @@ Partial Public Class Form_Schema_Elec
 
         ' The device draws the old database, so it goes first; Open_DWG makes a new one.
         If Not hDevice Is Nothing Then
-            Try
-                hDevice.Dispose()
-            Catch
-            End Try
+            hDevice.Dispose()
         End If
 
         If Not db = Nothing Then
@@ -69,8 +66,6 @@ Partial Public Class Form_Schema_Elec
         If SaveFileDialog_Excel_XLSX.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Dim VerifFichier As New Class_Outils
             If VerifFichier.FileInUse(SaveFileDialog_Excel_XLSX.FileName) = False Then
-                ' Any failure (template copy, Excel, database) is reported, and the progress bar
-                ' is still stopped below.
                 Try
                     Dim Class_logiciel_DRANEROBrasanix As Class_Logiciel_DRANERO_Brasanix = New Class_Logiciel_DRANERO_Brasanix
                     My.Computer.FileSystem.CopyFile(Class_logiciel_DRANEROBrasanix.Path_EXCEL_FICHIER_VIDE,
@@ -83,7 +78,7 @@ Partial Public Class Form_Schema_Elec
                         Process.Start(SaveFileDialog_Excel_XLSX.FileName)
                     End If
 
-                Catch ex As System.Exception
+                Catch ex As Teigha.Runtime.Exception
                     MsgBox(My.Resources.Erreur_lors_de_la_création_du_ + vbNewLine + ex.Message, MsgBoxStyle.Information, "DRANERO-BrasaNix - Erreur")
                 End Try
             Else

@@ -65,10 +65,6 @@ Public Class AutoTests
         Return chemin
     End Function
 
-    Private Shared Function Valeurs(g As DataGridView, colonne As String) As String()
-        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(colonne).Value)).ToArray()
-    End Function
-
     Private Shared Function Elements(colonne As DataGridViewComboBoxColumn) As String()
         Return colonne.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function
@@ -89,9 +85,6 @@ Public Class AutoTests
         Return Array.IndexOf(Valeurs(w.DataGridView_Protection, "Column_Nom_JDB"), nom)
     End Function
 
-    Private Shared Sub Touche(g As DataGridView, c As Char)
-        Appeler(g, "OnKeyPress", New KeyPressEventArgs(c))
-    End Sub
 
 
 

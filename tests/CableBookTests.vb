@@ -53,10 +53,6 @@ Public Class CableBookTests
         Assert.Empty(Sans_reponse)
     End Sub
 
-    Private Function Valeurs(g As DataGridView, colonne As String) As String()
-        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(colonne).Value)).ToArray()
-    End Function
-
     <Fact>
     Public Sub K1_the_instances_of_a_chosen_block_become_rows_with_a_column_per_attribute()
         Executer(Sub()
@@ -90,7 +86,7 @@ Public Class CableBookTests
                      Assert.Equal({"ROUGE", "DUCALQUE"}, Valeurs(g, "COULEUR"))
                      Assert.Equal({"ECLAIRAGE", "ECLAIRAGE"}, Valeurs(g, "LAYER"))
                      Assert.Equal({"100", "140"}, Valeurs(g, "POSITION_X"))
-                     Assert.Equal({"36W", Nothing}, Valeurs(g, "PUISSANCE"))
+                     Assert.Equal({"36W", ""}, Valeurs(g, "PUISSANCE"))
                      ' L2 has no PUISSANCE: its cell stays grey.
                      Assert.Equal(SystemColors.ControlLight, g.Item("PUISSANCE", 1).InheritedStyle.BackColor)
                  End Sub)
@@ -128,8 +124,8 @@ Public Class CableBookTests
                      Dim g = c.DataGridView_Carnet_Cables
                      Assert.Equal({"C1 3G2.5", "C2#TGBT"}, Valeurs(g, "Column_IMPORTER_TEXTE"))
                      Assert.Equal({"CABLES", "CABLES"}, Valeurs(g, "Column_CALQUE_TEXTE"))
-                     Assert.Equal({Nothing, "C2"}, Valeurs(g, "Column_IMPORTER_TEXTE_0"))
-                     Assert.Equal({Nothing, "TGBT"}, Valeurs(g, "Column_IMPORTER_TEXTE_1"))
+                     Assert.Equal({"", "C2"}, Valeurs(g, "Column_IMPORTER_TEXTE_0"))
+                     Assert.Equal({"", "TGBT"}, Valeurs(g, "Column_IMPORTER_TEXTE_1"))
                  End Sub)
     End Sub
 

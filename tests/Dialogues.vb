@@ -81,7 +81,7 @@ Public Module Dialogues
         Return If(champ Is Nothing, Nothing, CStr(champ.GetValue(f)))
     End Function
 
-    Private Iterator Function Tous(c As Control) As IEnumerable(Of Control)
+    Public Iterator Function Tous(c As Control) As IEnumerable(Of Control)
         For Each enfant As Control In c.Controls
             Yield enfant
             For Each petit In Tous(enfant)

@@ -9,10 +9,6 @@ Imports Teigha.GraphicsSystem
 ' their own OnClick, which raises the same joined Click event.
 Public Class MainWindowFileTests
 
-    Private Shared Sub Cliquer(bouton As Button)
-        Appeler(bouton, "OnClick", EventArgs.Empty)
-    End Sub
-
     Private Shared Function Controle(Of T As Control)(f As Form, nom As String) As T
         Return DirectCast(f.Controls.Find(nom, True)(0), T)
     End Function
@@ -126,12 +122,19 @@ Public Class MainWindowFileTests
         Executer(Sub()
                      Dim f = Fenetre
                      Dim chemin = Ouvrir()
+                     Dim Poignees = Function() f.DataGridView_Départs.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("HANDLE_DEPART").Value)).ToList()
+                     Dim avant = Poignees()
                      Changer_affaire(f, "AFF-M3")
                      Assert.True(Champ(f, "Bool_modification_du_dwg"))
                      f.EnregistrerToolStripMenuItem1.PerformClick()
                      Assert.Empty(Sans_reponse)
                      Assert.False(Champ(f, "Bool_modification_du_dwg"))
                      Assert.Equal("AFF-M3", Affaire(chemin))
+                     ' Opened again, the saved drawing gives the feeders the same handles.
+                     Dim ok As Boolean
+                     f.Lancement_application(ok, chemin, chemin)
+                     Assert.True(ok)
+                     Assert.Equal(avant, Poignees())
                  End Sub)
     End Sub
 

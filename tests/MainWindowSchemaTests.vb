@@ -52,15 +52,6 @@ Public Class MainWindowSchemaTests
         g.Item(colonne, ligne).Selected = True
     End Sub
 
-    ''' <summary>A click on a button of the window (never shown here, so Button.PerformClick would not fire).</summary>
-    Private Shared Sub Cliquer(bouton As Button)
-        Appeler(bouton, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Shared Sub Touche(g As DataGridView, caractere As Char)
-        Appeler(g, "OnKeyPress", New KeyPressEventArgs(caractere))
-    End Sub
-
     <Fact>
     Public Sub M15_folios_of_every_kind_are_inserted_into_the_drawing()
         Executer(Sub()

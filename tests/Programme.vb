@@ -41,6 +41,20 @@ Public Module Programme
         Return cible.GetType().GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(cible)
     End Function
 
+    ''' <summary>A click on a button of a window (never shown here, so Button.PerformClick would not fire).</summary>
+    Public Sub Cliquer(bouton As Button)
+        Appeler(bouton, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Public Sub Touche(g As DataGridView, caractere As Char)
+        Appeler(g, "OnKeyPress", New KeyPressEventArgs(caractere))
+    End Sub
+
+    ''' <summary>The texts of a column, new row left out.</summary>
+    Public Function Valeurs(g As DataGridView, colonne As String) As String()
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(colonne).Value)).ToArray()
+    End Function
+
     ''' <summary>One block reference of a drawing's model space, as read back from its file.</summary>
     Public Class Bloc
         Public Nom As String

@@ -100,7 +100,7 @@ Public Class SettingsBusbarBatchTests
     Private Shared Sub Garder_fenetre_principale(corps As Action)
         Dim f = Fenetre
         Dim messages = f.Bool_afficher_message, mise_a_jour = f.Bool_mise_a_jour_dwg
-        Dim cases = Tous_les_controles(f).OfType(Of CheckBox)().ToDictionary(Function(c) c, Function(c) c.Checked)
+        Dim cases = Tous(f).OfType(Of CheckBox)().ToDictionary(Function(c) c, Function(c) c.Checked)
         Try
             corps()
         Finally
@@ -111,15 +111,6 @@ Public Class SettingsBusbarBatchTests
             Next
         End Try
     End Sub
-
-    Private Shared Iterator Function Tous_les_controles(c As Control) As IEnumerable(Of Control)
-        For Each enfant As Control In c.Controls
-            Yield enfant
-            For Each petit In Tous_les_controles(enfant)
-                Yield petit
-            Next
-        Next
-    End Function
 
     ''' <summary>The Excel batch window as the program shows it, behind the gate on a copy of the Excel model.</summary>
     Private Shared Function Fenetre_Excel() As Dialog_Interface_jalrinia_concet

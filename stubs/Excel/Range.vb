@@ -169,10 +169,6 @@ Namespace Microsoft.Office.Interop.Excel
         ''' </summary>
         Public Function AutoFit() As Object
             Dim feuille_xl As IXLWorksheet = _Feuille.Feuille_XL
-            ' The same fit asked again with nothing changed since (the callers fit every column once per loop turn)
-            ' would give the same widths: it is skipped.
-            Dim ajustement As String = String.Join(":", L1, C1, L2, C2, CInt(_Genre), _Feuille.Classeur.Version)
-            If ajustement = _Feuille.Dernier_ajustement Then Return True
             If _Genre = Genre_plage.Colonnes OrElse (L1 = 1 AndAlso L2 = Plage_Outils.MAX_LIGNES) Then
                 Dim derniere_colonne As IXLColumn = feuille_xl.LastColumnUsed(XLCellsUsedOptions.Contents)
                 Dim derniere_ligne As IXLRow = feuille_xl.LastRowUsed(XLCellsUsedOptions.Contents)
@@ -189,7 +185,6 @@ Namespace Microsoft.Office.Interop.Excel
                 Throw New COMException("AutoFit ne s'applique qu'à des lignes ou des colonnes.", Plage_Outils.ERREUR_EXCEL)
             End If
             _Feuille.Classeur.Marquer_modifie()
-            _Feuille.Dernier_ajustement = String.Join(":", L1, C1, L2, C2, CInt(_Genre), _Feuille.Classeur.Version)
             Return True
         End Function
 

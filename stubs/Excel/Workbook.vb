@@ -24,9 +24,6 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>True once a member has changed the workbook since it was opened or last saved.</summary>
         Private _Modifie As Boolean
 
-        ''' <summary>Counts the changes, so that an AutoFit repeated with nothing changed in between is skipped.</summary>
-        Friend Version As Integer
-
         Friend Sub New(classeurs As Workbooks, classeur_xl As XLWorkbook, chemin As String)
             _Classeurs = classeurs
             _Classeur_XL = classeur_xl
@@ -37,7 +34,6 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Sub Marquer_modifie()
             _Modifie = True
-            Version += 1
         End Sub
 
         Friend ReadOnly Property Classeur_XL As XLWorkbook

@@ -26,9 +26,6 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>The last AutoFit done on this sheet (block and workbook version), see Range.AutoFit.</summary>
-        Friend Dernier_ajustement As String
-
         Friend ReadOnly Property Classeur As _Workbook
             Get
                 Return _Classeur
