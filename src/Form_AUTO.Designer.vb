@@ -848,7 +848,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_effacer_tableau_depart
         '
-        Me.ToolStripButton_effacer_tableau_depart.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_effacer_tableau_depart.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_effacer_tableau_depart, "ToolStripButton_effacer_tableau_depart")
         Me.ToolStripButton_effacer_tableau_depart.Name = "ToolStripButton_effacer_tableau_depart"
         '
@@ -859,7 +859,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_ATTRIBUTS_Exporter
         '
-        Me.ToolStripButton_ATTRIBUTS_Exporter.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_ATTRIBUTS_Exporter.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_ATTRIBUTS_Exporter, "ToolStripButton_ATTRIBUTS_Exporter")
         Me.ToolStripButton_ATTRIBUTS_Exporter.Name = "ToolStripButton_ATTRIBUTS_Exporter"
         Me.ToolStripButton_ATTRIBUTS_Exporter.Tag = "Exporter le tableau ci-dessous au format XLS"
@@ -871,7 +871,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_ATTRIBUTS_Importer_Excel
         '
-        Me.ToolStripButton_ATTRIBUTS_Importer_Excel.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_ATTRIBUTS_Importer_Excel.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_ATTRIBUTS_Importer_Excel, "ToolStripButton_ATTRIBUTS_Importer_Excel")
         Me.ToolStripButton_ATTRIBUTS_Importer_Excel.Name = "ToolStripButton_ATTRIBUTS_Importer_Excel"
         Me.ToolStripButton_ATTRIBUTS_Importer_Excel.Tag = "Importer un fichier XLS pour modifier le tableau ci-dessous"
@@ -905,7 +905,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_Tailes_colonne_depart
         '
-        Me.ToolStripButton_Tailes_colonne_depart.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_Tailes_colonne_depart.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_Tailes_colonne_depart, "ToolStripButton_Tailes_colonne_depart")
         Me.ToolStripButton_Tailes_colonne_depart.Name = "ToolStripButton_Tailes_colonne_depart"
         Me.ToolStripButton_Tailes_colonne_depart.Tag = "Tailles colonnes"
@@ -928,7 +928,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton2
         '
-        Me.ToolStripButton2.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton2.Image = My.Resources.Resources.Icone_1
         resources.ApplyResources(Me.ToolStripButton2, "ToolStripButton2")
         Me.ToolStripButton2.Name = "ToolStripButton2"
@@ -990,7 +990,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_cocher_lensemble_des_departs
         '
-        Me.ToolStripButton_cocher_lensemble_des_departs.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_cocher_lensemble_des_departs.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_cocher_lensemble_des_departs.Image = My.Resources.Resources.check1
         resources.ApplyResources(Me.ToolStripButton_cocher_lensemble_des_departs, "ToolStripButton_cocher_lensemble_des_departs")
         Me.ToolStripButton_cocher_lensemble_des_departs.Name = "ToolStripButton_cocher_lensemble_des_departs"
@@ -1008,20 +1008,20 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_Clear_Tableau
         '
-        Me.ToolStripButton_Clear_Tableau.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_Clear_Tableau.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_Clear_Tableau, "ToolStripButton_Clear_Tableau")
         Me.ToolStripButton_Clear_Tableau.Name = "ToolStripButton_Clear_Tableau"
         '
         'ToolStripButton_taille_colonne
         '
-        Me.ToolStripButton_taille_colonne.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_taille_colonne.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_taille_colonne, "ToolStripButton_taille_colonne")
         Me.ToolStripButton_taille_colonne.Name = "ToolStripButton_taille_colonne"
         Me.ToolStripButton_taille_colonne.Tag = "Tailles colonnes"
         '
         'ToolStripButton_trier_comme_le_logiciel
         '
-        Me.ToolStripButton_trier_comme_le_logiciel.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_trier_comme_le_logiciel.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_trier_comme_le_logiciel.Image = My.Resources.Resources.Icone_1
         resources.ApplyResources(Me.ToolStripButton_trier_comme_le_logiciel, "ToolStripButton_trier_comme_le_logiciel")
         Me.ToolStripButton_trier_comme_le_logiciel.Name = "ToolStripButton_trier_comme_le_logiciel"
@@ -1046,7 +1046,7 @@ Partial Class Form_AUTO
         DataGridViewCellStyle14.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle14.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle14.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle14.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle14.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle14.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle14.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
@@ -1218,7 +1218,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_Clear_BAES
         '
-        Me.ToolStripButton_Clear_BAES.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_Clear_BAES.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_Clear_BAES, "ToolStripButton_Clear_BAES")
         Me.ToolStripButton_Clear_BAES.Name = "ToolStripButton_Clear_BAES"
         '
@@ -1235,7 +1235,7 @@ Partial Class Form_AUTO
         '
         'ToolStripButton_taille_colonne_BAES
         '
-        Me.ToolStripButton_taille_colonne_BAES.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_taille_colonne_BAES.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.ToolStripButton_taille_colonne_BAES, "ToolStripButton_taille_colonne_BAES")
         Me.ToolStripButton_taille_colonne_BAES.Name = "ToolStripButton_taille_colonne_BAES"
         Me.ToolStripButton_taille_colonne_BAES.Tag = "Tailles colonnes"

@@ -91,7 +91,7 @@ Partial Class Form_Carnet_cables
         DataGridViewCellStyle17.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle17.BackColor = System.Drawing.Color.LightGray
         DataGridViewCellStyle17.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle17.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle17.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle17.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle17.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle17.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
@@ -230,7 +230,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStripButton_effacer_carnet
         '
-        Me.ToolStripButton_effacer_carnet.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_effacer_carnet.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_effacer_carnet.Image = CType(resources.GetObject("ToolStripButton_effacer_carnet.Image"), System.Drawing.Image)
         Me.ToolStripButton_effacer_carnet.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_effacer_carnet.Name = "ToolStripButton_effacer_carnet"
@@ -244,7 +244,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStripButton_exporter_excel
         '
-        Me.ToolStripButton_exporter_excel.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_exporter_excel.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_exporter_excel.Image = CType(resources.GetObject("ToolStripButton_exporter_excel.Image"), System.Drawing.Image)
         Me.ToolStripButton_exporter_excel.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_exporter_excel.Name = "ToolStripButton_exporter_excel"
@@ -259,7 +259,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStripButton_importer_excel
         '
-        Me.ToolStripButton_importer_excel.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_importer_excel.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_importer_excel.Image = CType(resources.GetObject("ToolStripButton_importer_excel.Image"), System.Drawing.Image)
         Me.ToolStripButton_importer_excel.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_importer_excel.Name = "ToolStripButton_importer_excel"
@@ -274,7 +274,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStripButton_taille_colonne_carnet
         '
-        Me.ToolStripButton_taille_colonne_carnet.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_taille_colonne_carnet.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_taille_colonne_carnet.Image = CType(resources.GetObject("ToolStripButton_taille_colonne_carnet.Image"), System.Drawing.Image)
         Me.ToolStripButton_taille_colonne_carnet.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_taille_colonne_carnet.Name = "ToolStripButton_taille_colonne_carnet"
@@ -317,7 +317,7 @@ Partial Class Form_Carnet_cables
         '
         'ToolStripButton_filtrer_arret
         '
-        Me.ToolStripButton_filtrer_arret.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ToolStripButton_filtrer_arret.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ToolStripButton_filtrer_arret.Image = CType(resources.GetObject("ToolStripButton_filtrer_arret.Image"), System.Drawing.Image)
         Me.ToolStripButton_filtrer_arret.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_filtrer_arret.Name = "ToolStripButton_filtrer_arret"
@@ -407,7 +407,7 @@ Partial Class Form_Carnet_cables
         DataGridViewCellStyle19.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle19.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle19.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle19.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle19.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle19.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle19.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle19.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]

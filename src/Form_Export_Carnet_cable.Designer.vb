@@ -68,7 +68,7 @@ Partial Class Form_Export_Carnet_cable
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.Button_créer_carnet_cable)
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.Button_ouvrir)
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.Label7)
-        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ControlText
         '
         'Label_Titre
         '

@@ -77,7 +77,7 @@ Partial Class Form_Import_Depuis_Plan_Dimplantations
         '
         Me.SplitContainer_Titre.Panel2.BackColor = System.Drawing.SystemColors.ControlLightLight
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.SplitContainer1)
-        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ControlText
         '
         'Label_Titre
         '
@@ -116,7 +116,7 @@ Partial Class Form_Import_Depuis_Plan_Dimplantations
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.LightGray
         DataGridViewCellStyle1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]

@@ -90,7 +90,7 @@ Partial Class Form_Parametre_Carnet_cables
         '
         Me.SplitContainer_Titre.Panel2.BackColor = System.Drawing.SystemColors.ControlLightLight
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.TabControl_DRANERO)
-        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ControlText
         '
         'Label_Titre
         '

@@ -252,7 +252,7 @@ Partial Class Form_Parametre_Schema
         Me.SplitContainer_Titre.Panel2.BackColor = System.Drawing.SystemColors.ControlLightLight
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.Button_Save_MON_model)
         Me.SplitContainer_Titre.Panel2.Controls.Add(Me.TabControl_DRANERO)
-        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.SplitContainer_Titre.Panel2.ForeColor = System.Drawing.SystemColors.ControlText
         '
         'Label_Titre
         '

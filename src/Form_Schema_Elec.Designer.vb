@@ -563,7 +563,7 @@ Partial Class Form_Schema_Elec
         'Nouveau_FOLIO_ToolStripButton_Ajouter
         '
         Me.Nouveau_FOLIO_ToolStripButton_Ajouter.BackColor = System.Drawing.SystemColors.Control
-        Me.Nouveau_FOLIO_ToolStripButton_Ajouter.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.Nouveau_FOLIO_ToolStripButton_Ajouter.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me.Nouveau_FOLIO_ToolStripButton_Ajouter, "Nouveau_FOLIO_ToolStripButton_Ajouter")
         Me.Nouveau_FOLIO_ToolStripButton_Ajouter.Name = "Nouveau_FOLIO_ToolStripButton_Ajouter"
         '
