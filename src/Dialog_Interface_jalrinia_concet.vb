@@ -364,6 +364,8 @@ Public Class Dialog_Interface_jalrinia_concet
 
         Dim info As Integer = RichTextBox_Info_Commande_1.Text.Length
         RichTextBox_Info_Commande_1.AppendText(vbCrLf & Str_texte_a_ajouter)
+        ' Mono keeps the last selection's length through SelectionStart, which can empty the selection below (SelectionColor then fails).
+        RichTextBox_Info_Commande_1.SelectionLength = 0
         RichTextBox_Info_Commande_1.SelectionStart = info
         ' The +1 takes in the line break added before the text, so the whole new line is coloured.
         RichTextBox_Info_Commande_1.SelectionLength = Str_texte_a_ajouter.Length + 1

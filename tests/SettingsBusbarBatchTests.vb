@@ -539,15 +539,21 @@ Public Class SettingsBusbarBatchTests
         Executer(Sub() Avec_INI(Sub() Garder_fenetre_principale(Sub()
                                          Dim d = Fenetre_Excel()
                                          Try
-                                             Dim dossier = Nouveau_dossier()
+                                             ' Workbooks in a long folder, as users keep them: the log's lines naming them wrap in the information box. The
+                                             ' line naming the PDF wraps before "forts/…/Armoire A.pdf", one character shorter than the line that follows it.
+                                             Dim dossier = Directory.CreateDirectory(Path.Combine(Nouveau_dossier(), "Bureau d'études électricité et automatismes",
+                                                 "Affaires 2024 - Lyon 3e - Part-Dieu - Tour Incity - Lot 12 Courants forts", "Schémas_tableaux_électriques_TGBT_et_divisionnaires_DOE")).FullName
                                              Dim classeurs = {Classeur(dossier, "Armoire A.xlsx"), Classeur(dossier, "Armoire B.xlsx")}
+                                             Dim faux = Classeur(dossier, "Armoire C.xlsx", protection_D2:="Fusible")
                                              Dim g = d.DataGridView_Liste_fichier_excel
-                                             Appeler(g, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, classeurs), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
-                                             Repondre(Bouton("OK"))
+                                             Appeler(g, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, classeurs.Concat({faux}).ToArray()), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+                                             Repondre(Bouton("OK"), Bouton("OK"))
                                              d.Button2.PerformClick()
-                                             Assert.Equal({"FIN DU TRAITEMENT"}, Messages)
+                                             ' The wrong workbook is reported and stays in the list; the good ones are generated and gone from it.
+                                             Assert.Equal({"Fichier excel : " & faux & " non conforme", "FIN DU TRAITEMENT"}, Messages)
                                              Assert.Empty(Sans_reponse)
-                                             Assert.Equal(0, g.Rows.Count)
+                                             Assert.Equal({faux}, Enumerable.Range(0, g.Rows.Count).Select(Function(i) CStr(g.Item("Column_Path_Excel", i).Value)))
+                                             Assert.False(File.Exists(Path.ChangeExtension(faux, ".dwg")))
                                              Assert.True(Fenetre.Enabled)
                                              For Each xlsx In classeurs
                                                  Assert.True(New FileInfo(Path.ChangeExtension(xlsx, ".pdf")).Length > 0)
