@@ -891,7 +891,11 @@ Public Class Class_Conception_Auto
                     bool_resultat_creation_pdf = Class_PDF.Export_All_Folios_PDF(Form_Schema_Elec.db, Str_save_pdf_folder, 210, 297, Form_Schema_Elec.ToolStripComboBox_Liste_presentation)
                 End Using
                 '4) Lancer le PDF
-                Process.Start(Str_save_pdf_folder)
+                ' Sans logiciel associé aux PDF, le fichier reste écrit et la suite du traitement se fait.
+                Try
+                    Process.Start(Str_save_pdf_folder)
+                Catch ex As System.ComponentModel.Win32Exception
+                End Try
             Else
                 MsgBox("Fichier PDF en cours d'utilisation, nous ne pouvons pas écraser le fichier", vbInformation, "DRANERO-BrasaNix")
             End If
@@ -902,7 +906,11 @@ Public Class Class_Conception_Auto
             ' Saved again right before launching it, so the external program opens the final
             ' state. The drawing is then closed here while the application stays open.
             Form_Schema_Elec.Save()
-            Process.Start(Form_Schema_Elec.OpenFileDialog_DWG.FileName)
+            ' Sans logiciel associé aux fichiers DWG, le dessin est tout de même fermé ci-dessous.
+            Try
+                Process.Start(Form_Schema_Elec.OpenFileDialog_DWG.FileName)
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
             Form_Schema_Elec.Femerture_fichier_dwg_mais_pas_du_logiciel()
         End If
 

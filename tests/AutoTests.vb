@@ -55,11 +55,10 @@ Public Class AutoTests
         Try
             Fenetre.Conception_auto()
         Finally
-            ' A design leaves the main window's messages on, and one stopped by the PDF viewer's refusal leaves the
-            ' window disabled: the other tests get the window as the program has it before any design.
+            ' A design leaves the main window's messages on: the other tests get the window as the program has it
+            ' before any design.
             Fenetre.Bool_afficher_message = etat.Item1
             Fenetre.Bool_mise_a_jour_dwg = etat.Item2
-            Fenetre.Enabled = True
             If erreur IsNot Nothing Then ExceptionDispatchInfo.Capture(erreur).Throw()
         End Try
         Return chemin
@@ -626,38 +625,39 @@ Public Class AutoTests
     Public Sub A18_generation_draws_the_entries_saves_the_drawing_and_writes_the_pdf_and_workbooks()
         Executer(Sub()
                      Dim chemin As String = Nothing
-                     Dim refus = Record.Exception(Sub()
-                                                      Assistant(Sub(w)
-                                                                             chemin = Fenetre.OpenFileDialog_DWG.FileName
-                                                                             w.TextBox_numero_affaire.Text = "AFF-A18"
-                                                                             w.TextBox_nom_client.Text = "Client A18"
-                                                                             w.TextBox_titre_affaire.Text = "Groupe scolaire"
-                                                                             w.TextBox_Dessine_par.Text = "JD"
-                                                                             w.TextBox_IK1.Text = "IK07"
-                                                                             w.TextBox_depuis.Text = "TGBT A18"
-                                                                             w.TextBox_inter_calibre.Text = "63A"
-                                                                             w.ComboBox_regime_neutre.Text = "TNS"
-                                                                             Dim g = w.DataGridView_Départs
-                                                                             Dim r = Depart(w, "Eclairages 1 Public", "ECL1", "Eclairage hall", "Mono", "3G1.5")
-                                                                             g("INTENSITE", r).Value = "10A"
-                                                                             r = Depart(w, "JDB GENERAL", "TD1", "Armoire atelier", "Tétra", "5G10")
-                                                                             g("INTENSITE", r).Value = "40A"
-                                                                             Depart(w, "AMONT GENERAL", "PAC", "Pompe à chaleur", "Tétra", "5G6")
-                                                                             w.DataGridView_BAES.Rows.Add("BAES1", "BAES hall", Nothing, "2x1.5")
-                                                                             w.TabControl_Etape_gen.SelectedTab = w.TabPage_BAES
-                                                                             w.DataGridView_BAES("Column_BAES_ECL", 0).Value = "ECL1"
-                                                                             w.TabControl_Etape_gen.SelectedTab = w.TabPage4
-                                                                             w.CheckBox_imprimer_elec.Checked = True
-                                                                             w.CheckBox_creer_carnet_cable.Checked = True
-                                                                             w.CheckBox_creer_fichier_caneco.Checked = True
-                                                                             w.CheckBox_open_DWG.Checked = False
-                                                                             ' Confirm the generation, then do not save the .DRANERO.
-                                                                             Repondre(Bouton("OK"), Bouton("No"))
-                                                                             w.Button_Générer.PerformClick()
-                                                                         End Sub)
-                                                  End Sub)
-                     ' The PDF is written, then handed to the program registered for it (none under Mono).
-                     Assert.IsType(Of ComponentModel.Win32Exception)(refus)
+                     Assistant(Sub(w)
+                                   chemin = Fenetre.OpenFileDialog_DWG.FileName
+                                   w.TextBox_numero_affaire.Text = "AFF-A18"
+                                   w.TextBox_nom_client.Text = "Client A18"
+                                   w.TextBox_titre_affaire.Text = "Groupe scolaire"
+                                   w.TextBox_Dessine_par.Text = "JD"
+                                   w.TextBox_IK1.Text = "IK07"
+                                   w.TextBox_depuis.Text = "TGBT A18"
+                                   w.TextBox_inter_calibre.Text = "63A"
+                                   w.ComboBox_regime_neutre.Text = "TNS"
+                                   Dim g = w.DataGridView_Départs
+                                   Dim r = Depart(w, "Eclairages 1 Public", "ECL1", "Eclairage hall", "Mono", "3G1.5")
+                                   g("INTENSITE", r).Value = "10A"
+                                   r = Depart(w, "JDB GENERAL", "TD1", "Armoire atelier", "Tétra", "5G10")
+                                   g("INTENSITE", r).Value = "40A"
+                                   Depart(w, "AMONT GENERAL", "PAC", "Pompe à chaleur", "Tétra", "5G6")
+                                   w.DataGridView_BAES.Rows.Add("BAES1", "BAES hall", Nothing, "2x1.5")
+                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage_BAES
+                                   w.DataGridView_BAES("Column_BAES_ECL", 0).Value = "ECL1"
+                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage4
+                                   w.CheckBox_imprimer_elec.Checked = True
+                                   w.CheckBox_creer_carnet_cable.Checked = True
+                                   w.CheckBox_creer_fichier_caneco.Checked = True
+                                   w.CheckBox_open_DWG.Checked = True
+                                   ' Confirm the generation, then do not save the .DRANERO.
+                                   Repondre(Bouton("OK"), Bouton("No"))
+                                   w.Button_Générer.PerformClick()
+                               End Sub)
+                     ' The PDF and the drawing are handed to the programs registered for them (none under Mono); the
+                     ' generation still ends, the drawing is closed and the main window comes back.
+                     Assert.Contains("Taitement terminé", Messages)
+                     Assert.True(Fenetre.Enabled)
+                     Assert.NotEqual(chemin, Fenetre.OpenFileDialog_DWG.FileName)
                      Dim b = Blocs(chemin)
                      Dim pdg = b.Single(Function(x) x.Nom = "FDP_PDG")
                      Assert.Equal("AFF-A18", pdg.Attribut("NUMAFF"))
@@ -693,7 +693,7 @@ Public Class AutoTests
                          Dim textes = classeur.Worksheets.First().CellsUsed().Select(Function(c) c.GetString()).ToArray()
                          Assert.Contains(textes, Function(t) t.Contains("TD1"))
                      End Using
-                     Assert.Empty(Sans_reponse.Where(Function(m) Not m.StartsWith("Pour information")))
+                     Assert.Empty(Sans_reponse.Where(Function(m) Not m.StartsWith("Pour information") AndAlso m <> "Taitement terminé"))
                  End Sub)
     End Sub
 
