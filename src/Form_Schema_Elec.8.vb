@@ -252,6 +252,9 @@ Partial Public Class Form_Schema_Elec
         ' The main form stays hidden while the automatic-design dialog is open. The cable-list
         ' form is hidden whichever button closes it.
         Me.Hide()
+        ' Mono garde le OK du dernier "Générer" quand l'assistant est remontré (.NET le remet à None) :
+        ' seul un nouveau "Générer" doit lancer la génération.
+        My_Form_Conception_AUTO.DialogResult = DialogResult.None
         If My_Form_Conception_AUTO.ShowDialog() = DialogResult.OK Then
             Me.My_Form_Carnet_cable.Hide()
             Me.Show()

@@ -505,6 +505,32 @@ Public Class AutoTests
     End Sub
 
     <Fact>
+    Public Sub A14_the_wizard_shown_again_after_a_generation_and_closed_leaves_the_drawing_as_it_was()
+        Executer(Sub()
+                     Assistant(Sub(w)
+                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage4
+                                   w.CheckBox_imprimer_elec.Checked = False
+                                   w.CheckBox_creer_carnet_cable.Checked = False
+                                   w.CheckBox_creer_fichier_caneco.Checked = False
+                                   w.CheckBox_open_DWG.Checked = False
+                                   Repondre(Bouton("OK"), Bouton("No"))
+                                   w.Button_Générer.PerformClick()
+                               End Sub)
+                     Assert.Contains("Taitement terminé", Messages)
+                     Messages.Clear()
+                     ' The wizard is shown again on another drawing, then left with "Fermer".
+                     Dim avant As String = Nothing
+                     Dim chemin = Assistant(Sub(w)
+                                                avant = File.ReadAllText(Fenetre.OpenFileDialog_DWG.FileName)
+                                                Repondre(Bouton("No"))
+                                                w.ToolStripMenuItem8.PerformClick()
+                                            End Sub)
+                     Assert.Equal(avant, File.ReadAllText(chemin))
+                     Assert.DoesNotContain("Taitement terminé", Messages)
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A15_new_creates_a_drawing_from_the_user_model()
         Executer(Sub()
                      ' The user's model, made at the first start (Dialog_Configurer), is there.
