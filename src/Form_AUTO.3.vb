@@ -426,8 +426,9 @@ Partial Public Class Form_AUTO
     Private Sub DataGridView_Départs_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DataGridView_Départs.KeyPress
         On Error Resume Next
         ' RefreshEdit reloads the cell being edited from its stored value, dropping any
-        ' uncommitted typing before the copy or paste.
-        DataGridView_Départs.RefreshEdit()
+        ' uncommitted typing before the copy or paste. Only for those keys: Mono also raises this
+        ' event for each key typed into the cell, and its RefreshEdit resets the editing control.
+        If e.KeyChar = Chr(3) OrElse e.KeyChar = Chr(22) OrElse e.KeyChar = ChrW(24) Then DataGridView_Départs.RefreshEdit()
         If e.KeyChar = Chr(3) Then
             Dim My_Class_Outils As New Class_Outils
             My_Class_Outils.Copier_Datagridview(DataGridView_Départs, nbre_de_copie_depart, liste_copier_depart)

@@ -231,6 +231,10 @@ Partial Public Class Form_AUTO
             ' Si le texte entré n'existe pas dans la liste de la cbo =>
             ' Ajoute le texte entré à la liste de la cbo
             If Not TYPE_CABLE.Items.Contains(e.FormattedValue) Then
+                ' Mono remet la liste de la colonne dans la cbo en cours d'édition et échoue quand aucun de
+                ' ses éléments n'est choisi : le texte entré y est donc ajouté et choisi d'abord.
+                Dim cbo As ComboBox = TryCast(DataGridView_Départs.EditingControl, ComboBox)
+                If cbo IsNot Nothing Then cbo.SelectedIndex = cbo.Items.Add(e.FormattedValue)
                 TYPE_CABLE.Items.Add(e.FormattedValue)
 
                 ' Affiche dans la cellule, la sélection du texte qui vient d'être rentré

@@ -258,7 +258,7 @@ Public Class AutoTests
     End Sub
 
     <Fact>
-    Public Sub A7_departures_grid_moves_undoes_copies_and_clears()
+    Public Sub A7_departures_grid_moves_undoes_copies_clears_and_takes_a_typed_cable_type()
         Executer(Sub()
                      Assistant(Sub(w)
                                    Dim g = w.DataGridView_Départs
@@ -286,6 +286,16 @@ Public Class AutoTests
                                    g.CurrentCell = g("CABLE", 0)
                                    Touche(g, ChrW(22))
                                    Assert.Equal("5G6", g("CABLE", 0).Value)
+                                   ' A cable type typed into the combo (the grid's own key handling) joins its list, for every row,
+                                   ' and the cell.
+                                   g.CurrentCell = g("TYPE_CABLE", 0)
+                                   For Each c In "H07RN-F"
+                                       Appeler(g, "ProcessKeyEventArgs", Message.Create(g.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero))
+                                   Next
+                                   Assert.Equal("H07RN-F", g.EditingControl.Text)
+                                   g.CurrentCell = g("CABLE", 0)
+                                   Assert.Equal("H07RN-F", g("TYPE_CABLE", 0).Value)
+                                   Assert.Contains("H07RN-F", DirectCast(g("TYPE_CABLE", 1), DataGridViewComboBoxCell).Items.Cast(Of String)())
                                    ' Moves are refused while some departures are hidden.
                                    w.Afficher_all_depart()
                                    Appeler(w.DataGridView_Protection, "OnCellContentClick", New DataGridViewCellEventArgs(w.Column_Check_affichage.Index, Ligne_protection(w, "JDB GENERAL")))
