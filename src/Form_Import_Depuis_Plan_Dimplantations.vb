@@ -210,10 +210,10 @@ Public Class Form_Import_Depuis_Plan_Dimplantations
             ' that same format.
             orig.SetData(DataFormats.FileDrop, newev)
 
-            Me.DataGridView_Carnet_Cables.DoDragDrop(orig, DragDropEffects.Copy)
-            ' DoDragDrop returns only when the drag ends. Clearing the flag here stops the next
-            ' cell leave from starting a second drag.
+            ' Cleared before the drag starts: under Mono the drag loop hands the next mouse moves back
+            ' to this grid, and a cell leave still seeing the flag would start a second drag inside it.
             bool_click_bouton_down = False
+            Me.DataGridView_Carnet_Cables.DoDragDrop(orig, DragDropEffects.Copy)
         End If
     End Sub
 

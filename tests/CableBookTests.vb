@@ -445,12 +445,37 @@ Public Class CableBookTests
     End Sub
 
     <Fact>
-    Public Sub I3_a_cable_row_dropped_on_a_feeder_of_the_schematic_fills_it()
+    Public Sub I3_a_cable_row_dragged_from_the_plan_ends_its_drag_and_fills_the_feeder_it_is_dropped_on()
         Executer(Sub()
                      Dim v = Verifier_plan("I3-C9", Plan({"I3-C1", "TGBT", "U1000 R2V", "3G2.5", "Prises"}, {"I3-C2", "TD1", "H07RNF I3", "5G6", "Moteur"}))
                      Dim g = v.DataGridView_Carnet_Cables
-                     g.CurrentCell = g.Item("Column_Reperer", 1)
-                     ' What the drag source puts under FileDrop for the selected row (its DoDragDrop then waits for the mouse).
+                     ' The plan grid's own mouse events: over the second row, button down, then out of the cell, which starts
+                     ' the drag. Mono's drag loop hands the next mouse move back to the grid, then the button is released
+                     ' (&H202, posted to Mono's queue). Were that move to start a drag of its own, it would wait for a release
+                     ' the user never makes: the timer's release ends it, and is counted.
+                     Dim colonne = g.Columns("Column_Reperer").Index
+                     Dim sur = g.GetCellDisplayRectangle(colonne, 1, False).Location + New Size(5, 5)
+                     Dim hors = g.GetCellDisplayRectangle(colonne, 0, False).Location + New Size(5, 5)
+                     Dim poster = Type.GetType("System.Windows.Forms.XplatUI, System.Windows.Forms").GetMethods(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters()(0).ParameterType Is GetType(IntPtr))
+                     Dim relacher = Sub() poster.Invoke(Nothing, {g.Handle, [Enum].ToObject(poster.GetParameters()(1).ParameterType, &H202), IntPtr.Zero, IntPtr.Zero})
+                     Dim relances = 0
+                     Appeler(g, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, sur.X, sur.Y, 0))
+                     Appeler(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, sur.X, sur.Y, 0))
+                     Using encore As New System.Windows.Forms.Timer With {.Interval = 2000}
+                         AddHandler encore.Tick, Sub()
+                                                     relances += 1
+                                                     relacher()
+                                                 End Sub
+                         g.BeginInvoke(New MethodInvoker(Sub()
+                                                             encore.Start()
+                                                             Appeler(g, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, hors.X, hors.Y, 0))
+                                                             relacher()
+                                                         End Sub))
+                         Appeler(g, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, hors.X, hors.Y, 0))
+                     End Using
+                     Assert.Equal(0, relances)
+                     ' The drop: what the drag carries under FileDrop for the selected row, as the feeder grid receives it
+                     ' through the X server's drag protocol (which takes the real pointer over that grid).
                      Dim lig = g.SelectedCells(0).RowIndex
                      Dim cable As Object() = {"Column_Reperer", "Column_Section", "Column_Type", "Column_Description", "Column_Puissance", "Column_Longueur", "Column_Commentaire"}.Select(Function(k) g.Item(k, lig).Value).ToArray()
                      Dim donnees As New DataObject()
