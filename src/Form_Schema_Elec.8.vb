@@ -474,12 +474,7 @@ Partial Public Class Form_Schema_Elec
 
                 ' ouverture
                 If System.IO.File.Exists(filePath) Then
-                    ' Sans logiciel associé aux classeurs, le fichier exporté reste là où il a été enregistré.
-                    Try
-                        Process.Start(filePath)
-                    Catch ex As System.ComponentModel.Win32Exception
-                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "DRANERO-BrasaNix")
-                    End Try
+                    Process.Start(filePath)
                 Else
                     MsgBox("Le fichier n'a pas été trouvé après l'export : " & filePath, MsgBoxStyle.Exclamation)
                 End If

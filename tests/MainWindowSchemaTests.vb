@@ -405,10 +405,10 @@ Public Class MainWindowSchemaTests
                      Dim d0 = Depart(0), d1 = Depart(1)
                      g.Item("NOM_DEPART", d0).Value = "ECL-1"
                      Dim classeur = Path.Combine(Nouveau_dossier(), "Départs.xlsx")
-                     ' Nothing opens workbooks here: the program says so and keeps the file.
+                     ' The workbook is written, then handed to the program registered for it (none under Mono).
                      Oublier_fenetres_fermees()
-                     Repondre(Fichier(classeur), Bouton("OK"))
-                     f.ToolStripButton_Exporter_Excel_schema.PerformClick()
+                     Repondre(Fichier(classeur))
+                     Assert.IsType(Of ComponentModel.Win32Exception)(Record.Exception(Sub() f.ToolStripButton_Exporter_Excel_schema.PerformClick()))
                      Using wb As New XLWorkbook(classeur)
                          Dim feuille = wb.Worksheet("BD_DRANERO")
                          Dim colonnes = feuille.Row(1).CellsUsed().ToDictionary(Function(c) c.GetString(), Function(c) c.Address.ColumnNumber)
