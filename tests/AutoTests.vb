@@ -496,26 +496,7 @@ Public Class AutoTests
     End Sub
 
     <Fact>
-    Public Sub A14_closing_the_wizard_keeps_its_entries_and_leaves_the_drawing_as_it_was()
-        Executer(Sub()
-                     Dim avant As String = Nothing
-                     Dim chemin = Assistant(Sub(w)
-                                                avant = File.ReadAllText(Fenetre.OpenFileDialog_DWG.FileName)
-                                                w.TextBox_numero_affaire.Text = "AFF-A14"
-                                                Repondre(Bouton("No"))
-                                                w.ToolStripMenuItem8.PerformClick()
-                                                Assert.False(w.Visible)
-                                            End Sub)
-                     Assert.True(Fenetre.Visible)
-                     Assert.False(Fenetre.My_Form_Carnet_cable.Visible)
-                     Assert.Equal(avant, File.ReadAllText(chemin))
-                     Assert.Equal("AFF-A14", Fenetre.My_Form_Conception_AUTO.TextBox_numero_affaire.Text)
-                     Assert.Empty(Sans_reponse)
-                 End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub A14_the_wizard_shown_again_after_a_generation_and_closed_leaves_the_drawing_as_it_was()
+    Public Sub A14_closing_the_wizard_even_after_a_generation_keeps_its_entries_and_leaves_the_drawing_as_it_was()
         Executer(Sub()
                      Assistant(Sub(w)
                                    w.TabControl_Etape_gen.SelectedTab = w.TabPage4
@@ -527,16 +508,22 @@ Public Class AutoTests
                                    w.Button_Générer.PerformClick()
                                End Sub)
                      Assert.Contains("Taitement terminé", Messages)
-                     Messages.Clear()
+                     Messages.Clear() : Sans_reponse.Clear()
                      ' The wizard is shown again on another drawing, then left with "Fermer".
                      Dim avant As String = Nothing
                      Dim chemin = Assistant(Sub(w)
                                                 avant = File.ReadAllText(Fenetre.OpenFileDialog_DWG.FileName)
+                                                w.TextBox_numero_affaire.Text = "AFF-A14"
                                                 Repondre(Bouton("No"))
                                                 w.ToolStripMenuItem8.PerformClick()
+                                                Assert.False(w.Visible)
                                             End Sub)
+                     Assert.True(Fenetre.Visible)
+                     Assert.False(Fenetre.My_Form_Carnet_cable.Visible)
                      Assert.Equal(avant, File.ReadAllText(chemin))
                      Assert.DoesNotContain("Taitement terminé", Messages)
+                     Assert.Equal("AFF-A14", Fenetre.My_Form_Conception_AUTO.TextBox_numero_affaire.Text)
+                     Assert.Empty(Sans_reponse)
                  End Sub)
     End Sub
 
