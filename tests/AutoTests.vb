@@ -64,6 +64,17 @@ Public Class AutoTests
         Return chemin
     End Function
 
+    ''' <summary>Generates the drawing alone (no PDF, cable book, calculation file or opening): confirmed, .DRANERO not saved.</summary>
+    Private Shared Sub Generer_le_dessin_seul(w As Form_AUTO)
+        w.TabControl_Etape_gen.SelectedTab = w.TabPage4
+        w.CheckBox_imprimer_elec.Checked = False
+        w.CheckBox_creer_carnet_cable.Checked = False
+        w.CheckBox_creer_fichier_caneco.Checked = False
+        w.CheckBox_open_DWG.Checked = False
+        Repondre(Bouton("OK"), Bouton("No"))
+        w.Button_Générer.PerformClick()
+    End Sub
+
     Private Shared Function Elements(colonne As DataGridViewComboBoxColumn) As String()
         Return colonne.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function
@@ -498,15 +509,7 @@ Public Class AutoTests
     <Fact>
     Public Sub A14_closing_the_wizard_even_after_a_generation_keeps_its_entries_and_leaves_the_drawing_as_it_was()
         Executer(Sub()
-                     Assistant(Sub(w)
-                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage4
-                                   w.CheckBox_imprimer_elec.Checked = False
-                                   w.CheckBox_creer_carnet_cable.Checked = False
-                                   w.CheckBox_creer_fichier_caneco.Checked = False
-                                   w.CheckBox_open_DWG.Checked = False
-                                   Repondre(Bouton("OK"), Bouton("No"))
-                                   w.Button_Générer.PerformClick()
-                               End Sub)
+                     Assistant(AddressOf Generer_le_dessin_seul)
                      Assert.Contains("Taitement terminé", Messages)
                      Messages.Clear() : Sans_reponse.Clear()
                      ' The wizard is shown again on another drawing, then left with "Fermer".
@@ -756,13 +759,7 @@ Public Class AutoTests
                                        Repondre(Saisie("M" & i))
                                        w.Button_Ajouter.PerformClick()
                                    Next
-                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage4
-                                   w.CheckBox_imprimer_elec.Checked = False
-                                   w.CheckBox_creer_carnet_cable.Checked = False
-                                   w.CheckBox_creer_fichier_caneco.Checked = False
-                                   w.CheckBox_open_DWG.Checked = False
-                                   Repondre(Bouton("OK"), Bouton("No"))
-                                   w.Button_Générer.PerformClick()
+                                   Generer_le_dessin_seul(w)
                                End Sub)
                      Dim b = Blocs(chemin)
                      ' The nine meters take rows 1 to 9 of one "Les compteurs" folio; the boards follow on their own folios.
