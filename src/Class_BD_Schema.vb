@@ -274,7 +274,7 @@ Public Class Class_BD_Schema
     ''' Turns a relative point from the parameter grid into absolute drawing coordinates for the
     ''' protection of one distribution rail. The block name comes from the protection type and the
     ''' rail level. The visibility comes from the row's Column_Type_JDB cell. A relative point with
-    ''' a zero X or a zero Y counts as not found. A level other than Bas, Haut or Milieu is not
+    ''' both X and Y zero counts as not found. A level other than Bas, Haut or Milieu is not
     ''' handled either. In both cases no Return runs, so the caller gets the default Point3d, which
     ''' is the origin.
     ''' </summary>
@@ -292,7 +292,7 @@ Public Class Class_BD_Schema
         'recherche le point realtif sur la purge
         Dim point3d_relatif As Teigha.Geometry.Point3d = Bloc_recuperer_information_position_disjoncteur(str_Nom_bloc_JDB, str_Type_jdb, Class_Read_Save_Schema.Type_PTS_BLOCS_JDB.PROTECTION)
         'vérifier que le point3d n'est pas vide
-        If point3d_relatif.X <> 0 And point3d_relatif.Y <> 0 Then
+        If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
             Dim int_largeur_Folio As Double
             Using Class_Outils As New Class_Outils_Schema
@@ -323,7 +323,8 @@ Public Class Class_BD_Schema
     End Function
     ''' <summary>
     ''' Same lookup as the protection version, but it reads the FILS point of the rail block. The
-    ''' same zero-axis rule applies, and the result is the same origin when nothing matches.
+    ''' same rule applies (X and Y both zero means not found), and the result is the same origin
+    ''' when nothing matches.
     ''' </summary>
     Public Function Point_3D_Insertion_CONDUCTEURS_JDB_POSITION(ByVal db As Teigha.DatabaseServices.Database, _
                                                                ByRef DataGridView_Departs As DataGridView, _
@@ -340,7 +341,7 @@ Public Class Class_BD_Schema
         'recherche le point realtif sur la purge
         Dim point3d_relatif As Teigha.Geometry.Point3d = Bloc_recuperer_information_position_disjoncteur(str_Nom_bloc_JDB, str_Type_jdb, Class_Read_Save_Schema.Type_PTS_BLOCS_JDB.FILS)
         'vérifier que le point3d n'est pas vide
-        If point3d_relatif.X <> 0 And point3d_relatif.Y <> 0 Then
+        If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
             Dim int_largeur_Folio As Double
             Using Class_Outils As New Class_Outils_Schema
@@ -384,7 +385,7 @@ Public Class Class_BD_Schema
         'recherche le point realtif sur la purge
         Dim point3d_relatif As Teigha.Geometry.Point3d = Bloc_recuperer_information_position_disjoncteur(str_Nom_bloc_JDB, str_Type_jdb, Class_Read_Save_Schema.Type_PTS_BLOCS_JDB.AVAL_PROTECTION)
         'vérifier que le point3d n'est pas vide
-        If point3d_relatif.X <> 0 And point3d_relatif.Y <> 0 Then
+        If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
             Dim int_largeur_Folio As Double
             Using Class_Outils As New Class_Outils_Schema
