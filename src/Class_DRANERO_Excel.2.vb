@@ -13,14 +13,20 @@ Partial Public Class Class_DRANERO_Excel
     ''' <param name="MyDatagridview"></param>
     ''' <param name="adresse_save_excel"></param>
     Sub Schema_excel_note_de_calcul_suivant_départ(ByRef MyDatagridview As DataGridView, adresse_save_excel As String, name_file_dwg As String, db As Teigha.DatabaseServices.Database)
-        ' Any failing statement below is skipped and execution continues, so a failed open or cell
-        ' write does not stop the export.
+        ' Any failing statement below, except opening the file, is skipped and execution continues,
+        ' so a failed cell write does not stop the export.
         On Error Resume Next
 
         Dim note_calcul As New Class_Schema_Note_calcul
 
         'Ouvre le fichier Excel
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_save_excel)  'Ouvre le fichier défini par l'adresse
+        If Err.Number <> 0 Then
+            Dim erreur_ouverture As Exception = Err.GetException()
+            On Error GoTo 0
+            Throw erreur_ouverture
+        End If
 
         oXL.Visible = False 'Rend invisible l'application excel
         oXL.UserControl = False 'Empêche l'utilisateur du PC de piloter Excel
