@@ -148,7 +148,8 @@ Partial Public Class Class_DRANERO_Excel
                             ' Code 2 gives Courbe B and code 3 gives Courbe D. Any other code
                             ' leaves the curve empty, so a non-empty drawing type is marked
                             ' ERREUR.
-                            Dim magnetique As Integer = CInt(myDataSet.Tables("Circuits").Rows(Boo_trouver)("Magnetique").ToString)
+                            Dim magnetique As Integer = 0
+                            magnetique = CInt(myDataSet.Tables("Circuits").Rows(Boo_trouver)("Magnetique").ToString)
                             Dim str_caractéristique As String = ""
                             If magnetique = 2 Then
                                 str_caractéristique = "Courbe B"
