@@ -35,13 +35,14 @@ Partial Public Class Class_DRANERO_Excel
             'On vérifie si la cellule de la troisième colonne est vide
             var_contenu_cell = oSheet.Cells(1 + n, 3).Value
             If Not (var_contenu_cell = "") Then
+                bool_test_fin_colonne = False
                 'Créer une nouvelle ligne dans le datagridview
                 Dim newRowIndex As Integer = MyDatagridview.Rows.Add()      'la méthode Add retourne un intager que l'on sauvegarde dans newRowIndex
 
                 'Attribuer les valeurs des cellules du fichier Excel, dans chaque cellule de chaque colonne du datagridview
                 For j As Integer = 0 To MyDatagridview.ColumnCount - 1
                     'On obtient le nombre de colonnes du datagridview et donc l'endroit où s'arrête le deplacement de l'incrementation de la variable "j"  
-                    If Not (oSheet.Cells(1 + n, j + 1).Value = Nothing) Then
+                    If oSheet.Cells(1 + n, j + 1).Value IsNot Nothing Then
                         ' Grid column j takes Excel column j+1, so column 0 reads column A. Empty
                         ' Excel cells leave the new grid cell at its default.
                         MyDatagridview(j, newRowIndex).Value = oSheet.Cells(1 + n, j + 1).Value
@@ -50,8 +51,8 @@ Partial Public Class Class_DRANERO_Excel
 
                 'Sinon si pas de contenu dans la cellule : alors s'arrête la boucle
             Else
-                ' The flag is never reset in this method, so one empty cell in column C is skipped
-                ' and the second empty one met, even far below, ends the scan.
+                ' A non-empty cell in column C resets the flag, so only two empty cells in a row
+                ' end the scan.
                 If (bool_test_fin_colonne = True) Then
                     bool_valeur_not_vide = ""
                     Exit Do
