@@ -12,7 +12,8 @@ Partial Public Class Class_DRANERO_Excel
 
     Sub Importer_Carnet_cables_depuis_excel(ByRef MyDatagridview As DataGridView, ByVal adresse_open_excel As String)
         '* POUR IMPORTER CARNET CABLES DANS EXCEL
-        On Error Resume Next
+        On Error GoTo Erreur_importation
+        oWB = Nothing
 
         oWB = oXL.Workbooks.Open(adresse_open_excel)
         oXL.Visible = False
@@ -75,6 +76,12 @@ Partial Public Class Class_DRANERO_Excel
         oXL.DisplayAlerts = False
 
         MsgBox(My.Resources.Resources.Importations_éffectuées, MsgBoxStyle.Information, "DRANERO-BRASANIX")
+        Exit Sub
+
+Erreur_importation:
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "DRANERO-BRASANIX")
+        On Error Resume Next
+        If Not oWB Is Nothing Then oWB.Close(False)
 
     End Sub
 
