@@ -9,10 +9,10 @@ Partial Public Class Class_DRANERO_Excel
     Public oXL As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.ApplicationClass
 
     ''' <summary>
-    ''' This runs after the field initializer, so oXL holds this second instance.
+    ''' This runs after the field initializer, so oXL already holds an instance and none is created here.
     ''' </summary>
     Public Sub New()
-        oXL = New Microsoft.Office.Interop.Excel.ApplicationClass
+        If oXL Is Nothing Then oXL = New Microsoft.Office.Interop.Excel.ApplicationClass
     End Sub
 
 #Region "GESTION BASE EXCEL"
