@@ -65,7 +65,7 @@ Partial Public Class Class_DRANERO_Excel
                 ' A blank cell gives Nothing, which equals "" here, so the scan stops at the
                 ' first blank cell below. LigneMax is then the last filled row. If no blank is
                 ' found up to row 10001, LigneMax stays 0.
-                If (oSheet.Cells(i + 1, COL_EXCEL_DEPART).Value = "") Then
+                If (CStr(oSheet.Cells(i + 1, COL_EXCEL_DEPART).Value) = "") Then
                     LigneMax = i
                     Exit For
                 End If
