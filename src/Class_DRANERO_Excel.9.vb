@@ -19,7 +19,9 @@ Partial Public Class Class_DRANERO_Excel
     ''' </summary>
     Public Sub Nomenclature_a_partir_excel(ByRef DataGridView_Nomenclature As DataGridView, ByVal adresse_open As String)
         On Error Resume Next
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_open)
+        If Err.Number <> 0 OrElse oWB Is Nothing Then Exit Sub
         oXL.Visible = False
         oXL.UserControl = False
         oSheet = oWB.ActiveSheet
