@@ -128,7 +128,7 @@ Partial Public Class Class_DRANERO_Excel
                     ' An empty cell gives Nothing, and in VB Nothing = "" is True. The first blank
                     ' cell in column A ends the data. For example, if A1 to A5 are filled and A6
                     ' is empty, Int_max_ligne = 5, header row included.
-                    If ((oSheet.Cells(v + 1, 1).Value) = "") Then
+                    If (Convert.ToString(oSheet.Cells(v + 1, 1).Value) = "") Then
                         Int_max_ligne = v
                         Exit For
                     End If
@@ -202,7 +202,7 @@ Partial Public Class Class_DRANERO_Excel
                     'on parcours le datagridview pour cherche la ligne
                     For y As Integer = 0 To MyDatagridview.RowCount - 1
                         'cherche le mot clé
-                        If MyDatagridview.Item(MyDatagridview.Columns.Item(Str_dataUNIQUE).Index, y).Value.ToString = str_cellule_ligne_excel Then
+                        If Convert.ToString(MyDatagridview.Item(MyDatagridview.Columns.Item(Str_dataUNIQUE).Index, y).Value) = str_cellule_ligne_excel Then
                             For x As Integer = 0 To MyDatagridview.ColumnCount - 1
                                 If Tableau_Collonne(x) <> Nothing Then
                                     Dim Nx As Integer = Tableau_Collonne(x)
@@ -428,6 +428,7 @@ Partial Public Class Class_DRANERO_Excel
                     End If
 
                 Next
+                Form_JDB.Dispose()
             End If
         Next
 
