@@ -22,6 +22,7 @@ Public Class Class_Fichier_Ini
             xmldoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
         Catch exc As Exception
             MsgBox(exc.Message)
+            Return Str_retour_value
         End Try
 
         Dim ma_liste_de_noeuds As XmlNodeList
@@ -334,6 +335,7 @@ Public Class Class_Fichier_Ini
             xmldoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
         Catch exc As Exception
             MsgBox(exc.Message)
+            Return Str_retour_value
         End Try
 
         Dim ma_liste_de_noeuds As XmlNodeList

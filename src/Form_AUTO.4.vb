@@ -463,6 +463,13 @@ Partial Public Class Form_AUTO
         If Not OpenFileDialog_DRANERO.ShowDialog = Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
+        Try
+            Dim Fichier_projet As New System.Xml.XmlDocument
+            Fichier_projet.Load(OpenFileDialog_DRANERO.FileName)
+        Catch exc As Exception
+            MsgBox(exc.Message)
+            Exit Sub
+        End Try
 
         ' The opened path becomes the save path, so a later Save writes back to this file without
         ' asking.
