@@ -229,9 +229,6 @@ Public Class Class_Insertion_Modification_Schema : Implements IDisposable
                                         End Using
                                     End If
 
-                                    ' Str_Handle is set before the attribute refresh. If that
-                                    ' refresh throws, the caller still holds a handle whose
-                                    ' insertion was not committed.
                                     Str_Handle = AC8_Id.Handle.ToString
                                     'Actualisation des attributs
                                     Using Class_DRANERO_Teigha As New Class_DRANERO_Teigha
@@ -250,6 +247,7 @@ Public Class Class_Insertion_Modification_Schema : Implements IDisposable
                 AC5_trans.Commit()
             End Using
         Catch
+            Str_Handle = ""
 
         End Try
 
@@ -354,6 +352,7 @@ Public Class Class_Insertion_Modification_Schema : Implements IDisposable
                 AC5_trans.Commit()
             End Using
         Catch
+            Str_Handle = ""
 
         End Try
 
