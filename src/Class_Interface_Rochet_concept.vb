@@ -204,8 +204,8 @@ Public Class Class_Interface_Rochet_concept
         Form_Schema_Elec.Reperer()
         '___________________________________________________________________________________________________
         Dim Class_Input_output As New Class_Outils
-        ' When the drawing file is in use, saving is skipped without a message. The PDF step still
-        ' runs.
+        ' When the drawing file is in use, a message is shown and saving is skipped. The PDF step
+        ' still runs.
         If Class_Input_output.FileInUse(Str_Path_fichier_dwg_créer) = False Then
             Try
                 ' SaveAs with OriginalFileVersion keeps the format the database was opened in. A
@@ -214,6 +214,8 @@ Public Class Class_Interface_Rochet_concept
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
+        Else
+            MsgBox("Fichier DWG en cours d'utilisation, nous ne pouvons pas écraser le fichier", MsgBoxStyle.Information, "DRANERO-BrasaNix")
         End If
         Dim Str_Path_Fichier_PDF As String
         Str_Path_Fichier_PDF = Str_Path_fichier_dwg_créer
@@ -277,6 +279,7 @@ Public Class Class_Interface_Rochet_concept
             ' The first row of a new folio may be a departure with no board row before it on this
             ' page. In that case the board is drawn in pass-through form (Bool_traversant True)
             ' from the levels still remembered.
+            Int_decallage_ligne_en_cours = My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_POSITION", Int_row_en_cours).Value
             If My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_Type_Ligne", Int_row_en_cours).Value = My_Form_Automatique.Var_EXCEL_AMONT_ARRIVEE = True Then
                 Inserer_JDB(Int_row_en_cours, True)
             Else
@@ -438,7 +441,7 @@ Public Class Class_Interface_Rochet_concept
                     parametre_qui_a_ajouter_un_element_à_chaque_fois_dans_la_boucle_for = parametre_qui_a_ajouter_un_element_à_chaque_fois_dans_la_boucle_for + parametre_qui_a_ajouter_un_element_à_chaque_fois_dans_la_boucle_for_reference
                     ' The index is capped at 2, so every break after the second adds to the third
                     ' group instead of going out of the 3-element array.
-                    If compteur_case_tableau + 1 < 2 Then compteur_case_tableau = compteur_case_tableau + 1
+                    If compteur_case_tableau + 1 < 3 Then compteur_case_tableau = compteur_case_tableau + 1
                 End If
                 list_3_element(compteur_case_tableau) = list_3_element(compteur_case_tableau) & " " & Tableau_split(i)
             Next
@@ -612,7 +615,7 @@ Public Class Class_Interface_Rochet_concept
         If Str_type_ligne = My_Form_Automatique.Var_EXCEL_JDB_MILIEU = True Then
             'On cherche toutes les lignes entre le depart qui va sous le jdb milieu en cours et la ligne de depart sous le jdb aval
             For j = Int_row + 1 To My_Form_Automatique.DataGridView_jalrinia.Rows.Count - 1
-                If int_folio_en_cours = My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_FOLIO", Int_row).Value = True Then
+                If int_folio_en_cours = My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_FOLIO", j).Value = True Then
                     '______________________________
                     'Départ ROW j
                     '______________________________
@@ -648,7 +651,7 @@ Public Class Class_Interface_Rochet_concept
         If Str_type_ligne = My_Form_Automatique.Var_EXCEL_JDB_AVAL = True Then
             'On cherche toutes les lignes entre le depart qui va sous le jdb milieu en cours et la ligne de depart sous le jdb aval
             For j = Int_row + 1 To My_Form_Automatique.DataGridView_jalrinia.Rows.Count - 1
-                If int_folio_en_cours = My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_FOLIO", Int_row).Value = True Then
+                If int_folio_en_cours = My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_FOLIO", j).Value = True Then
                     If My_Form_Automatique.DataGridView_jalrinia.Item("Column_JALRINIA_Type_Ligne", j).Value = My_Form_Automatique.Var_EXCEL_DEPART_AVAL = True Then
                         Int_nombre_de_ligne_a_attendre_DEPART_aval = Int_nombre_de_ligne_a_attendre_DEPART_aval + 1
                     Else
