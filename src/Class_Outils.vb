@@ -182,13 +182,13 @@ Public Class Class_Outils
                            canvasWidth As Integer, canvasHeight As Integer)
         ' Every error is swallowed. A failure leaves no file and shows no message.
         Try
-            Dim _Image As System.Drawing.Image = System.Drawing.Image.FromFile(path)
+            Using _Image As System.Drawing.Image = System.Drawing.Image.FromFile(path)
 
             Dim originalW As Integer = _Image.Width
             Dim originalH As Integer = _Image.Height
 
-            Dim resized_image As System.Drawing.Image = New Bitmap(canvasWidth, canvasHeight)
-            Dim graphic_of_resized_image As Graphics = Graphics.FromImage(resized_image)
+            Using resized_image As System.Drawing.Image = New Bitmap(canvasWidth, canvasHeight)
+            Using graphic_of_resized_image As Graphics = Graphics.FromImage(resized_image)
 
             graphic_of_resized_image.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             graphic_of_resized_image.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -234,8 +234,9 @@ Public Class Class_Outils
                 resized_image.Save(save_path, eps(1), ep)
             Catch ex As Exception
             End Try
-            resized_image.Dispose()
-            _Image.Dispose()
+            End Using
+            End Using
+            End Using
         Catch e As Exception
         End Try
     End Sub
@@ -294,6 +295,7 @@ Public Class Class_Outils
                 End If
             Next
         Next
+        Myform_test.Dispose()
         'TRIER LE DATAGRIDVIEW OU VA EGALEMENT TRIER LA COLONNE DE TRI
         My_DataGridView.Sort(My_DataGridView.Columns("Sort"), System.ComponentModel.ListSortDirection.Ascending)
 
@@ -332,6 +334,7 @@ Public Class Class_Outils
                     int_column_max = MyDatagridview.SelectedCells(i).ColumnIndex
                 End If
             Next
+            ReDim array_liste(2, (int_row_max - int_row_min + 1) * (int_column_max - int_column_min + 1) - 1)
         End If
         Dim compteur_liste As Integer = 0
         ' Every visible cell in the bounding rectangle of the selection is copied, including
@@ -348,6 +351,7 @@ Public Class Class_Outils
                 End If
             Next
         Next
+        nbre_de_copie = compteur_liste - 1
         liste_copier = array_liste
     End Sub
     Public Sub Copier_Ligne_Datagridview(ByRef MyDatagridview As Windows.Forms.DataGridView,
@@ -470,7 +474,7 @@ Public Class Class_Outils
             End If
 
             'blindage
-            If int_ligne_boucle < MyDatagridview.RowCount And int_ligne_boucle >= 0 Then
+            If int_ligne_boucle < MyDatagridview.RowCount And int_ligne_boucle >= 0 And int_col_boucle < MyDatagridview.ColumnCount Then
                 Dim ty As Type = MyDatagridview.Columns(int_col_boucle).CellType
                 If ty.Name = "DataGridViewTextBoxCell" Then
                     If MyDatagridview(int_col_boucle, int_ligne_boucle).Style.BackColor <> Color.Gray Then
@@ -666,7 +670,7 @@ Public Class Class_Outils
                             liste_array_id(i_increment_donnee) = ligne_choix
                         End If
                     End If
-                    liste_array_id_acad(i_increment_donnee) = "DRANERO" & liste_array_id(i_increment_donnee) & DataGridView_Nomenclature.Item(Str_Nom_colonne_unique, DataGridView_Nomenclature.SelectedCells(i).RowIndex).Value.ToString
+                    liste_array_id_acad(i_increment_donnee) = "DRANERO" & liste_array_id(i_increment_donnee) & Convert.ToString(DataGridView_Nomenclature.Item(Str_Nom_colonne_unique, DataGridView_Nomenclature.SelectedCells(i).RowIndex).Value)
 
                     'PERMET DE FAIRE UNE LISTE DES ELEMENTS SUPPRIMES
                     Dim String_Test As String = ""
@@ -705,7 +709,7 @@ Public Class Class_Outils
                             Dim Right_str As String = Right(str, str.Length - 6)
                             ' The first row whose unique-column value matches is removed, and then
                             ' the search moves to the next key.
-                            If DataGridView_Nomenclature(Str_Nom_colonne_unique, j).Value.ToString = Right_str Then
+                            If Convert.ToString(DataGridView_Nomenclature(Str_Nom_colonne_unique, j).Value) = Right_str Then
                                 DataGridView_Nomenclature.Rows.RemoveAt(j)
                                 Exit For
                             End If
