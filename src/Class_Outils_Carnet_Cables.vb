@@ -448,7 +448,7 @@ Public Class Class_Outils_Carnet_Cables
         ' empty string. Checkbox columns are left alone.
         For ligne = 0 To DataGridView_Carnet_Cables.RowCount - 1
             For j = 0 To DataGridView_Carnet_Cables.ColumnCount - 1
-                If DataGridView_Carnet_Cables.Item(j, ligne).Value = Nothing Then
+                If DataGridView_Carnet_Cables.Item(j, ligne).Value Is Nothing Then
                     If DataGridView_Carnet_Cables.Columns.Item(j).GetType().Name <> "DataGridViewCheckBoxColumn" Then
                         DataGridView_Carnet_Cables.Item(j, ligne).Value = ""
                     End If
@@ -459,7 +459,7 @@ Public Class Class_Outils_Carnet_Cables
 
         Next
 
-
+        Form_Parametre_bloc_DRANERO.Dispose()
     End Sub
 
     ''' <summary>
@@ -656,7 +656,8 @@ Public Class Class_Outils_Carnet_Cables
     ''' Turns MText contents into plain text: \P becomes "#", braces are removed, and everything
     ''' from a backslash up to and including the next ";" is dropped. Example:
     ''' "{\fArial|b0;CABLE}\PW1" gives "CABLE#W1". A ";" outside a code is dropped too ("A;B" gives
-    ''' "AB"). If no ";" follows a backslash, the rest of the string is dropped. String.Replace is
+    ''' "AB"). The toggles \L, \l, \O, \o, \K and \k carry no ";" and are dropped alone; after any
+    ''' other backslash with no later ";", the rest of the string is dropped. String.Replace is
     ''' case-sensitive, so only upper-case \P becomes "#".
     ''' </summary>
     Private Function Mise_en_forme_texte(ByVal Str_Texte_model As String) As String
@@ -671,7 +672,11 @@ Public Class Class_Outils_Carnet_Cables
 
 
             If Str_Texte_model(i) = "\" Then
-                bool_selection_car = False
+                If i + 1 < Str_Texte_model.Length AndAlso "LlOoKk".IndexOf(Str_Texte_model(i + 1)) >= 0 Then
+                    i += 1
+                Else
+                    bool_selection_car = False
+                End If
             Else
 
                 If Str_Texte_model(i) = ";" Then
@@ -972,7 +977,7 @@ Public Class Class_Outils_Carnet_Cables
                 Str_Texte_Tenant_a_verifier = ""
                 Str_Texte_Tenant_modele = ""
             End If
-            If Str_Texte_Reperer_a_verifier.ToUpper & Str_Texte_Tenant_a_verifier.ToUpper = Str_Texte_Reperer_modele.ToUpper & Str_Texte_Tenant_modele.ToUpper Then
+            If Str_Texte_Reperer_a_verifier.ToUpper = Str_Texte_Reperer_modele.ToUpper And Str_Texte_Tenant_a_verifier.ToUpper = Str_Texte_Tenant_modele.ToUpper Then
                 bool_existe_rep_et_tenant = True
                 'dan un circuit existe déjà
                 'Importer attribut dan la datagridview carnet de cable
@@ -1021,6 +1026,7 @@ Public Class Class_Outils_Carnet_Cables
                         Dim Str_Name_variable As String = DataGridView_Liste_variable.Item("Column_Name", j).Value
                         Dim Str_Attribut_variable As String = DataGridView_Liste_variable.Item("Column_Attribut", j).Value
                         Dim Str_Liste_variable As String = DataGridView_Liste_variable.Item("Column_Liste", j).Value
+                        Str_Liste_variable = Traduction_equivalence_dranero(Str_Liste_variable)
                         Dim Position_Str_Name_bloc As Integer = InStr(Str_True_Name_bloc, Str_Name_variable, vbTextCompare)
 
                         If OBJREF_AttributeColec.Tag = Str_Attribut_variable And Position_Str_Name_bloc > 0 Then
@@ -1118,7 +1124,7 @@ Public Class Class_Outils_Carnet_Cables
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Using caBlock As BlockTable = db.BlockTableId.GetObject(OpenMode.ForRead)
 
-                Using btr As BlockTableRecord = DirectCast(db.CurrentSpaceId.GetObject(OpenMode.ForWrite, False, True), BlockTableRecord)
+                Using btr As BlockTableRecord = DirectCast(caBlock(BlockTableRecord.ModelSpace).GetObject(OpenMode.ForWrite, False, True), BlockTableRecord)
                     Try
                         For Each id As ObjectId In btr
                             Try
@@ -1162,6 +1168,7 @@ Public Class Class_Outils_Carnet_Cables
                 tr.Commit()
             End Using
         End Using
+        Form_Parametre_bloc_DRANERO.Dispose()
     End Sub
 
 
