@@ -409,7 +409,7 @@ Partial Public Class Class_Outils_Schema
     Public Sub Importations_informations_societe(ByVal db As Database, ByRef Str_nom_societe As String, ByRef Str_rue_societe As String, ByRef Str_ville_societe As String, ByRef Str_contact_societe As String)
         ' The form is only used for its DataGridView_Cartouche as a work table; it is never shown
         ' here.
-        Dim myform As New Form_Parametre_Schema
+        Using myform As New Form_Parametre_Schema
         Dim myclassini As New Class_Fichier_Ini
 
         ' The preset rows are loaded first, and the company block variables are appended after
@@ -426,6 +426,7 @@ Partial Public Class Class_Outils_Schema
 
         ' The ByRef arguments receive the extracted values.
         Importation_Valeur_SOCIETE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_nom_societe, Str_rue_societe, Str_ville_societe, Str_contact_societe)
+        End Using
 
     End Sub
     ''' <summary>
@@ -441,7 +442,7 @@ Partial Public Class Class_Outils_Schema
     ''' <param name="Str_numero_plan"></param>
     ''' <remarks></remarks>
     Public Sub Importations_informations_affaire(ByVal db As Database, ByRef Str_numero_affaire As String, ByRef Str_nom_client As String, ByRef Str_service_client As String, ByRef Str_titre_affaire As String, ByRef Str_ss_titre_affaire As String, ByRef Str_titre_plan As String, ByRef Str_ss_titre_plan As String, ByRef Str_numero_plan As String)
-        Dim myform As New Form_Parametre_Schema
+        Using myform As New Form_Parametre_Schema
         Dim myclassini As New Class_Fichier_Ini
 
         myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
@@ -456,6 +457,7 @@ Partial Public Class Class_Outils_Schema
 
         ' The ByRef arguments receive the extracted values.
         Importation_Valeur_AFFAIRE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_numero_affaire, Str_nom_client, Str_service_client, Str_titre_affaire, Str_ss_titre_affaire, Str_titre_plan, Str_ss_titre_plan, Str_numero_plan)
+        End Using
     End Sub
     ''' <summary>
     ''' Permet d'importer les infromations du nom et numero du folio    
@@ -514,7 +516,7 @@ Partial Public Class Class_Outils_Schema
     ''' <param name="Str_numero_plan"></param>
     ''' <remarks></remarks>
     Public Sub Mise_a_jour_informations_affaire(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_numero_affaire As String, ByVal Str_nom_client As String, ByVal Str_service_client As String, ByVal Str_titre_affaire As String, ByVal Str_ss_titre_affaire As String, ByVal Str_titre_plan As String, ByVal Str_ss_titre_plan As String, ByVal Str_numero_plan As String)
-        Dim myform As New Form_Parametre_Schema
+        Using myform As New Form_Parametre_Schema
         Dim myclassini As New Class_Fichier_Ini
         myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
         Ajouter_datagridview_varible_bloc_DRANERO_CARTOUCHE(myform.DataGridView_Cartouche)
@@ -525,6 +527,7 @@ Partial Public Class Class_Outils_Schema
         ' An empty handle writes to every block whose name matches a row, not just one title
         ' block.
         Teigha_Mise_a_jour_info(db, myform.DataGridView_Cartouche, "")
+        End Using
     End Sub
 
 End Class
