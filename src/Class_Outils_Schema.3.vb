@@ -608,7 +608,7 @@ Partial Public Class Class_Outils_Schema
     ''' </summary>
     Public Sub Mise_a_jour_informations_societe(ByVal db As Database, Str_Nom_societe As String, Str_Adresse As String, Str_code_postal As String, Str_contact As String)
 
-        Dim Form_changement_valeur_var_complexe As New Form_Parametre_Schema
+        Using Form_changement_valeur_var_complexe As New Form_Parametre_Schema
         Dim Class_appel_ini As New Class_Fichier_Ini
         Class_appel_ini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", Form_changement_valeur_var_complexe.DataGridView_Cartouche)
 
@@ -619,6 +619,7 @@ Partial Public Class Class_Outils_Schema
         ' The prepared grid is pushed into the drawing only after every company value has been
         ' placed in its row.
         Teigha_Mise_a_jour_info(db, Form_changement_valeur_var_complexe.DataGridView_Cartouche, "")
+        End Using
 
     End Sub
 
