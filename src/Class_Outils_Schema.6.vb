@@ -105,15 +105,15 @@ Partial Public Class Class_Outils_Schema
                 End If
             Next
         End If
-        ' Group i owns table i. Tours is set to i * 55, so the first row of group 2 lands at tours
-        ' 111, slot 001. Group 0 starts from -1, so its first row uses slot 000.
+        ' Group i owns table i. Tours is set to i * 55 - 1, so the first row of group 2 lands at tours
+        ' 110, slot 000. Group 0 starts from -1, so its first row uses slot 000.
         For i = 0 To UBound(str_ref)
             Dim str_borniers As String = str_ref(i)
             'si > 1 alors on met un nouveau page 
             If i > 0 Then
                 Page += 1
                 '55 valeurs par page 
-                tours = Page * 55
+                tours = Page * 55 - 1
             End If
             If str_borniers IsNot Nothing Then
                 For t As Integer = 0 To MyDatagridview.RowCount - 1
