@@ -67,7 +67,7 @@ Partial Public Class Class_Outils_Schema
             ' Columns are positional and are filled below in the order handle, X, Y, repere, name,
             ' equivalence.
             With tablo
-                .Columns.Add("0", GetType(Char))
+                .Columns.Add("0", GetType(String))
                 .Columns.Add("1", GetType(Double))
             End With
         Catch ex As Teigha.Runtime.Exception
@@ -83,7 +83,7 @@ Partial Public Class Class_Outils_Schema
             tablo.Rows.Add(My_DataGridView_Liste_Element.Item("Column_HANDEL", int_i).Value, My_DataGridView_Liste_Element.Item("Column_X", int_i).Value, My_DataGridView_Liste_Element.Item("Column_Y", int_i).Value, My_DataGridView_Liste_Element.Item("Column_Repere", int_i).Value, My_DataGridView_Liste_Element.Item("Column_Nom", int_i).Value, My_DataGridView_Liste_Element.Item("Column_Equivalence", int_i).Value)
         Next
 
-        tablo.DefaultView.Sort = "Column_X, Column_Y"
+        tablo.DefaultView.Sort = "[1], [2]"
 
 
         My_DataGridView_Liste_Element.DataSource = tablo
