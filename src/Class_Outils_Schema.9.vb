@@ -97,7 +97,7 @@ Partial Public Class Class_Outils_Schema
         Teigha_Creation_datagriview_liste_bloc(db, DatagridviewModele_Recherche_bloc,
                                                datagridview_liste_bloc, Type_element_a_reperer.PDG)
         'Création des presentations
-        If datagridview_liste_bloc.RowCount > 1 Then
+        If datagridview_liste_bloc.RowCount > 0 Then
             Création_des_presentations_en_fonction_block_modele_space(db, hDevice, lm, MyCombobox, datagridview_liste_bloc)
         Else
             MsgBox(My.Resources.Resources.Aucune_présentations_trouvées_, MsgBoxStyle.Information, "DRANERO-BRASANIX")
@@ -536,11 +536,11 @@ Partial Public Class Class_Outils_Schema
             If Mydatagridview_plan.Item("Column_CheckBox", i).Value = True Then
                 'Ne rien fair si mis en mode maintenance
                 Try
-                    ' A Gray row at the target position is stepped over. Reading past the last row
+                    ' Gray rows at the target position are stepped over. Reading past the last row
                     ' throws here and is ignored, and the bounds check below handles that case.
-                    If Mydatagridview_Depart.Item("NOM_DEPART", Index_premier_index_Mydatagridview_Depart + Numero_de_la_ligne).Style.BackColor = System.Drawing.Color.Gray Then
+                    Do While Mydatagridview_Depart.Item("NOM_DEPART", Index_premier_index_Mydatagridview_Depart + Numero_de_la_ligne).Style.BackColor = System.Drawing.Color.Gray
                         Numero_de_la_ligne = Numero_de_la_ligne + 1
-                    End If
+                    Loop
                 Catch
                 End Try
                 ' When destination rows run out, the import stops with a message and the rows
