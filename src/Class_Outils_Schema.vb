@@ -42,10 +42,10 @@ Partial Public Class Class_Outils_Schema
         Dim ds As New System.Data.DataSet
         Dim Nbre_column As Integer = 0
         ' If the dialog is cancelled, the dataset has no "Circuits" table. Every lookup then
-        ' returns -1, no row is changed, and each named row's TYPE is set to "xxx".
+        ' returns -1, no row is changed, and each named row whose TYPE is empty gets "xxx".
         If Form_Schema_Elec.OpenFileDialog_Acces.ShowDialog() = Windows.Forms.DialogResult.OK Then
             'Création connexion
-            Dim conn As New OleDbConnection
+            Using conn As New OleDbConnection
             'Paramétrage Connexion
             conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Form_Schema_Elec.OpenFileDialog_Acces.FileName
             'Ouverture de la BDD
@@ -57,11 +57,13 @@ Partial Public Class Class_Outils_Schema
             da.Fill(ds, "Circuits")
             'Fermeture BDD
             conn.Close()
+            End Using
             Nbre_column = ds.Tables("Circuits").Columns.Count
 
         End If
         Dim b_value_modifier As Boolean = False
         For i = 0 To Form_Schema_Elec.DataGridView_Départs.Rows.Count - 1
+            b_value_modifier = False
             Dim Str_repere As String = Form_Schema_Elec.DataGridView_Départs.Item("NOM_DEPART", i).Value
             ' A blank cell also equals Nothing in VB, so empty names are skipped. Continue For
             ' also skips the "xxx" fallback at the end of the loop body.
@@ -94,7 +96,7 @@ Partial Public Class Class_Outils_Schema
                 End If
             End If
             'Si aucune valeur De Table, permet d'éviter que la case reste vide pour ne pas avoir de problème
-            If Not b_value_modifier Then Form_Schema_Elec.DataGridView_Départs.Item("TYPE", i).Value = "xxx"
+            If Not b_value_modifier AndAlso Form_Schema_Elec.DataGridView_Départs.Item("TYPE", i).Value = "" Then Form_Schema_Elec.DataGridView_Départs.Item("TYPE", i).Value = "xxx"
         Next
     End Sub
 
