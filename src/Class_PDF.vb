@@ -151,6 +151,7 @@ Public Class Class_PDF
                                 prm.PageParams = pageColl
                                 Try
                                     Export_Import.ExportPDF(prm)
+                                    return_pdf = True
                                 Catch ex As Teigha.Runtime.Exception
                                     MsgBox(ex.Message)
                                 End Try
@@ -158,7 +159,6 @@ Public Class Class_PDF
                             ' Aborting discards any stylesheet changes, so exporting leaves the
                             ' drawing unchanged.
                             tr.Abort()
-                            return_pdf = True
                         End Using
                     End Using
                 End Using
