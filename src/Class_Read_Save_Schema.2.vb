@@ -67,7 +67,7 @@ Partial Public Class Class_Read_Save_Schema
                                             'I. LECTURE DES COLONNES DYNAMIQUES 
                                             Using Prop_collection As DynamicBlockReferencePropertyCollection = Bl_ref.DynamicBlockReferencePropertyCollection
 
-                                                For i_prop As Integer = 0 To Prop_collection.Count
+                                                For i_prop As Integer = 0 To Prop_collection.Count - 1
 
                                                     ' Type code 1 selects the properties whose allowed
                                                     ' values form a list. Each of those values becomes a
@@ -92,7 +92,7 @@ Partial Public Class Class_Read_Save_Schema
                                                                     Dim Str_Tab() As String = Str_values.Split("#")
                                                                     Str_values = Str_Tab(0)
 
-                                                                    If Str_values(Str_values.Length - 1) = " " Then Str_values = Str_values.Substring(0, Str_values.Length - 1)
+                                                                    If Str_values.Length > 0 AndAlso Str_values(Str_values.Length - 1) = " " Then Str_values = Str_values.Substring(0, Str_values.Length - 1)
 
                                                                 End If
                                                             End If
@@ -224,7 +224,7 @@ Partial Public Class Class_Read_Save_Schema
     Public Sub Mise_a_jour_Pts_blocs_JDB(ByRef DB As Database, ByVal Str_nom_bloc As String, ByRef Datagridview_Pts As DataGridView)
 
         Dim Columns_comobox As New DataGridViewComboBoxColumn
-        Insertion_attributs_dans_combobox(Form_Schema_Elec.db, Str_nom_bloc, Columns_comobox)
+        Insertion_attributs_dans_combobox(DB, Str_nom_bloc, Columns_comobox)
         Dim Str_visibilite As String = ""
 
         For i As Integer = 0 To Columns_comobox.Items.Count - 1
@@ -233,7 +233,7 @@ Partial Public Class Class_Read_Save_Schema
             ' Empty values are skipped.
             Str_visibilite = Columns_comobox.Items(i)
 
-            If Str_visibilite = "" Then Continue For
+            If Trim(Str_visibilite) = "" Then Continue For
 
             'Suppression de tous les blocs
             Using My_Class_Modification As New Class_Insertion_Modification_Schema
@@ -416,7 +416,7 @@ Partial Public Class Class_Read_Save_Schema
                                             'I. LECTURE DES COLONNES DYNAMIQUES 
                                             Using Prop_collection As DynamicBlockReferencePropertyCollection = Bl_ref.DynamicBlockReferencePropertyCollection
 
-                                                For i_prop As Integer = 0 To Prop_collection.Count
+                                                For i_prop As Integer = 0 To Prop_collection.Count - 1
 
                                                     If Prop_collection.Item(i_prop).PropertyTypeCode.ToString = "1" Then 'c'est une column
                                                         'TAILLE DES COLONNES
