@@ -99,7 +99,7 @@ Partial Public Class Class_Read_Save_Schema
                 End Using
             Else
                 If DataGridView_Départs.Item(Str_nom_colonne, Int_row).Value = "" = False Then
-                    If Bool_afficher_message = False Then MsgBox(My.Resources.Merci_de_renseigner_la_colonne, MsgBoxStyle.Information, "DRANERO-BRASANIX")
+                    If Bool_afficher_message = True Then MsgBox(My.Resources.Merci_de_renseigner_la_colonne, MsgBoxStyle.Information, "DRANERO-BRASANIX")
                     DataGridView_Départs.Item(Str_nom_colonne, Int_row).Value = ""
                 End If
             End If
@@ -227,7 +227,8 @@ Partial Public Class Class_Read_Save_Schema
                     End If
 
                 End If
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "DRANERO-BRASANIX")
             End Try
 
         End If
