@@ -579,7 +579,7 @@ sortie:
                     ' And evaluates both sides. UBound of an empty array is -1 and of a two-value
                     ' array is 1, so only properties with two or more allowed values count, and an
                     ' empty value is never returned.
-                    If Not pro.Value = "" And UBound(values) > 0 Then
+                    If Not CStr(pro.Value) = "" And UBound(values) > 0 Then
                         Valeur_Visiblite_bloc = pro.Value
                         ' Jumps past End Using, which still disposes Lst_BlockRef.
                         GoTo sortie
