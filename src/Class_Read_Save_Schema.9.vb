@@ -125,7 +125,7 @@ Partial Public Class Class_Read_Save_Schema
                                                     ' changed; Exit For stops after it.
                                                     Using pc As Teigha.DatabaseServices.DynamicBlockReferencePropertyCollection = Bloc_Ref.DynamicBlockReferencePropertyCollection
                                                         Dim nProp As Integer = pc.Count
-                                                        For i As Integer = 0 To nProp
+                                                        For i As Integer = 0 To nProp - 1
                                                             If pc.Item(i).PropertyTypeCode.ToString = "40" Then
                                                                 ' The dynamic property value is converted to
                                                                 ' Integer, so a fractional length loses its fraction
