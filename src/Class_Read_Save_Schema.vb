@@ -356,9 +356,13 @@ Partial Public Class Class_Read_Save_Schema
         ' ReadDwgFile requires.
         Dim ObjDB_destination As New Teigha.DatabaseServices.Database(False, False)
         ' The file is opened with sharing allowed, so a drawing already open elsewhere can still
-        ' be read. Under On Error Resume Next, a failed read does not stop the block updates
-        ' below.
+        ' be read. A failed read is reported and stops the import.
         ObjDB_destination.ReadDwgFile(Str_adresse_DWG, Teigha.DatabaseServices.FileOpenMode.OpenForReadAndAllShare, False, "", False)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description)
+            ObjDB_destination.Dispose()
+            Exit Sub
+        End If
 
         If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
             Using Class_Read_Save_Schema As New Class_Read_Save_Schema
@@ -384,7 +388,7 @@ Partial Public Class Class_Read_Save_Schema
             End Using
         End If
 
-        ObjDB_destination = Nothing
+        ObjDB_destination.Dispose()
 
     End Sub
 
