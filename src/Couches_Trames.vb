@@ -545,12 +545,12 @@ Public Class Class_Undo_Redo
 
         ' An empty history leaves the grid unchanged.
         If Not table_Save(0, 0) = Nothing Then
-            For i = 0 To UBound(table_Save)
+            For i = 0 To UBound(table_Save) + 1
 
                 ' Under Option Compare Text, comparing with Nothing is also true for "". The entry
-                ' just below the first empty slot is the most recent one, and slot 0 is known to
-                ' be filled, so i - 1 is never negative.
-                If table_Save(i, 0) = Nothing Then
+                ' just below the first empty slot (or the last slot when all are filled) is the most
+                ' recent one, and slot 0 is known to be filled, so i - 1 is never negative.
+                If i > UBound(table_Save) OrElse table_Save(i, 0) = Nothing Then
                     'supprimer l'undo datagridview Departs
                     Dim Index_ligne As Integer = table_Save(i - 1, 0)
                     Dim Index_colonne As Integer = table_Save(i - 1, 1)
