@@ -71,7 +71,7 @@ Public Class Dialog_Interface_jalrinia_concet
         For i As Integer = 0 To DataGridView_jalrinia.Rows.Count - 1
 
             If DataGridView_jalrinia("Column_JALRINIA_Raccordement", i).Value = Nothing Then Continue For
-            If DataGridView_jalrinia("Column_JALRINIA_Raccordement", i).Value = "" Then Continue For
+            If CStr(DataGridView_jalrinia("Column_JALRINIA_Raccordement", i).Value) = "" Then Continue For
 
             ' compte le nombre de . dans le raccordement.
             Dim int_nombre_de_point_de_raccordement As Integer = DataGridView_jalrinia("Column_JALRINIA_Raccordement", i).Value.ToString.Split(".").Count - 1
@@ -97,7 +97,7 @@ Public Class Dialog_Interface_jalrinia_concet
                 For j As Integer = 0 To DataGridView_jalrinia.Rows.Count - 1
                     If DataGridView_jalrinia("Column_JALRINIA_Raccordement", j).Value = Nothing Then Continue For
                     If j = i Then Continue For
-                    If DataGridView_jalrinia("Column_JALRINIA_Raccordement", j).Value.ToString.Contains(Str_recherche_raccordement & ".") Then
+                    If DataGridView_jalrinia("Column_JALRINIA_Raccordement", j).Value.ToString.StartsWith(Str_recherche_raccordement & ".") Then
                         If DataGridView_jalrinia("Column_JALRINIA_Raccordement", j).Value = DataGridView_jalrinia("Column_JALRINIA_Raccordement", i).Value Then Continue For
                         bool_trouver = True
                         Exit For
@@ -128,7 +128,7 @@ Public Class Dialog_Interface_jalrinia_concet
                     DataGridView_jalrinia("Column_JALRINIA_Type_Ligne", i).Value = Var_EXCEL_JDB_MILIEU
                     Str_JBD_encours = "MILIEU"
                     Int_ROW_JDB_encours_milieu = i
-                    Int_ROW_JDB_encours_aval = 0
+                    Int_ROW_JDB_encours_aval = -1
                     bool_je_suis_dans_une_jdb = True
                 Else
                     ' je suis Aval
@@ -150,7 +150,7 @@ Public Class Dialog_Interface_jalrinia_concet
                             DataGridView_jalrinia("Column_JALRINIA_Type_Ligne", i).Value = Var_EXCEL_JDB_MILIEU
                             Str_JBD_encours = "MILIEU"
                             Int_ROW_JDB_encours_milieu = i
-                            Int_ROW_JDB_encours_aval = 0
+                            Int_ROW_JDB_encours_aval = -1
                             bool_je_suis_dans_une_jdb = True
                         End If
                     End If
@@ -428,6 +428,7 @@ Public Class Dialog_Interface_jalrinia_concet
             ' the drawing is built. They are set back once the call returns.
             Form_Schema_Elec.Bool_mise_a_jour_dwg = False
             Form_Schema_Elec.Enabled = False
+            Try
             Dim Creation_schema As New Class_Interface_Rochet_concept
 
             Creation_schema.Importer(Form_Schema_Elec.My_Form_JALRINIA)
@@ -435,9 +436,11 @@ Public Class Dialog_Interface_jalrinia_concet
             Creation_schema.Creation_Schema_EXCEL_JALRINIA(DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
 
 
+            Finally
             Form_Schema_Elec.Enabled = True
             Form_Schema_Elec.Bool_mise_a_jour_dwg = True
             Form_Schema_Elec.Bool_afficher_message = True
+            End Try
 
             Maj_texte_information_logiciel("FIN GENERATION DWG : " & DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
             RichTextBox_Info_Commande_1.Clear()
@@ -521,8 +524,8 @@ Public Class Dialog_Interface_jalrinia_concet
                 End If
 
                 ' bug si dossier
-                If Str_extention = "" Then
-                    ' A dropped item with no extension is read as a folder. Only its top-level
+                If Str_extention = "" AndAlso Directory.Exists(Fichier) Then
+                    ' A dropped folder with no extension is opened. Only its top-level
                     ' .xlsx files are added.
                     Dim Di As New DirectoryInfo(Fichier)
                     For Each info In Di.GetFiles
@@ -547,10 +550,10 @@ Public Class Dialog_Interface_jalrinia_concet
 
         DataGridView_Liste_fichier_excel(Column_Path_Excel.Index, int_NEW).Value = Str_path
         DataGridView_Liste_fichier_excel(Column_Nom_fichier_excel.Index, int_NEW).Value = Str_filename
-        DataGridView_Liste_fichier_excel(Column_Nom_fichier_Génerer.Index, int_NEW).Value = Str_filename.Replace(".xlsx", ".dwg")
+        DataGridView_Liste_fichier_excel(Column_Nom_fichier_Génerer.Index, int_NEW).Value = Path.ChangeExtension(Str_filename, ".dwg")
         ' The DWG path is the Excel path with .xlsx swapped for .dwg, so each drawing is written
         ' beside its sheet.
-        DataGridView_Liste_fichier_excel(Column_Path_DWG.Index, int_NEW).Value = Str_path.Replace(".xlsx", ".dwg")
+        DataGridView_Liste_fichier_excel(Column_Path_DWG.Index, int_NEW).Value = Path.ChangeExtension(Str_path, ".dwg")
     End Sub
     Private Sub DataGridView_Liste_fichier_excel_DragEnter(sender As Object, e As DragEventArgs) Handles DataGridView_Liste_fichier_excel.DragEnter
         ' Only file drops get an effect; anything else is refused before DragDrop fires.
