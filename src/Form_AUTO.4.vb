@@ -115,7 +115,7 @@ Partial Public Class Form_AUTO
         Next i2
 
         For i2 = 0 To Me.DataGridView_BAES.RowCount - 1
-            If Me.DataGridView_BAES.Item("Column_BAES_ECL", i2).Style.BackColor = Color.LightCoral Then
+            If Me.DataGridView_BAES.Item("Column_BAES_ECL", i2).Style.BackColor = Color.LightCoral AndAlso Not Me.DataGridView_BAES.Item("Column_BAES_ECL", i2).Value = "" Then
                 Me.DataGridView_BAES.Item("Column_BAES_ECL", i2).Style.BackColor = Me.DataGridView_BAES.Item("Column_BAES_Cable", i2).Style.BackColor
             End If
         Next i2
