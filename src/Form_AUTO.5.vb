@@ -175,7 +175,7 @@ Partial Public Class Form_AUTO
                 DataGridView_Protection.Item("Column_Position", j).Value = My.Resources.SCH_SOUS_GENERAL
             ElseIf DataGridView_Protection.Item(Column_compteurs.Index, j).Value = "" Then
                 DataGridView_Protection.Item("Column_Position", j).Value = My.Resources.SCH_SOUS_GENERAL
-            ElseIf DataGridView_Protection.Item("Column_Nom_JDB", j).Value.ToString.Contains("JDB SOUS COMPTEUR") Then
+            ElseIf DataGridView_Protection.Item("Column_Nom_JDB", j).Value IsNot Nothing AndAlso DataGridView_Protection.Item("Column_Nom_JDB", j).Value.ToString.Contains("JDB SOUS COMPTEUR") Then
                 DataGridView_Protection.Item("Column_Position", j).Value = My.Resources.SCH_COMPTEUR
             Else
                 DataGridView_Protection.Item("Column_Position", j).Value = My.Resources.SCH_SOUS_COMPTEUR
@@ -223,6 +223,7 @@ Partial Public Class Form_AUTO
         If DataGridView_Départs.SelectedCells.Count = 1 Then
             If MsgBox("Confirmer le déplacement de cette ligne vers le tableau BAES", vbOKCancel, "DRANERO-BrasaNix") = vbOK Then
                 Dim Index_remove As Integer = DataGridView_Départs.SelectedCells(0).RowIndex
+                If DataGridView_Départs.Rows(Index_remove).IsNewRow Then Exit Sub
                 Dim nr As Integer = DataGridView_BAES.Rows.Add()
                 DataGridView_BAES.Item(Column_BAES_Nom.Index, nr).Value = DataGridView_Départs.Item("NOM_DEPART", Index_remove).Value
                 DataGridView_BAES.Item(Column_BAES_Cable.Index, nr).Value = DataGridView_Départs.Item("CABLE", Index_remove).Value
@@ -243,7 +244,7 @@ Partial Public Class Form_AUTO
                     If Not DataGridView_Départs.SelectedCells(n).Value = Nothing Then
                         ' Contains and Replace are case-sensitive here despite Option Compare
                         ' Text. Any cell that is replaced becomes a String.
-                        If DataGridView_Départs.SelectedCells(n).Value.ToString.Contains(form.TextBox_rechercher.Text) Then
+                        If form.TextBox_rechercher.Text.Length > 0 AndAlso DataGridView_Départs.SelectedCells(n).Value.ToString.Contains(form.TextBox_rechercher.Text) Then
                             DataGridView_Départs.SelectedCells(n).Value = DataGridView_Départs.SelectedCells(n).Value.ToString.Replace(form.TextBox_rechercher.Text, form.TextBox_remplacer.Text)
                         End If
                     End If
@@ -253,7 +254,7 @@ Partial Public Class Form_AUTO
                 For y = 0 To DataGridView_Départs.Rows.Count - 1
                     For x = 0 To DataGridView_Départs.Columns.Count - 1
                         If Not DataGridView_Départs(x, y).Value = Nothing Then
-                            If DataGridView_Départs(x, y).Value.ToString.Contains(form.TextBox_rechercher.Text) Then
+                            If form.TextBox_rechercher.Text.Length > 0 AndAlso DataGridView_Départs(x, y).Value.ToString.Contains(form.TextBox_rechercher.Text) Then
                                 DataGridView_Départs(x, y).Value = DataGridView_Départs(x, y).Value.ToString.Replace(form.TextBox_rechercher.Text, form.TextBox_remplacer.Text)
                             End If
                         End If
