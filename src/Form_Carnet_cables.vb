@@ -50,6 +50,7 @@ Public Class Form_Carnet_cables
 
             End If
         End If
+        My_dialog_importer.Dispose()
     End Sub
 
     Private Sub Creer_carnet_cable_depuis_plsbrasanix_dwg()
@@ -103,6 +104,7 @@ Public Class Form_Carnet_cables
             ' buildDefaultDrawing must be False for a Database that ReadDwgFile will fill.
             ' FileShare.ReadWrite lets the file be read while another program has it open.
             Dim database As New Teigha.DatabaseServices.Database(False, False)
+            Try
             database.ReadDwgFile(OpenFileDialog_DWG.FileName, IO.FileShare.ReadWrite, False, Nothing)
             Dim My_dialog_liste_bloc As New Dialog_Liste_bloc
             My_dialog_liste_bloc.Load_DB(database)
@@ -120,8 +122,11 @@ Public Class Form_Carnet_cables
                     End If
                 End If
             End If
+            My_dialog_liste_bloc.Dispose()
+            Finally
             ' The database is disposed whether or not the block dialog was confirmed.
             database.Dispose()
+            End Try
         End If
 
 
@@ -362,6 +367,7 @@ Public Class Form_Carnet_cables
 
                 DataGridView_Carnet_Cables.AutoResizeColumns()
             End If
+            Dialog_texte.Dispose()
         End If
 
     End Sub
@@ -508,6 +514,7 @@ Public Class Form_Carnet_cables
             Form_Schema_Elec.My_Form_Conception_AUTO.Afficher_all_depart()
             Form_Schema_Elec.My_Form_Conception_AUTO.DataGridView_Départs.AutoResizeColumns()
         End If
+        Dialog_correspondance_tableau.Dispose()
     End Sub
 
     Private Sub ImporterLesBAESSélectionnéesToolStripMenuItem_Click(sender As Object, e As EventArgs)
@@ -704,10 +711,10 @@ Public Class Form_Carnet_cables
             For compt_My_dataview_Depart As Integer = 0 To My_datagridview_Depart.RowCount - 1
                 Dim Valeur_Name_Compare As String = CStr(My_datagridview_Depart.Item("NOM_DEPART", compt_My_dataview_Depart).Value)
                 If Valeur_Name_Compare = Nothing Then Valeur_Name_Compare = ""
-                If Valeur_Name_Compare <> "" Then
+                If Valeur_Name_Compare <> "" AndAlso Name_column_Name <> "" Then
                     For compt_Carnet_Cables As Integer = 0 To DataGridView_Carnet_Cables.RowCount - 1
                         ' Item() is called with Name_column_Name as it stands, so "Nom du départ"
-                        ' must be mapped to an existing column before this runs.
+                        ' must name an existing column; while it is unmapped nothing is compared.
                         If DataGridView_Carnet_Cables.Item(Name_column_Name, compt_Carnet_Cables).Value = Valeur_Name_Compare Then
                             'la on met la cellule en vert clair : 
                             DataGridView_Carnet_Cables.Item(Name_column_Name, compt_Carnet_Cables).Style.BackColor = Color.LightGreen
@@ -718,6 +725,7 @@ Public Class Form_Carnet_cables
             Next
 
         End If
+        Dialog_correspondance_tableau.Dispose()
 
     End Sub
 
