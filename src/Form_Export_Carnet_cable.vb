@@ -49,7 +49,7 @@ Public Class Form_Export_Carnet_cable
 
     Private Sub Button_ouvrir_Click(sender As Object, e As EventArgs) Handles Button_ouvrir.Click
         If OpenFileDialog_DWG.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim Form_Liste_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc
+            Using Form_Liste_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc
             Using db As New Database(False, False)
                 db.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, vbNullString)
                 Form_Liste_bloc.Load_DB(db)
@@ -59,6 +59,7 @@ Public Class Form_Export_Carnet_cable
                     str_Nom_bloc = Form_Liste_bloc.ComboBox1.Text
                 End If
                 db.Dispose()
+            End Using
             End Using
         End If
     End Sub
