@@ -149,7 +149,7 @@ Public Class Form_JDB_Schema_Elec
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval, False)
             Else
-                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_aval, False)
+                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_1", combo_jdb_aval, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_aval, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_3", combo_jdb_aval, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", combo_jdb_aval, False)
@@ -159,7 +159,7 @@ Public Class Form_JDB_Schema_Elec
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_aval_arriver_folio, False)
             Else
-                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_aval_arriver_folio, False)
+                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_1", combo_jdb_aval_arriver_folio, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_aval_arriver_folio, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_3", combo_jdb_aval_arriver_folio, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", combo_jdb_aval_arriver_folio, False)
@@ -169,7 +169,7 @@ Public Class Form_JDB_Schema_Elec
             If Form_Schema_Elec.My_Form_Parametre.CheckBox_BD_Unifiliare.Checked = True Then
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_0", combo_jdb_nom_jdb, False)
             Else
-                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_nom_jdb, False)
+                classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_1", combo_jdb_nom_jdb, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_2", combo_jdb_nom_jdb, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_3", combo_jdb_nom_jdb, False)
                 classe.Insertion_attributs_dans_combobox(Form_Schema_Elec.db, "DRANERO_JDB_AVAL_4", combo_jdb_nom_jdb, False)
@@ -657,6 +657,7 @@ Public Class Form_JDB_Schema_Elec
     ''' CellMouseClick runs for the same click.
     ''' </summary>
     Private Sub DataGridView_JDB_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView_JDB.CellClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         Using classe As New Class_Read_Save_Schema
 
             classe.DataGridView_JDB_CLICK(Form_Schema_Elec.db, DataGridView_JDB, e.RowIndex, DataGridView_JDB.Columns(e.ColumnIndex).Name)
