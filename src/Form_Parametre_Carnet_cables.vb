@@ -73,7 +73,9 @@ Public Class Form_Parametre_Carnet_cables
         Try
             ' If the stored path is missing or not a readable image, the key is reset to the model
             ' logo. The picture box is not refilled in this call.
+            Dim Ancien_Logo As Image = PictureBox_Logo.Image
             PictureBox_Logo.Image = Image.FromFile(Data_Ini_data.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO"))
+            If Ancien_Logo IsNot Nothing Then Ancien_Logo.Dispose()
         Catch ex As System.Exception
             Effacer_Logo()
         End Try
@@ -127,18 +129,22 @@ Public Class Form_Parametre_Carnet_cables
         End If
 
         Dim Db1 As Database = New Database(False, False)
+        Try
         ' Db1 must stay open until the import below is done, because the import reads from it.
         Db1.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
 
-        Dim dial As New Dialog_Liste_bloc
+        Using dial As New Dialog_Liste_bloc
         dial.Load_DB(Db1)
         If dial.ShowDialog() = DialogResult.OK Then
             Using Data As New Class_Outils_Carnet_Cables
                 Data.Importer_attribut_bloc_Datagriview_Liste_variable(DataGridView_Liste_variable, Db1, dial.ComboBox1.Text, 1, 0, 2)
             End Using
         End If
+        End Using
 
+        Finally
         Db1.Dispose()
+        End Try
 
     End Sub
 
