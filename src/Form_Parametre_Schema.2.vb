@@ -133,7 +133,9 @@ Partial Public Class Form_Parametre_Schema
         Try
             ' On a missing or unreadable file, the stored path is reset to the template logo, and
             ' the box keeps whatever image it showed before.
+            Dim Ancienne_Image As Image = PictureBox_Logo.Image
             PictureBox_Logo.Image = Image.FromFile(Fichier_INI.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO"))
+            If Ancienne_Image IsNot Nothing Then Ancienne_Image.Dispose()
         Catch
             Effacer_Logo()
         End Try
@@ -180,35 +182,46 @@ Partial Public Class Form_Parametre_Schema
     ''' </summary>
     Private Sub Button_Save_MON_model_Click(sender As Object, e As EventArgs) Handles Button_Save_MON_model.Click
         Dim Fichier As New Class_Fichier_Ini
+        Dim Sauvegarde_OK As Boolean = True
         Try
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "DEBUT_REPERAGE", NumericUpDown_debut_Reperage.Value.ToString)
         Catch
+            Sauvegarde_OK = False
         End Try
         Try
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "AVIS", CheckBox_AVIS.Checked.ToString)
         Catch
+            Sauvegarde_OK = False
         End Try
 
         Try
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "UNIFILAIRE", CheckBox_BD_Unifiliare.Checked)
         Catch
+            Sauvegarde_OK = False
         End Try
         Try
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "TRIE_CARNET_CABLE", ComboBox_Trie_pour_carnet_cable.Text)
         Catch
+            Sauvegarde_OK = False
         End Try
 
         Try
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "SUP_ESPACE", CheckBox_Supprimer_espace_borne.Checked)
         Catch
+            Sauvegarde_OK = False
         End Try
 
         Try
             ' Written even when the combo box is hidden, so it keeps whatever value was loaded.
             Fichier.Function_Save_Valeur_Fichier_INI_XML("PARAMETRES-DIVERS", "TRIE_BORNIERS", ComboBox_trier_bornes.Text)
         Catch
+            Sauvegarde_OK = False
         End Try
 
-        MsgBox("Sauvegarde éfectuée", MsgBoxStyle.Information, "DRANERO-BrasaNix")
+        If Sauvegarde_OK Then
+            MsgBox("Sauvegarde éfectuée", MsgBoxStyle.Information, "DRANERO-BrasaNix")
+        Else
+            MsgBox("Erreur lors de la sauvegarde", MsgBoxStyle.Critical, "DRANERO-BrasaNix")
+        End If
     End Sub
 End Class
