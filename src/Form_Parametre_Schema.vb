@@ -19,12 +19,12 @@ Partial Public Class Form_Parametre_Schema
             ' The database is built empty, without a default drawing, so that ReadDwgFile can fill
             ' it from the chosen file.
             My_new_db = New Teigha.DatabaseServices.Database(False, False)
+            Try
             ' The file is opened read-only and shared, so other programs may keep it open while
             ' the blocks are read.
             My_new_db.ReadDwgFile(OpenFileDialog_DWG.FileName, Teigha.DatabaseServices.FileOpenMode.OpenForReadAndAllShare, False, Nothing)
 
-            Dim My_Form_list_bloc As Dialog_Liste_bloc
-            My_Form_list_bloc = New Dialog_Liste_bloc()
+            Using My_Form_list_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc()
             ' The block list is filled from the database just read, so the file must be loaded
             ' before the dialog opens.
             My_Form_list_bloc.Load_DB(My_new_db)
@@ -38,8 +38,11 @@ Partial Public Class Form_Parametre_Schema
                     My_Outil_Carnet_Cables.Importer_attribut_bloc_Datagriview_Liste_variable(My_Datagridview, My_new_db, My_Form_list_bloc.ComboBox1.Text, 1, 0, 2)
                 End Using
             End If
+            End Using
+            Finally
             ' libération
             My_new_db.Dispose()
+            End Try
         End If
 
     End Sub
