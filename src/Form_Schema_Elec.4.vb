@@ -186,6 +186,7 @@ Partial Public Class Form_Schema_Elec
             If Bool_fermer_appli_declare = True Then
                 Me.Close()
                 Bool_lancement_ok = False
+                Exit Sub
             End If
 
             Dim CLASS_VALIDATION_var As New Class_Validation
@@ -198,7 +199,9 @@ Partial Public Class Form_Schema_Elec
                 TextBox_Logo.Text = str_chemin_logo_SCHEMA_ELEC
                 Try
                     ' Image.FromFile keeps the file locked for as long as the image is alive.
-                    PictureBox_logo.Image = Image.FromFile(str_chemin_logo_SCHEMA_ELEC)
+                    Dim img_logo As Image = Image.FromFile(str_chemin_logo_SCHEMA_ELEC)
+                    If PictureBox_logo.Image IsNot Nothing Then PictureBox_logo.Image.Dispose()
+                    PictureBox_logo.Image = img_logo
                 Catch
 
                 End Try
@@ -236,7 +239,7 @@ Partial Public Class Form_Schema_Elec
         End If
         '***************
 
-        If File.Exists(Str_adresse_logo) = False Then
+        If File.Exists(Str_adresse_logo) = True Then
 
             '***************
             ' importation dans le dwg le logo
