@@ -277,7 +277,7 @@ Partial Public Class Form_Schema_Elec
             Exit Function
         End If
 
-        If InStr(Str_description.ToUpper, "TETRA") <> 0 Then
+        If InStr(RemoveDiacritics(Str_description).ToUpper, "TETRA") <> 0 Then
             Mise_en_forme_Commentaire_pour_verif = "Tétra"
             Exit Function
         End If
@@ -562,7 +562,10 @@ Partial Public Class Form_Schema_Elec
     Sub Nouveau()
         Active_Progress_bar()
         Dim Msg_result As MsgBoxResult = Proposer_Enregistrement()
-        If Msg_result = MsgBoxResult.Cancel Then Exit Sub
+        If Msg_result = MsgBoxResult.Cancel Then
+            Arret_Progress_bar()
+            Exit Sub
+        End If
         ''''''''''''''''''''''''''''''''''''''''
         Bool_New_fichier_dwg = True
         Dim Bool_ok As Boolean = False
