@@ -525,9 +525,8 @@ Partial Public Class Form_Schema_Elec
 
     Private Sub Nouveau_FOLIO_ToolStripButton_Click(sender As Object, e As EventArgs) Handles Nouveau_FOLIO_ToolStripButton_Ajouter.Click
         If bool_open_dwg Then
-            If ToolStripTextBox_Nbre_folio.Text <> "" Then
-                ' The text converts implicitly and only empty text is screened, so text that
-                ' cannot be read as a number raises an InvalidCastException here.
+            If IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then
+                ' The text converts implicitly; text that cannot be read as a number inserts nothing.
                 Dim Int_nbr_folio As Integer = ToolStripTextBox_Nbre_folio.Text
                 Bool_modification_du_dwg = True
                 Création_folios_ou_pdg_ou_sommaire_ou_carnet_cables(Class_Outils_Schema.Type_element_a_reperer.Folios, Int_nbr_folio)

@@ -249,7 +249,8 @@ Partial Public Class Form_Schema_Elec
 
         If bool_open_dwg = True Then
 
-            ' CInt throws on an empty or non-numeric folio count, so the box must hold an integer.
+            ' An empty or non-numeric folio count inserts nothing.
+            If Not IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then Exit Sub
             Dim Nbre_folio As Integer = CInt(ToolStripTextBox_Nbre_folio.Text)
 
             Bool_modification_du_dwg = True
@@ -267,6 +268,7 @@ Partial Public Class Form_Schema_Elec
 
         If bool_open_dwg = True Then
 
+            If Not IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then Exit Sub
             Dim Nbre_folio As Integer = CInt(ToolStripTextBox_Nbre_folio.Text)
 
             Bool_modification_du_dwg = True
@@ -284,6 +286,7 @@ Partial Public Class Form_Schema_Elec
         If bool_open_dwg = True Then
 
 
+            If Not IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then Exit Sub
             Dim Nbre_folio As Integer = CInt(ToolStripTextBox_Nbre_folio.Text)
 
             Bool_modification_du_dwg = True
@@ -326,7 +329,9 @@ Partial Public Class Form_Schema_Elec
         TextBox_ss_titre_affaire.Text = "A"
         ' When field 9 holds the extension it is the whole plan title. Otherwise fields 9 and 10
         ' are joined again with the dash that split them, and ".dwg" is stripped from both.
-        If tab(9).Contains(".dwg") Then
+        If tab(9) Is Nothing Then
+            TextBox_titre_plan.Text = ""
+        ElseIf tab(9).Contains(".dwg") Then
             TextBox_titre_plan.Text = tab(9).Replace(".dwg", "")
         Else
             TextBox_titre_plan.Text = tab(9).Replace(".dwg", "") & "-" & tab(10).Replace(".dwg", "")

@@ -417,6 +417,7 @@ Partial Public Class Form_Schema_Elec
         If bool_open_dwg = False Then
             Exit Sub
         End If
+        If Not IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then Exit Sub
         Dim Nbre_de_folio_multiple As Integer = CInt(ToolStripTextBox_Nbre_folio.Text)
         Bool_modification_du_dwg = True
         Création_folios_ou_pdg_ou_sommaire_ou_carnet_cables(Class_Outils_Schema.Type_element_a_reperer.bornier, Nbre_de_folio_multiple)
