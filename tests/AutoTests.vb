@@ -348,6 +348,13 @@ Public Class AutoTests
                                    w.RechercherRemplacerToolStripMenuItem.PerformClick()
                                    Assert.Equal({"LUM-1", "E-2"}, Valeurs(g, "NOM_DEPART"))
                                    Assert.Equal({"LUM hall", "LUM quai"}, Valeurs(g, "DESCRIPTION"))
+                                   ' An empty search text changes nothing.
+                                   Repondre(Remplir(Of Dialog_recherch_remplace)(Sub(d)
+                                                                                     d.RadioButton_tout_tableau.Checked = True
+                                                                                     d.TextBox_remplacer.Text = "X"
+                                                                                 End Sub))
+                                   w.RechercherRemplacerToolStripMenuItem.PerformClick()
+                                   Assert.Equal({"LUM-1", "E-2"}, Valeurs(g, "NOM_DEPART"))
                                End Sub)
                      Assert.Empty(Sans_reponse)
                  End Sub)
@@ -393,6 +400,12 @@ Public Class AutoTests
                                    w.DéplacerVersTableauBAESToolStripMenuItem.PerformClick()
                                    Assert.Contains("Merci de sélectionner une seul celleule", Messages)
                                    Assert.Equal(1, Valeurs(g, "NOM_DEPART").Length)
+                                   ' The grid's empty new row moves nothing.
+                                   g.ClearSelection()
+                                   g.CurrentCell = g("DESCRIPTION", g.NewRowIndex)
+                                   Repondre(Bouton("OK"))
+                                   w.DéplacerVersTableauBAESToolStripMenuItem.PerformClick()
+                                   Assert.Equal({"BAES1"}, Valeurs(b, "Column_BAES_Nom"))
                                End Sub)
                      Assert.Empty(Sans_reponse)
                  End Sub)
@@ -442,7 +455,11 @@ Public Class AutoTests
                                    Dim g = w.DataGridView_Départs
                                    Dim r = Depart(w, "CVC", "C1", "Clim", "Tétra", "5G6")
                                    g("PUISSANCE", r).Value = "6kW"
+                                   ' Departures without a description are not read back, but the ones after them are.
+                                   Depart(w, "JDB GENERAL", "D1", "")
                                    Depart(w, "JDB GENERAL", "D2", "Prises")
+                                   Depart(w, "JDB GENERAL", "D3", "")
+                                   Depart(w, "JDB GENERAL", "D4", "Four", "Tétra")
                                    Repondre(Fichier(xlsx))
                                    ' The workbook is written, then handed to the program registered for .xlsx (none under Mono).
                                    Dim refus = Record.Exception(Sub() w.ToolStripButton_ATTRIBUTS_Exporter.PerformClick())
@@ -457,10 +474,10 @@ Public Class AutoTests
                                    ' The workbook, "the table will be cleared" OK, then "import done".
                                    Repondre(Fichier(xlsx), Bouton("OK"), Bouton("OK"))
                                    w.ToolStripButton_ATTRIBUTS_Importer_Excel.PerformClick()
-                                   Assert.Equal({"C1", "D2"}, Valeurs(g, "NOM_DEPART"))
-                                   Assert.Equal({"CVC", "JDB GENERAL"}, Valeurs(g, "Column_JDB_du_depart"))
-                                   Assert.Equal({"Tétra", "Mono"}, Valeurs(g, "TYPE_PROTECTION"))
-                                   Assert.Equal({"6kW", ""}, Valeurs(g, "PUISSANCE"))
+                                   Assert.Equal({"C1", "D2", "D4"}, Valeurs(g, "NOM_DEPART"))
+                                   Assert.Equal({"CVC", "JDB GENERAL", "JDB GENERAL"}, Valeurs(g, "Column_JDB_du_depart"))
+                                   Assert.Equal({"Tétra", "Mono", "Tétra"}, Valeurs(g, "TYPE_PROTECTION"))
+                                   Assert.Equal({"6kW", "", ""}, Valeurs(g, "PUISSANCE"))
                                End Sub)
                      Assert.Empty(Sans_reponse)
                  End Sub)

@@ -78,11 +78,22 @@ Public Class MainWindowFileTests
                      End If
                      Dim ini As New Class_Fichier_Ini
                      ini.Function_Save_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-NOM", "Elec M1")
+                     ' The company's logo of the settings is copied beside the new drawing.
+                     Dim logo = Path.Combine(Nouveau_dossier(), "societe.png")
+                     Using image As New Drawing.Bitmap(698, 120)
+                         image.Save(logo, Drawing.Imaging.ImageFormat.Png)
+                     End Using
+                     ini.Function_Save_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO", logo)
                      Modifie(f, False)
                      Dim chemin = Path.Combine(Nouveau_dossier(), "Nouveau.dwg")
                      Repondre(Fichier(chemin))
-                     f.NouveauToolStripMenuItem.PerformClick()
+                     Try
+                         f.NouveauToolStripMenuItem.PerformClick()
+                     Finally
+                         ini.Function_Save_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO", "")
+                     End Try
                      Assert.Empty(Sans_reponse)
+                     Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(chemin), "Logo.jpg")))
                      Assert.Equal(chemin, f.OpenFileDialog_DWG.FileName)
                      Assert.True(f.bool_open_dwg)
                      Assert.True(f.DataGridView_Départs.Rows.Count > 0)

@@ -59,6 +59,11 @@ Public Class MainWindowSchemaTests
                      Dim f = Fenetre
                      Dim avant = Blocs(chemin)
                      Dim folios = f.TreeView_Folio.Nodes("Noeud_Folios").Nodes.Count
+                     ' A count that is not a number inserts nothing.
+                     f.ToolStripTextBox_Nbre_folio.Text = "a"
+                     For Each menu In New ToolStripItem() {f.Nouveau_FOLIO_ToolStripButton_Ajouter, f.InsérerUnFolioCarnetDeCâbleToolStripMenuItem, f.InsérerUnFolioSommaire0À50ToolStripMenuItem, f.InsérerUnFolioSommaire50À100ToolStripMenuItem, f.InsérerUnBornierToolStripMenuItem}
+                         menu.PerformClick()
+                     Next
                      f.ToolStripTextBox_Nbre_folio.Text = "2"
                      f.Nouveau_FOLIO_ToolStripButton_Ajouter.PerformClick()
                      f.InsérerUnFolioCarnetDeCâbleToolStripMenuItem.PerformClick()
@@ -226,6 +231,10 @@ Public Class MainWindowSchemaTests
                      Appeler(g, "OnCellBeginEdit", New DataGridViewCellCancelEventArgs(g.Columns("DESCRIPTION").Index, d0))
                      g.Item("DESCRIPTION", d0).Value = "Erreur"
                      f.ToolStripButton_undo_Depart.PerformClick()
+                     ' Two cells in different rows and columns are copied with the cells between them.
+                     Selectionner(g, "NOM_DEPART", d0)
+                     g.Item("CABLE", d1).Selected = True
+                     f.CopierToolStripMenuItem.PerformClick()
                      ' Menu copy / paste, keyboard copy / paste, menu clear.
                      Selectionner(g, "NOM_DEPART", d0)
                      f.CopierToolStripMenuItem.PerformClick()

@@ -138,7 +138,7 @@ Public Class SettingsBusbarBatchTests
             Dim lignes = {({"1", "", "Q0", "Arrivée générale", "", "", "", "", "", "Tri", "Interrupteur", "Q0", "63A"}),
                           ({"1.1", "", "", "TGBT", "", "", "", "", "", "Tri", "Disjoncteur", "Q1", "40A"}),
                           ({"1.1.1", "", "D1", "Eclairage bureau", "U1000R2V", "3G1.5", "1kW", "20", "", "Mono", "Disjoncteur", "Q2", "10A"}),
-                          ({"1.1.2", "", "D2", "Prises bureau", "U1000R2V", "3G2.5", "3kW", "25", "", "Mono", protection_D2, "Q3", "16A"})}
+                          ({"1.1.2", "", "D2", "Prises bureau etage un", "U1000R2V", "3G2.5", "3kW", "25", "", "Mono", protection_D2, "Q3", "16A"})}
             For l = 0 To lignes.Length - 1
                 For c = 0 To lignes(l).Length - 1
                     If lignes(l)(c) <> "" Then f.Cell(40 + l, c + 1).SetValue(lignes(l)(c))
@@ -489,6 +489,10 @@ Public Class SettingsBusbarBatchTests
                                          Assert.Equal("Armoire B.xlsx", g.Item("Column_Nom_fichier_excel", 1).Value)
                                          Assert.Equal("Armoire B.dwg", g.Item("Column_Nom_fichier_Génerer", 1).Value)
                                          Assert.Equal(Path.Combine(lot, "Armoire B.dwg"), g.Item("Column_Path_DWG", 1).Value)
+                                         ' A workbook named in capitals: its drawing beside it, never the workbook itself.
+                                         Dim c = Classeur(dossier, "Armoire C.XLSX")
+                                         Appeler(g, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {c}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+                                         Assert.Equal(Path.Combine(dossier, "Armoire C.dwg"), g.Item("Column_Path_DWG", 2).Value)
                                      Finally
                                          d.Hide()
                                      End Try
@@ -503,6 +507,11 @@ Public Class SettingsBusbarBatchTests
                                          Dim dossier = Nouveau_dossier()
                                          Dim bon = Classeur(dossier, "Armoire A.xlsx")
                                          Dim faux = Classeur(dossier, "Armoire B.xlsx", protection_D2:="Fusible")
+                                         ' The incomer's connection typed as a number, as Excel keeps it.
+                                         Using wb As New XLWorkbook(bon)
+                                             wb.Worksheet(1).Cell(40, 1).SetValue(1)
+                                             wb.Save()
+                                         End Using
                                          Dim g = d.DataGridView_Liste_fichier_excel
                                          Appeler(g, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {bon, faux}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
                                          Dim t = d.DataGridView_jalrinia
@@ -564,6 +573,9 @@ Public Class SettingsBusbarBatchTests
                                                  Dim departs = b.Where(Function(x) x.Nom = "ELEM_DEPART").Select(Function(x) x.Attributs("NOM_DEPART")).ToList()
                                                  Assert.Contains("D1", departs)
                                                  Assert.Contains("D2", departs)
+                                                 ' A long description is shared out over the feeder's three description lines.
+                                                 Dim d2 = b.First(Function(x) x.Nom = "ELEM_DEPART" AndAlso x.Attributs("NOM_DEPART") = "D2")
+                                                 Assert.Equal({"Prises", "bureau", "etage un"}, {d2.Attribut("DESCRIPTION1"), d2.Attribut("DESCRIPTION2"), d2.Attribut("DESCRIPTION3")})
                                              Next
                                          Finally
                                              d.Hide()
