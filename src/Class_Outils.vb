@@ -184,58 +184,58 @@ Public Class Class_Outils
         Try
             Using _Image As System.Drawing.Image = System.Drawing.Image.FromFile(path)
 
-            Dim originalW As Integer = _Image.Width
-            Dim originalH As Integer = _Image.Height
+                Dim originalW As Integer = _Image.Width
+                Dim originalH As Integer = _Image.Height
 
-            Using resized_image As System.Drawing.Image = New Bitmap(canvasWidth, canvasHeight)
-            Using graphic_of_resized_image As Graphics = Graphics.FromImage(resized_image)
+                Using resized_image As System.Drawing.Image = New Bitmap(canvasWidth, canvasHeight)
+                    Using graphic_of_resized_image As Graphics = Graphics.FromImage(resized_image)
 
-            graphic_of_resized_image.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-            graphic_of_resized_image.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-            graphic_of_resized_image.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
-            graphic_of_resized_image.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+                        graphic_of_resized_image.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+                        graphic_of_resized_image.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+                        graphic_of_resized_image.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
+                        graphic_of_resized_image.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
 
-            Dim percent As Double = 0
-            Dim Necessary_Width As Integer
-            Dim Necessary_Height As Integer
-            Dim Necessary_X_Position As Integer
-            Dim Necessary_Y_Position As Integer
+                        Dim percent As Double = 0
+                        Dim Necessary_Width As Integer
+                        Dim Necessary_Height As Integer
+                        Dim Necessary_X_Position As Integer
+                        Dim Necessary_Y_Position As Integer
 
-            ' The VB "/" operator divides as floating point, so the ratios are not truncated. The
-            ' smaller ratio keeps the aspect. For example, 800x600 into 200x200 gives 0.25, drawn
-            ' at 200x150 at (0, 25).
-            Dim percentW As Double = (CType(canvasWidth / originalW, Double))
-            Dim percentH As Double = (CType(canvasHeight / originalH, Double))
-            If percentH < percentW Then
-                percent = percentH
-            Else
-                percent = percentW
-            End If
+                        ' The VB "/" operator divides as floating point, so the ratios are not truncated. The
+                        ' smaller ratio keeps the aspect. For example, 800x600 into 200x200 gives 0.25, drawn
+                        ' at 200x150 at (0, 25).
+                        Dim percentW As Double = (CType(canvasWidth / originalW, Double))
+                        Dim percentH As Double = (CType(canvasHeight / originalH, Double))
+                        If percentH < percentW Then
+                            percent = percentH
+                        Else
+                            percent = percentW
+                        End If
 
-            Necessary_Height = Convert.ToInt32(originalH * percent)
-            Necessary_Width = Convert.ToInt32(originalW * percent)
-            Necessary_X_Position = Convert.ToInt32((canvasWidth - (originalW * percent)) / 2)
-            Necessary_Y_Position = Convert.ToInt32((canvasHeight - (originalH * percent)) / 2)
+                        Necessary_Height = Convert.ToInt32(originalH * percent)
+                        Necessary_Width = Convert.ToInt32(originalW * percent)
+                        Necessary_X_Position = Convert.ToInt32((canvasWidth - (originalW * percent)) / 2)
+                        Necessary_Y_Position = Convert.ToInt32((canvasHeight - (originalH * percent)) / 2)
 
-            ' White fills the margins left by the centred drawing.
-            graphic_of_resized_image.Clear(Color.White)
-            graphic_of_resized_image.DrawImage(_Image,
-                                               Necessary_X_Position,
-                                               Necessary_Y_Position,
-                                               Necessary_Width,
-                                               Necessary_Height)
+                        ' White fills the margins left by the centred drawing.
+                        graphic_of_resized_image.Clear(Color.White)
+                        graphic_of_resized_image.DrawImage(_Image,
+                                                           Necessary_X_Position,
+                                                           Necessary_Y_Position,
+                                                           Necessary_Width,
+                                                           Necessary_Height)
 
-            Dim eps As System.Drawing.Imaging.ImageCodecInfo() = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders()
-            Dim ep As New System.Drawing.Imaging.EncoderParameters(1)
-            ep.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, 100L)
-            Try
-                ' The encoder is picked by its position in the system list, not by the extension
-                ' of save_path.
-                resized_image.Save(save_path, eps(1), ep)
-            Catch ex As Exception
-            End Try
-            End Using
-            End Using
+                        Dim eps As System.Drawing.Imaging.ImageCodecInfo() = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders()
+                        Dim ep As New System.Drawing.Imaging.EncoderParameters(1)
+                        ep.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, 100L)
+                        Try
+                            ' The encoder is picked by its position in the system list, not by the extension
+                            ' of save_path.
+                            resized_image.Save(save_path, eps(1), ep)
+                        Catch ex As Exception
+                        End Try
+                    End Using
+                End Using
             End Using
         Catch e As Exception
         End Try

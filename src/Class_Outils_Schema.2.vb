@@ -410,22 +410,22 @@ Partial Public Class Class_Outils_Schema
         ' The form is only used for its DataGridView_Cartouche as a work table; it is never shown
         ' here.
         Using myform As New Form_Parametre_Schema
-        Dim myclassini As New Class_Fichier_Ini
+            Dim myclassini As New Class_Fichier_Ini
 
-        ' The preset rows are loaded first, and the company block variables are appended after
-        ' them.
-        myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
-        Ajouter_datagridview_varible_bloc_DRANERO_Societe(myform.DataGridView_Cartouche)
-        ' An empty handle means every matching block in model space is read.
-        Teigha_Importation_info(db, myform.DataGridView_Cartouche, "")
+            ' The preset rows are loaded first, and the company block variables are appended after
+            ' them.
+            myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
+            Ajouter_datagridview_varible_bloc_DRANERO_Societe(myform.DataGridView_Cartouche)
+            ' An empty handle means every matching block in model space is read.
+            Teigha_Importation_info(db, myform.DataGridView_Cartouche, "")
 
-        Dim myclassoutils As New Class_Outils
-        ' This pruning must follow the read, since it keys on Column_Description, which the read
-        ' fills.
-        myclassoutils.Delete_row_vide(myform.DataGridView_Cartouche, "Column_Description")
+            Dim myclassoutils As New Class_Outils
+            ' This pruning must follow the read, since it keys on Column_Description, which the read
+            ' fills.
+            myclassoutils.Delete_row_vide(myform.DataGridView_Cartouche, "Column_Description")
 
-        ' The ByRef arguments receive the extracted values.
-        Importation_Valeur_SOCIETE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_nom_societe, Str_rue_societe, Str_ville_societe, Str_contact_societe)
+            ' The ByRef arguments receive the extracted values.
+            Importation_Valeur_SOCIETE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_nom_societe, Str_rue_societe, Str_ville_societe, Str_contact_societe)
         End Using
 
     End Sub
@@ -443,20 +443,20 @@ Partial Public Class Class_Outils_Schema
     ''' <remarks></remarks>
     Public Sub Importations_informations_affaire(ByVal db As Database, ByRef Str_numero_affaire As String, ByRef Str_nom_client As String, ByRef Str_service_client As String, ByRef Str_titre_affaire As String, ByRef Str_ss_titre_affaire As String, ByRef Str_titre_plan As String, ByRef Str_ss_titre_plan As String, ByRef Str_numero_plan As String)
         Using myform As New Form_Parametre_Schema
-        Dim myclassini As New Class_Fichier_Ini
+            Dim myclassini As New Class_Fichier_Ini
 
-        myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
-        ' The CARTOUCHE and ICC variable sets are both added before the read, so a single pass
-        ' over the drawing fills both.
-        Ajouter_datagridview_varible_bloc_DRANERO_CARTOUCHE(myform.DataGridView_Cartouche)
-        Ajouter_datagridview_varible_bloc_DRANERO_ICC(myform.DataGridView_Cartouche)
-        Teigha_Importation_info(db, myform.DataGridView_Cartouche, "")
+            myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
+            ' The CARTOUCHE and ICC variable sets are both added before the read, so a single pass
+            ' over the drawing fills both.
+            Ajouter_datagridview_varible_bloc_DRANERO_CARTOUCHE(myform.DataGridView_Cartouche)
+            Ajouter_datagridview_varible_bloc_DRANERO_ICC(myform.DataGridView_Cartouche)
+            Teigha_Importation_info(db, myform.DataGridView_Cartouche, "")
 
-        Dim myclassoutils As New Class_Outils
-        myclassoutils.Delete_row_vide(myform.DataGridView_Cartouche, "Column_Description")
+            Dim myclassoutils As New Class_Outils
+            myclassoutils.Delete_row_vide(myform.DataGridView_Cartouche, "Column_Description")
 
-        ' The ByRef arguments receive the extracted values.
-        Importation_Valeur_AFFAIRE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_numero_affaire, Str_nom_client, Str_service_client, Str_titre_affaire, Str_ss_titre_affaire, Str_titre_plan, Str_ss_titre_plan, Str_numero_plan)
+            ' The ByRef arguments receive the extracted values.
+            Importation_Valeur_AFFAIRE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_numero_affaire, Str_nom_client, Str_service_client, Str_titre_affaire, Str_ss_titre_affaire, Str_titre_plan, Str_ss_titre_plan, Str_numero_plan)
         End Using
     End Sub
     ''' <summary>
@@ -517,16 +517,16 @@ Partial Public Class Class_Outils_Schema
     ''' <remarks></remarks>
     Public Sub Mise_a_jour_informations_affaire(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_numero_affaire As String, ByVal Str_nom_client As String, ByVal Str_service_client As String, ByVal Str_titre_affaire As String, ByVal Str_ss_titre_affaire As String, ByVal Str_titre_plan As String, ByVal Str_ss_titre_plan As String, ByVal Str_numero_plan As String)
         Using myform As New Form_Parametre_Schema
-        Dim myclassini As New Class_Fichier_Ini
-        myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
-        Ajouter_datagridview_varible_bloc_DRANERO_CARTOUCHE(myform.DataGridView_Cartouche)
-        ' The new values have to be in the grid before the write.
-        ' Modification_attribut_en_fonction_datagridview_liste_variable copies Column_Description
-        ' onto the matching attributes.
-        Ajouter_Valeur_AFFAIRE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_numero_affaire, Str_nom_client, Str_service_client, Str_titre_affaire, Str_ss_titre_affaire, Str_titre_plan, Str_ss_titre_plan, Str_numero_plan)
-        ' An empty handle writes to every block whose name matches a row, not just one title
-        ' block.
-        Teigha_Mise_a_jour_info(db, myform.DataGridView_Cartouche, "")
+            Dim myclassini As New Class_Fichier_Ini
+            myclassini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", myform.DataGridView_Cartouche)
+            Ajouter_datagridview_varible_bloc_DRANERO_CARTOUCHE(myform.DataGridView_Cartouche)
+            ' The new values have to be in the grid before the write.
+            ' Modification_attribut_en_fonction_datagridview_liste_variable copies Column_Description
+            ' onto the matching attributes.
+            Ajouter_Valeur_AFFAIRE_dans_datagridview_cartouche(myform.DataGridView_Cartouche, Str_numero_affaire, Str_nom_client, Str_service_client, Str_titre_affaire, Str_ss_titre_affaire, Str_titre_plan, Str_ss_titre_plan, Str_numero_plan)
+            ' An empty handle writes to every block whose name matches a row, not just one title
+            ' block.
+            Teigha_Mise_a_jour_info(db, myform.DataGridView_Cartouche, "")
         End Using
     End Sub
 

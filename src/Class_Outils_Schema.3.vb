@@ -609,16 +609,16 @@ Partial Public Class Class_Outils_Schema
     Public Sub Mise_a_jour_informations_societe(ByVal db As Database, Str_Nom_societe As String, Str_Adresse As String, Str_code_postal As String, Str_contact As String)
 
         Using Form_changement_valeur_var_complexe As New Form_Parametre_Schema
-        Dim Class_appel_ini As New Class_Fichier_Ini
-        Class_appel_ini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", Form_changement_valeur_var_complexe.DataGridView_Cartouche)
+            Dim Class_appel_ini As New Class_Fichier_Ini
+            Class_appel_ini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("SHEMA-ELEC-CARTOUCHE", Form_changement_valeur_var_complexe.DataGridView_Cartouche)
 
-        Ajouter_datagridview_varible_bloc_DRANERO_Societe(Form_changement_valeur_var_complexe.DataGridView_Cartouche)
-        Ajouter_Valeur_SOCIETE_dans_datagridview_cartouche(Form_changement_valeur_var_complexe.DataGridView_Cartouche, Str_Nom_societe, Str_Adresse, Str_code_postal, Str_contact)
+            Ajouter_datagridview_varible_bloc_DRANERO_Societe(Form_changement_valeur_var_complexe.DataGridView_Cartouche)
+            Ajouter_Valeur_SOCIETE_dans_datagridview_cartouche(Form_changement_valeur_var_complexe.DataGridView_Cartouche, Str_Nom_societe, Str_Adresse, Str_code_postal, Str_contact)
 
 
-        ' The prepared grid is pushed into the drawing only after every company value has been
-        ' placed in its row.
-        Teigha_Mise_a_jour_info(db, Form_changement_valeur_var_complexe.DataGridView_Cartouche, "")
+            ' The prepared grid is pushed into the drawing only after every company value has been
+            ' placed in its row.
+            Teigha_Mise_a_jour_info(db, Form_changement_valeur_var_complexe.DataGridView_Cartouche, "")
         End Using
 
     End Sub

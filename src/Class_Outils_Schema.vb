@@ -46,17 +46,17 @@ Partial Public Class Class_Outils_Schema
         If Form_Schema_Elec.OpenFileDialog_Acces.ShowDialog() = Windows.Forms.DialogResult.OK Then
             'Création connexion
             Using conn As New OleDbConnection
-            'Paramétrage Connexion
-            conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Form_Schema_Elec.OpenFileDialog_Acces.FileName
-            'Ouverture de la BDD
-            conn.Open()
-            'Lancement requete SQL
-            Dim Str_SQL As String = "select * from Circuits"
-            'Telechargement requete
-            da = New OleDbDataAdapter(Str_SQL, conn)
-            da.Fill(ds, "Circuits")
-            'Fermeture BDD
-            conn.Close()
+                'Paramétrage Connexion
+                conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Form_Schema_Elec.OpenFileDialog_Acces.FileName
+                'Ouverture de la BDD
+                conn.Open()
+                'Lancement requete SQL
+                Dim Str_SQL As String = "select * from Circuits"
+                'Telechargement requete
+                da = New OleDbDataAdapter(Str_SQL, conn)
+                da.Fill(ds, "Circuits")
+                'Fermeture BDD
+                conn.Close()
             End Using
             Nbre_column = ds.Tables("Circuits").Columns.Count
 

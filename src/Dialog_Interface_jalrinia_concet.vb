@@ -429,17 +429,17 @@ Public Class Dialog_Interface_jalrinia_concet
             Form_Schema_Elec.Bool_mise_a_jour_dwg = False
             Form_Schema_Elec.Enabled = False
             Try
-            Dim Creation_schema As New Class_Interface_Rochet_concept
+                Dim Creation_schema As New Class_Interface_Rochet_concept
 
-            Creation_schema.Importer(Form_Schema_Elec.My_Form_JALRINIA)
-            Maj_texte_information_logiciel("DEBUT GENERATION DWG   : " & DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
-            Creation_schema.Creation_Schema_EXCEL_JALRINIA(DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
+                Creation_schema.Importer(Form_Schema_Elec.My_Form_JALRINIA)
+                Maj_texte_information_logiciel("DEBUT GENERATION DWG   : " & DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
+                Creation_schema.Creation_Schema_EXCEL_JALRINIA(DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)
 
 
             Finally
-            Form_Schema_Elec.Enabled = True
-            Form_Schema_Elec.Bool_mise_a_jour_dwg = True
-            Form_Schema_Elec.Bool_afficher_message = True
+                Form_Schema_Elec.Enabled = True
+                Form_Schema_Elec.Bool_mise_a_jour_dwg = True
+                Form_Schema_Elec.Bool_afficher_message = True
             End Try
 
             Maj_texte_information_logiciel("FIN GENERATION DWG : " & DataGridView_Liste_fichier_excel.Item(Me.Column_Path_DWG.Index, i).Value)

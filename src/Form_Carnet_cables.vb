@@ -105,27 +105,27 @@ Public Class Form_Carnet_cables
             ' FileShare.ReadWrite lets the file be read while another program has it open.
             Dim database As New Teigha.DatabaseServices.Database(False, False)
             Try
-            database.ReadDwgFile(OpenFileDialog_DWG.FileName, IO.FileShare.ReadWrite, False, Nothing)
-            Dim My_dialog_liste_bloc As New Dialog_Liste_bloc
-            My_dialog_liste_bloc.Load_DB(database)
-            If My_dialog_liste_bloc.ShowDialog = DialogResult.OK Then
-                If My_dialog_liste_bloc.ComboBox1.Text <> Nothing Then
-                    If My_dialog_liste_bloc.ComboBox1.Text <> "" Then
-                        ' The columns are created before the scan because the import writes cells
-                        ' by these Names. Columns that already exist are reused, so repeated
-                        ' imports append rows under the same columns.
-                        Ajouter_colonne_dranero("COULEUR", "Couleur")
-                        Ajouter_colonne_dranero("LAYER", "Calque")
-                        Ajouter_colonne_dranero("POSITION_X", "Position X")
-                        Ajouter_colonne_dranero("POSITION_Y", "Position Y")
-                        Importer_BLOC_Datagrdiview_Carnet_cable(DataGridView_Carnet_Cables, database, My_dialog_liste_bloc.ComboBox1.Text)
+                database.ReadDwgFile(OpenFileDialog_DWG.FileName, IO.FileShare.ReadWrite, False, Nothing)
+                Dim My_dialog_liste_bloc As New Dialog_Liste_bloc
+                My_dialog_liste_bloc.Load_DB(database)
+                If My_dialog_liste_bloc.ShowDialog = DialogResult.OK Then
+                    If My_dialog_liste_bloc.ComboBox1.Text <> Nothing Then
+                        If My_dialog_liste_bloc.ComboBox1.Text <> "" Then
+                            ' The columns are created before the scan because the import writes cells
+                            ' by these Names. Columns that already exist are reused, so repeated
+                            ' imports append rows under the same columns.
+                            Ajouter_colonne_dranero("COULEUR", "Couleur")
+                            Ajouter_colonne_dranero("LAYER", "Calque")
+                            Ajouter_colonne_dranero("POSITION_X", "Position X")
+                            Ajouter_colonne_dranero("POSITION_Y", "Position Y")
+                            Importer_BLOC_Datagrdiview_Carnet_cable(DataGridView_Carnet_Cables, database, My_dialog_liste_bloc.ComboBox1.Text)
+                        End If
                     End If
                 End If
-            End If
-            My_dialog_liste_bloc.Dispose()
+                My_dialog_liste_bloc.Dispose()
             Finally
-            ' The database is disposed whether or not the block dialog was confirmed.
-            database.Dispose()
+                ' The database is disposed whether or not the block dialog was confirmed.
+                database.Dispose()
             End Try
         End If
 

@@ -50,16 +50,16 @@ Public Class Form_Export_Carnet_cable
     Private Sub Button_ouvrir_Click(sender As Object, e As EventArgs) Handles Button_ouvrir.Click
         If OpenFileDialog_DWG.ShowDialog = Windows.Forms.DialogResult.OK Then
             Using Form_Liste_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc
-            Using db As New Database(False, False)
-                db.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, vbNullString)
-                Form_Liste_bloc.Load_DB(db)
-                If Form_Liste_bloc.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    ' str_Nom_bloc changes only when the block list is confirmed; on cancel it
-                    ' keeps the previous name, which starts as "".
-                    str_Nom_bloc = Form_Liste_bloc.ComboBox1.Text
-                End If
-                db.Dispose()
-            End Using
+                Using db As New Database(False, False)
+                    db.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, vbNullString)
+                    Form_Liste_bloc.Load_DB(db)
+                    If Form_Liste_bloc.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        ' str_Nom_bloc changes only when the block list is confirmed; on cancel it
+                        ' keeps the previous name, which starts as "".
+                        str_Nom_bloc = Form_Liste_bloc.ComboBox1.Text
+                    End If
+                    db.Dispose()
+                End Using
             End Using
         End If
     End Sub

@@ -130,20 +130,20 @@ Public Class Form_Parametre_Carnet_cables
 
         Dim Db1 As Database = New Database(False, False)
         Try
-        ' Db1 must stay open until the import below is done, because the import reads from it.
-        Db1.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
+            ' Db1 must stay open until the import below is done, because the import reads from it.
+            Db1.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
 
-        Using dial As New Dialog_Liste_bloc
-        dial.Load_DB(Db1)
-        If dial.ShowDialog() = DialogResult.OK Then
-            Using Data As New Class_Outils_Carnet_Cables
-                Data.Importer_attribut_bloc_Datagriview_Liste_variable(DataGridView_Liste_variable, Db1, dial.ComboBox1.Text, 1, 0, 2)
+            Using dial As New Dialog_Liste_bloc
+                dial.Load_DB(Db1)
+                If dial.ShowDialog() = DialogResult.OK Then
+                    Using Data As New Class_Outils_Carnet_Cables
+                        Data.Importer_attribut_bloc_Datagriview_Liste_variable(DataGridView_Liste_variable, Db1, dial.ComboBox1.Text, 1, 0, 2)
+                    End Using
+                End If
             End Using
-        End If
-        End Using
 
         Finally
-        Db1.Dispose()
+            Db1.Dispose()
         End Try
 
     End Sub

@@ -20,28 +20,28 @@ Partial Public Class Form_Parametre_Schema
             ' it from the chosen file.
             My_new_db = New Teigha.DatabaseServices.Database(False, False)
             Try
-            ' The file is opened read-only and shared, so other programs may keep it open while
-            ' the blocks are read.
-            My_new_db.ReadDwgFile(OpenFileDialog_DWG.FileName, Teigha.DatabaseServices.FileOpenMode.OpenForReadAndAllShare, False, Nothing)
+                ' The file is opened read-only and shared, so other programs may keep it open while
+                ' the blocks are read.
+                My_new_db.ReadDwgFile(OpenFileDialog_DWG.FileName, Teigha.DatabaseServices.FileOpenMode.OpenForReadAndAllShare, False, Nothing)
 
-            Using My_Form_list_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc()
-            ' The block list is filled from the database just read, so the file must be loaded
-            ' before the dialog opens.
-            My_Form_list_bloc.Load_DB(My_new_db)
+                Using My_Form_list_bloc As Dialog_Liste_bloc = New Dialog_Liste_bloc()
+                    ' The block list is filled from the database just read, so the file must be loaded
+                    ' before the dialog opens.
+                    My_Form_list_bloc.Load_DB(My_new_db)
 
-            ' The database stays open until the import has finished, because both the block list
-            ' and the import read from it; it is released only afterwards.
-            If My_Form_list_bloc.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Using My_Outil_Carnet_Cables = New Class_Outils_Carnet_Cables()
-                    ' The block name passed is whatever text ComboBox1 holds when the dialog
-                    ' closes with OK.
-                    My_Outil_Carnet_Cables.Importer_attribut_bloc_Datagriview_Liste_variable(My_Datagridview, My_new_db, My_Form_list_bloc.ComboBox1.Text, 1, 0, 2)
+                    ' The database stays open until the import has finished, because both the block list
+                    ' and the import read from it; it is released only afterwards.
+                    If My_Form_list_bloc.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        Using My_Outil_Carnet_Cables = New Class_Outils_Carnet_Cables()
+                            ' The block name passed is whatever text ComboBox1 holds when the dialog
+                            ' closes with OK.
+                            My_Outil_Carnet_Cables.Importer_attribut_bloc_Datagriview_Liste_variable(My_Datagridview, My_new_db, My_Form_list_bloc.ComboBox1.Text, 1, 0, 2)
+                        End Using
+                    End If
                 End Using
-            End If
-            End Using
             Finally
-            ' libération
-            My_new_db.Dispose()
+                ' libération
+                My_new_db.Dispose()
             End Try
         End If
 
