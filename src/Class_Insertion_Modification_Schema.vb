@@ -62,8 +62,8 @@ Public Class Class_Insertion_Modification_Schema : Implements IDisposable
         Try
             Dim Class_Logiciel_DRANERO_Brasanix As New Class_Logiciel_DRANERO_Brasanix
 
-            ' The whole DWG file becomes one block definition named Str_nom_bloc. With True,
-            ' db2 keeps its content, and it is then disposed by the Using.
+            ' The definition Str_nom_bloc is copied from the model drawing under the same name.
+            ' With True, db2 keeps its content, and it is then disposed by the Using.
             Using db2 As New Database(False, False)
                 db2.ReadDwgFile(Str_adresse_DWG_en_cours_MODEL, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
                 DB.Insert(Str_nom_bloc, Str_nom_bloc, db2, True)
