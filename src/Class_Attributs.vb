@@ -66,7 +66,7 @@ Public Class Class_Attributs
                 'On se positionne sur le model space 
                 Using btr As BlockTableRecord = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord)
 
-                    Dim SR As Boolean
+                    Dim Bool_bloc_coche As Boolean
 
                     ' An exception on any single entity is swallowed by the Catch below, and the
                     ' scan moves on to the next entity.
@@ -104,17 +104,17 @@ Public Class Class_Attributs
                                             End Using
 
                                             'Regarder si il est dans la checklistview
-                                            SR = False
+                                            Bool_bloc_coche = False
                                             ' Option Compare Text makes this name match
                                             ' case-insensitive.
                                             For boucle_checklistview = 0 To CheckedListBox_BLOC.CheckedItems.Count - 1
                                                 If Str_nom_du_bloc = CheckedListBox_BLOC.CheckedItems(boucle_checklistview).ToString Then
-                                                    SR = True
+                                                    Bool_bloc_coche = True
                                                     Exit For
                                                 End If
                                             Next
 
-                                            If SR Then
+                                            If Bool_bloc_coche Then
 
                                                 'Déterminer la nouvelle ligne dans le datatable
                                                 Dim Int_NewRow As Integer = DataGridView_Blocs.Rows.Add

@@ -231,44 +231,44 @@ Public Class Class_BD_Schema
 
 
     Public Function Point_3D_Insertion_RACCORDEMENT(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_depart As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
         End Using
 
         ' X is the departure block's X plus half the label width, which centres the element on
         ' that label. The division is floating, so width 45 gives an offset of 22.5. A block at
         ' 1044 with width 40 gives X 1064.
-        Point_3D_Insertion_RACCORDEMENT = New Teigha.Geometry.Point3d(int_largeur_Folio + int_largeur_repere_départ / 2, int_hauteur_insertion_RACCORDEMENT, 0)
+        Point_3D_Insertion_RACCORDEMENT = New Teigha.Geometry.Point3d(Double_X_folio + int_largeur_repere_départ / 2, int_hauteur_insertion_RACCORDEMENT, 0)
     End Function
     Public Function Point_3D_Insertion_APRES_PROTECTION(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_depart As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
         End Using
-        Point_3D_Insertion_APRES_PROTECTION = New Teigha.Geometry.Point3d(int_largeur_Folio + int_largeur_repere_départ / 2, int_hauteur_insertion_APRES_PROTECTION, 0)
+        Point_3D_Insertion_APRES_PROTECTION = New Teigha.Geometry.Point3d(Double_X_folio + int_largeur_repere_départ / 2, int_hauteur_insertion_APRES_PROTECTION, 0)
     End Function
     Public Function Point_3D_Insertion_Raccordement_AMONT_DEPART(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_depart As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
         End Using
 
-        Point_3D_Insertion_Raccordement_AMONT_DEPART = New Teigha.Geometry.Point3d(int_largeur_Folio + int_largeur_repere_départ / 2, int_hauteur_insertion_AMONT_RACCORDEMENT, 0)
+        Point_3D_Insertion_Raccordement_AMONT_DEPART = New Teigha.Geometry.Point3d(Double_X_folio + int_largeur_repere_départ / 2, int_hauteur_insertion_AMONT_RACCORDEMENT, 0)
     End Function
     Public Function Point_3D_Insertion_Protection_Depart(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_depart As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
         End Using
-        Point_3D_Insertion_Protection_Depart = New Teigha.Geometry.Point3d(int_largeur_Folio + int_largeur_repere_départ / 2, int_hauteur_insertion_protection, 0)
+        Point_3D_Insertion_Protection_Depart = New Teigha.Geometry.Point3d(Double_X_folio + int_largeur_repere_départ / 2, int_hauteur_insertion_protection, 0)
     End Function
     Public Function Point_3D_Insertion_CONDUCTEURS_Depart(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_depart As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_depart)
         End Using
-        Point_3D_Insertion_CONDUCTEURS_Depart = New Teigha.Geometry.Point3d(int_largeur_Folio + int_largeur_repere_départ / 2, int_hauteur_insertion_CONDUCTEURS, 0)
+        Point_3D_Insertion_CONDUCTEURS_Depart = New Teigha.Geometry.Point3d(Double_X_folio + int_largeur_repere_départ / 2, int_hauteur_insertion_CONDUCTEURS, 0)
     End Function
     ''' <summary>
     ''' Turns a relative point from the parameter grid into absolute drawing coordinates for the
@@ -294,22 +294,22 @@ Public Class Class_BD_Schema
         'vérifier que le point3d n'est pas vide
         If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
-            Dim int_largeur_Folio As Double
+            Dim Double_X_folio As Double
             Using Class_Outils As New Class_Outils_Schema
-                int_largeur_Folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+                Double_X_folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
             End Using
             'calcule de la position absolue du disjoncteur
             If Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Bas Then
                 ' The absolute position is folio X plus relative X, and the level's insertion
                 ' height plus relative Y. A folio at X 840 with relative point (12, -30) and a Bas
                 ' height of 200 gives (852, 170, 0).
-                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
+                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
                 Return point3d_Protection_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Haut Then
-                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
+                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
                 Return point3d_Protection_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Milieu Then
-                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
+                Dim point3d_Protection_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
                 Return point3d_Protection_absolue
             Else
                 'Message erreur
@@ -343,19 +343,19 @@ Public Class Class_BD_Schema
         'vérifier que le point3d n'est pas vide
         If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
-            Dim int_largeur_Folio As Double
+            Dim Double_X_folio As Double
             Using Class_Outils As New Class_Outils_Schema
-                int_largeur_Folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+                Double_X_folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
             End Using
             'calcule de la position absolue du disjoncteur
             If Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Bas Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Haut Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Milieu Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             Else
                 'Message erreur
@@ -387,19 +387,19 @@ Public Class Class_BD_Schema
         'vérifier que le point3d n'est pas vide
         If point3d_relatif.X <> 0 Or point3d_relatif.Y <> 0 Then
             'si la coordonnées x est non nulle
-            Dim int_largeur_Folio As Double
+            Dim Double_X_folio As Double
             Using Class_Outils As New Class_Outils_Schema
-                int_largeur_Folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+                Double_X_folio = Class_Outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
             End Using
             'calcule de la position absolue du disjoncteur
             If Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Bas Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Bas + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Haut Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Haut + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             ElseIf Type_de_modif = Class_Read_Save_Schema.Type_modif_Protection.JDB_Milieu Then
-                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(int_largeur_Folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
+                Dim point3d_conducteurs_absolue As New Teigha.Geometry.Point3d(Double_X_folio + point3d_relatif.X, int_hauteur_insertion_JDB_Milieu + point3d_relatif.Y, 0)
                 Return point3d_conducteurs_absolue
             Else
                 'Message erreur
@@ -546,71 +546,71 @@ Public Class Class_BD_Schema
     ''' between Haut, Milieu and Bas.
     ''' </summary>
     Public Function Point_3D_Insertion_JDB_POSITION_HAUT(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_folio As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
 
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
         End Using
-        Point_3D_Insertion_JDB_POSITION_HAUT = New Teigha.Geometry.Point3d(int_largeur_Folio, int_hauteur_insertion_JDB_Haut, 0)
+        Point_3D_Insertion_JDB_POSITION_HAUT = New Teigha.Geometry.Point3d(Double_X_folio, int_hauteur_insertion_JDB_Haut, 0)
     End Function
     Public Function Point_3D_Insertion_JDB_POSITION_MILIEU(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_folio As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
         End Using
-        Point_3D_Insertion_JDB_POSITION_MILIEU = New Teigha.Geometry.Point3d(int_largeur_Folio, int_hauteur_insertion_JDB_Milieu, 0)
+        Point_3D_Insertion_JDB_POSITION_MILIEU = New Teigha.Geometry.Point3d(Double_X_folio, int_hauteur_insertion_JDB_Milieu, 0)
     End Function
     Public Function Point_3D_Insertion_JDB_POSITION_BAS(ByVal db As Teigha.DatabaseServices.Database, ByVal Str_handle_bloc_folio As String) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
+            Double_X_folio = Class_outils.Position_X_Bloc_Handle(db, Str_handle_bloc_folio)
         End Using
-        Point_3D_Insertion_JDB_POSITION_BAS = New Teigha.Geometry.Point3d(int_largeur_Folio, int_hauteur_insertion_JDB_Bas, 0)
+        Point_3D_Insertion_JDB_POSITION_BAS = New Teigha.Geometry.Point3d(Double_X_folio, int_hauteur_insertion_JDB_Bas, 0)
     End Function
     Public Function Point_3D_Insertion_Nouveau_Folio(ByVal db As Teigha.DatabaseServices.Database) As Teigha.Geometry.Point3d
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_last_presentation(db)
+            Double_X_folio = Class_outils.Position_X_Bloc_last_presentation(db)
         End Using
         ' A value of -1 from Position_X_Bloc_last_presentation means no previous folio was found,
         ' so the first folio goes at the origin.
-        If int_largeur_Folio = -1 Then
+        If Double_X_folio = -1 Then
             Point_3D_Insertion_Nouveau_Folio = New Teigha.Geometry.Point3d(0, 0, 0)
         Else
             ' Each new folio starts one folio width plus the offset to the right of the last one.
             ' A last folio at X 462 with width 420 and offset 42 gives X 924.
-            Point_3D_Insertion_Nouveau_Folio = New Teigha.Geometry.Point3d(int_largeur_Folio + int_Largeur_folios + int_decallage_folios, 0, 0)
+            Point_3D_Insertion_Nouveau_Folio = New Teigha.Geometry.Point3d(Double_X_folio + int_Largeur_folios + int_decallage_folios, 0, 0)
         End If
     End Function
 
     Public Function Point_3D_Insertion_Départ(ByVal db As Teigha.DatabaseServices.Database, ByVal Int_numero_depart As Integer) As Teigha.Geometry.Point3d
 
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_last_presentation(db)
+            Double_X_folio = Class_outils.Position_X_Bloc_last_presentation(db)
         End Using
         ' Departures are spaced by one label width from the last folio's X. A folio at 924 with
         ' label width 40 and departure number 3 gives X 1044. The number is multiplied as given,
         ' so numbering from 0 puts the first label on the folio edge.
-        Point_3D_Insertion_Départ = New Teigha.Geometry.Point3d(int_largeur_Folio + (int_largeur_repere_départ * Int_numero_depart), int_hauteur_insertion_départ, 0)
+        Point_3D_Insertion_Départ = New Teigha.Geometry.Point3d(Double_X_folio + (int_largeur_repere_départ * Int_numero_depart), int_hauteur_insertion_départ, 0)
 
     End Function
 
     Public Function Point_3D_Insertion_Départ_Legende(ByVal db As Teigha.DatabaseServices.Database) As Teigha.Geometry.Point3d
 
-        Dim int_largeur_Folio As Double
+        Dim Double_X_folio As Double
         'récupération automatique de la valeur de la position X du bloc
         Using Class_outils As New Class_Outils_Schema
-            int_largeur_Folio = Class_outils.Position_X_Bloc_last_presentation(db)
+            Double_X_folio = Class_outils.Position_X_Bloc_last_presentation(db)
         End Using
         ' The legend sits at the last folio's X with no label offset, at the same height as the
         ' departure labels.
-        Point_3D_Insertion_Départ_Legende = New Teigha.Geometry.Point3d(int_largeur_Folio, int_hauteur_insertion_départ, 0)
+        Point_3D_Insertion_Départ_Legende = New Teigha.Geometry.Point3d(Double_X_folio, int_hauteur_insertion_départ, 0)
 
     End Function
 

@@ -27,31 +27,31 @@ Partial Public Class Class_DRANERO_Excel
         oSheet = oWB.ActiveSheet
 
 
-        Dim y As String = "Non Vide"
-        Dim Bool As Boolean = False
+        Dim Str_valeur_not_vide As String = "Non Vide"
+        Dim Bool_cellule_precedente_vide As Boolean = False
         Dim incr As Integer = 0
         ' The scan stops at the second empty name cell in a row. A single blank row is skipped,
-        ' because the next filled row resets Bool.
-        While y <> ""
+        ' because the next filled row resets Bool_cellule_precedente_vide.
+        While Str_valeur_not_vide <> ""
             'Ligne premier produit
-            Dim z As String = CStr(oSheet.Cells(11 + incr, 1).Value)
-            If z <> "" Then
-                Bool = False
+            Dim Str_nom_bloc As String = CStr(oSheet.Cells(11 + incr, 1).Value)
+            If Str_nom_bloc <> "" Then
+                Bool_cellule_precedente_vide = False
                 'Ligne de données du fichier
                 For I As Integer = 0 To DataGridView_Nomenclature.RowCount - 1
                     ' Only the first grid row with this block name gets the description. Any later
                     ' rows with the same name keep their old value.
-                    If DataGridView_Nomenclature.Item("Column_Nom_Bloc", I).Value = z Then
+                    If DataGridView_Nomenclature.Item("Column_Nom_Bloc", I).Value = Str_nom_bloc Then
                         DataGridView_Nomenclature.Item("Column_Nomenclature_Description", I).Value = oSheet.Cells(11 + incr, 2).Value
                         Exit For
                     End If
                 Next
             Else
-                If Bool Then
-                    y = ""
+                If Bool_cellule_precedente_vide Then
+                    Str_valeur_not_vide = ""
                     Exit While
                 End If
-                Bool = True
+                Bool_cellule_precedente_vide = True
             End If
             incr += 1
         End While

@@ -25,13 +25,13 @@ Partial Public Class Class_DRANERO_Excel
         ' Data is read from whichever sheet was active when the workbook was saved.
         oSheet = oWB.ActiveSheet
 
-        Dim bool_valeur_not_vide As String = "Non Vide"
+        Dim Str_valeur_not_vide As String = "Non Vide"
         Dim var_contenu_cell As String
         Dim bool_test_fin_colonne As Boolean = False
         ' Row 1 of the sheet is the header, so reading starts at row 2.
         Dim n As Integer = 1
 
-        Do Until bool_valeur_not_vide = ""
+        Do Until Str_valeur_not_vide = ""
             'On vérifie si la cellule de la troisième colonne est vide
             var_contenu_cell = oSheet.Cells(1 + n, 3).Value
             If Not (var_contenu_cell = "") Then
@@ -54,7 +54,7 @@ Partial Public Class Class_DRANERO_Excel
                 ' A non-empty cell in column C resets the flag, so only two empty cells in a row
                 ' end the scan.
                 If (bool_test_fin_colonne = True) Then
-                    bool_valeur_not_vide = ""
+                    Str_valeur_not_vide = ""
                     Exit Do
                 Else
                     bool_test_fin_colonne = True
@@ -90,7 +90,7 @@ Partial Public Class Class_DRANERO_Excel
         oXL.UserControl = False
         oSheet = oWB.ActiveSheet
 
-        Dim bool_valeur_not_vide As String = "Non Vide"
+        Dim Str_valeur_not_vide As String = "Non Vide"
         If bool_creer_colonne = True Then
             ' Column Names are made as Ajouter_colonne makes them from a header text. Cells are read
             ' into variables first, so that a failed read ends the loops.
@@ -113,7 +113,7 @@ Partial Public Class Class_DRANERO_Excel
                 Int_ligne_excel += 1
             Loop
             ' The rows are all new, so the HANDLE update below has nothing to do.
-            bool_valeur_not_vide = ""
+            Str_valeur_not_vide = ""
         End If
         Dim bool_test_fin_colonne As Boolean = False
         Dim var_contenu_cell As String
@@ -121,7 +121,7 @@ Partial Public Class Class_DRANERO_Excel
 
         '////////////////On parcours toutes les cellules  du fichier Excel de la colonne ////////////////
 
-        Do Until bool_valeur_not_vide = ""
+        Do Until Str_valeur_not_vide = ""
             'On vérifie que la cellule de la première colonne est vide
             var_contenu_cell = oSheet.Cells(1 + n, 1).Value
 
@@ -169,7 +169,7 @@ Partial Public Class Class_DRANERO_Excel
             Else
 
                 If (bool_test_fin_colonne = True) Then
-                    bool_valeur_not_vide = ""
+                    Str_valeur_not_vide = ""
                     Exit Do
                 Else
                     bool_test_fin_colonne = True

@@ -122,19 +122,19 @@ Partial Public Class Class_DRANERO_Excel
                         oSheet.Cells(1 + CurrentTable, 5).Value = "'" & MyDatagridview.Item("CABLE", i).Value
                         oSheet.Cells(1 + CurrentTable, 6).Value = "'" & MyDatagridview.Item("TYPE", i).Value
 
-                        Dim Boo_trouver As Integer = Rechercher_Row_dans_table(MyDatagridview.Item("NOM_DEPART", i).Value, myDataSet)
+                        Dim Int_row_circuit As Integer = Rechercher_Row_dans_table(MyDatagridview.Item("NOM_DEPART", i).Value, myDataSet)
                         Dim CurrentNewTable As Integer
-                        If Boo_trouver <> -1 Then
+                        If Int_row_circuit <> -1 Then
                             ' "A" is appended so 16 becomes "16A". The drawing rating must carry
                             ' the same suffix to be marked OK.
-                            oSheet.Cells(1 + CurrentTable, 7).Value = myDataSet.Tables("Circuits").Rows(Boo_trouver)("ProtCalibre").ToString & "A"
-                            oSheet.Cells(1 + CurrentTable, 8).Value = myDataSet.Tables("Circuits").Rows(Boo_trouver)("TypCable").ToString
-                            oSheet.Cells(1 + CurrentTable, 9).Value = myDataSet.Tables("Circuits").Rows(Boo_trouver)("Longueur").ToString
+                            oSheet.Cells(1 + CurrentTable, 7).Value = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("ProtCalibre").ToString & "A"
+                            oSheet.Cells(1 + CurrentTable, 8).Value = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("TypCable").ToString
+                            oSheet.Cells(1 + CurrentTable, 9).Value = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("Longueur").ToString
                             ' Commas become dots, and neutral and PE are joined with "+". For
                             ' example 2,5 / 2,5 / 2,5 gives "2.5+2.5+2.5".
-                            Dim str_cable_canecos As String = myDataSet.Tables("Circuits").Rows(Boo_trouver)("Cable").ToString.Replace(",", ".")
-                            Dim str_neutre_canecos As String = myDataSet.Tables("Circuits").Rows(Boo_trouver)("Neutre").ToString.Replace(",", ".")
-                            Dim str_PE_canecos As String = myDataSet.Tables("Circuits").Rows(Boo_trouver)("PE").ToString.Replace(",", ".")
+                            Dim str_cable_canecos As String = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("Cable").ToString.Replace(",", ".")
+                            Dim str_neutre_canecos As String = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("Neutre").ToString.Replace(",", ".")
+                            Dim str_PE_canecos As String = myDataSet.Tables("Circuits").Rows(Int_row_circuit)("PE").ToString.Replace(",", ".")
 
                             If str_neutre_canecos <> "" Then
                                 str_cable_canecos = str_cable_canecos & "+" & str_neutre_canecos
@@ -149,7 +149,7 @@ Partial Public Class Class_DRANERO_Excel
                             ' leaves the curve empty, so a non-empty drawing type is marked
                             ' ERREUR.
                             Dim magnetique As Integer = 0
-                            magnetique = CInt(myDataSet.Tables("Circuits").Rows(Boo_trouver)("Magnetique").ToString)
+                            magnetique = CInt(myDataSet.Tables("Circuits").Rows(Int_row_circuit)("Magnetique").ToString)
                             Dim str_caractéristique As String = ""
                             If magnetique = 2 Then
                                 str_caractéristique = "Courbe B"

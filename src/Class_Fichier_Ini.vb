@@ -328,14 +328,14 @@ Public Class Class_Fichier_Ini
         Next
     End Sub
     Public Function Function_Bool_Valeur_Fichier_INI_XML(ByVal Str_NOEUD As String, ByVal Str_Name_Valeur As String) As Boolean
-        Dim Str_retour_value As Boolean = False
+        Dim Bool_retour_value As Boolean = False
         Dim xmldoc As New XmlDocument
 
         Try
             xmldoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
         Catch exc As Exception
             MsgBox(exc.Message)
-            Return Str_retour_value
+            Return Bool_retour_value
         End Try
 
         Dim ma_liste_de_noeuds As XmlNodeList
@@ -350,12 +350,12 @@ Public Class Class_Fichier_Ini
                 ' This compares the child's text, not its name. It returns True when the value
                 ' appears in a saved list, ignoring case.
                 If Valeur_testnoeud.InnerText = Str_Name_Valeur Then
-                    Str_retour_value = True
+                    Bool_retour_value = True
                     Exit For
                 End If
             Next
         Next
-        Return Str_retour_value
+        Return Bool_retour_value
     End Function
     Public Sub Function_Save_DATAGRDIVEIW_Fichier_INI_XML(ByVal Str_NOEUD As String, ByVal MyDatagridview As DataGridView)
         Dim xmldoc As New XmlDocument

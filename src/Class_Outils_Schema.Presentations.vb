@@ -322,37 +322,34 @@ Partial Public Class Class_Outils_Schema
                                                                 Dim XC As Double = (X11 + X22) / 2
                                                                 Dim YC As Double = (Y11 + Y22) / 2
                                                                 vptmp.ViewCenter = New Point2d(XC, YC)
-                                                                Dim Aa As Double = vptmp.Height
-                                                                Dim BB As Double = vptmp.Width
+                                                                Dim Double_hauteur_fenetre As Double = vptmp.Height
+                                                                Dim Double_largeur_fenetre As Double = vptmp.Width
 
-                                                                ' XX and cC are the sheet width and height in model
+                                                                ' Double_largeur_feuille and Double_hauteur_feuille are the sheet width and height in model
                                                                 ' units. A zero side makes its ratio infinite as a
                                                                 ' Double, without any exception, so the other side
                                                                 ' decides the scale.
-                                                                Dim XX As Double = X22 - X11
-                                                                Dim cC As Double = Y22 - Y11
+                                                                Dim Double_largeur_feuille As Double = X22 - X11
+                                                                Dim Double_hauteur_feuille As Double = Y22 - Y11
 
-                                                                ' DD and Ee are how much each side must shrink to
+                                                                ' Double_echelle_X and Double_echelle_Y are how much each side must shrink to
                                                                 ' fit. The smaller one wins so the whole sheet fits
                                                                 ' both ways, then it is reduced by the percentage.
                                                                 ' Example: viewport 400 wide by 280 high, sheet 800
-                                                                ' by 400, gives DD = 0.5 and Ee = 0.7, so the scale
+                                                                ' by 400, gives Double_echelle_X = 0.5 and Double_echelle_Y = 0.7, so the scale
                                                                 ' is 0.5; at 95 % it becomes 0.475.
-                                                                Dim DD As Double = XX / BB
-                                                                Dim Ee As Double = cC / Aa
-
-                                                                DD = BB / XX
-                                                                Ee = Aa / cC
+                                                                Dim Double_echelle_X As Double = Double_largeur_fenetre / Double_largeur_feuille
+                                                                Dim Double_echelle_Y As Double = Double_hauteur_fenetre / Double_hauteur_feuille
 
                                                                 ' The spin box value is a percentage: 100 fits the
                                                                 ' sheet edge to edge, and lower values leave a
                                                                 ' margin.
                                                                 Dim pourcentage As Double = Form_Schema_Elec.My_Form_Parametre.NumericUpDown_Pourcentage_Fenetres.Value / 100
 
-                                                                If DD < Ee Then
-                                                                    vptmp.CustomScale = DD * pourcentage
+                                                                If Double_echelle_X < Double_echelle_Y Then
+                                                                    vptmp.CustomScale = Double_echelle_X * pourcentage
                                                                 Else
-                                                                    vptmp.CustomScale = Ee * pourcentage
+                                                                    vptmp.CustomScale = Double_echelle_Y * pourcentage
                                                                 End If
                                                             Catch ex As Teigha.Runtime.Exception
                                                                 MsgBox(ex.Message)

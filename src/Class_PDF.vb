@@ -197,9 +197,9 @@ Public Class Class_PDF
                         prm.ASCIIHEXEncodeStream = True
                         prm.hatchDPI = UInteger.Parse(500)
 
-                        Dim usePDF17 As Boolean = True
-                        ' With usePDF17 True this writes PDF 1.5. False would give PDF 1.4.
-                        prm.Versions = If(usePDF17, Teigha.Export_Import.PDFExportVersions.PDFv1_5, Teigha.Export_Import.PDFExportVersions.PDFv1_4)
+                        Dim usePDF15 As Boolean = True
+                        ' With usePDF15 True this writes PDF 1.5. False would give PDF 1.4.
+                        prm.Versions = If(usePDF15, Teigha.Export_Import.PDFExportVersions.PDFv1_5, Teigha.Export_Import.PDFExportVersions.PDFv1_4)
 
                         'param d'impression 
                         'récupération des styles de plot

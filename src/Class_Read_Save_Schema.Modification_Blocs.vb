@@ -195,13 +195,13 @@ Partial Public Class Class_Read_Save_Schema
                                     If acAtt.Tag = acAttDef.Tag Then
                                         ' Reset attribute from the attribute definition to pick up any property
                                         ' changes from its justification point
-                                        Dim sraz As String = acAtt.TextString
+                                        Dim Str_texte_sauve As String = acAtt.TextString
                                         ' SetAttributeFromBlock realigns the attribute to its
                                         ' definition under the block's current transform, but it
                                         ' also resets the text to the definition's default, so the
                                         ' text is saved first and put back afterwards.
                                         acAtt.SetAttributeFromBlock(acAttDef, bRef.BlockTransform)
-                                        acAtt.TextString = sraz
+                                        acAtt.TextString = Str_texte_sauve
                                     End If
 
                                 End If
@@ -290,8 +290,8 @@ Partial Public Class Class_Read_Save_Schema
         Using Class_BD_Schema As New Class_BD_Schema
 
             Dim Str_Valeur As String = DataGridView_Departs.Item("RACCORDEMENT", Int_Row).Value
-            Dim Str_Couleur_Str_Valeur As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
-            Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_RACCORDEMENT(Str_Couleur_Str_Valeur)
+            Dim Str_type_protection As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
+            Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_RACCORDEMENT(Str_type_protection)
             If Str_Nom_Bloc_Schema <> "" Then
                 Using Class_Insertion_Modification_Schema As New Class_Insertion_Modification_Schema
                     Dim NewHandle = ""
@@ -329,8 +329,8 @@ Partial Public Class Class_Read_Save_Schema
         Using Class_BD_Schema As New Class_BD_Schema
 
             Dim Str_Valeur As String = DataGridView_Departs.Item("APRES_PROT", Int_Row).Value
-            Dim Str_Couleur_Str_Valeur As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
-            Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_APRES_PROT(Str_Couleur_Str_Valeur)
+            Dim Str_type_protection As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
+            Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_APRES_PROT(Str_type_protection)
             If Str_Nom_Bloc_Schema <> "" Then
                 Using Class_Insertion_Modification_Schema As New Class_Insertion_Modification_Schema
                     Dim NewHandle = ""
@@ -391,8 +391,8 @@ Partial Public Class Class_Read_Save_Schema
 
             Using Class_BD_Schema As New Class_BD_Schema
 
-                Dim Str_Couleur_Str_Valeur As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
-                Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_ACCESSOIRE_PROTECTION(Str_Couleur_Str_Valeur)
+                Dim Str_type_protection As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
+                Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_ACCESSOIRE_PROTECTION(Str_type_protection)
                 If Str_Nom_Bloc_Schema <> "" Then
                     Using Class_Insertion_Modification_Schema As New Class_Insertion_Modification_Schema
                         Dim NewHandle = ""
@@ -475,8 +475,8 @@ Partial Public Class Class_Read_Save_Schema
             End If
             Using Class_BD_Schema As New Class_BD_Schema
 
-                Dim Str_Couleur_Str_Valeur As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
-                Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_ACCESSOIRE_JDB_PROTECTION(Str_Couleur_Str_Valeur)
+                Dim Str_type_protection As String = DataGridView_Departs.Item("TYPE_PROTECTION", Int_Row).Value
+                Dim Str_Nom_Bloc_Schema As String = Class_BD_Schema.Str_Nom_bloc_ACCESSOIRE_JDB_PROTECTION(Str_type_protection)
                 If Str_Nom_Bloc_Schema <> "" Then
                     Using Class_Insertion_Modification_Schema As New Class_Insertion_Modification_Schema
                         Dim NewHandle = ""

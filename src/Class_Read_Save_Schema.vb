@@ -87,31 +87,31 @@ Partial Public Class Class_Read_Save_Schema
                             ' X is passed relative to the folio's X. Only a JDB block passes True,
                             ' which claims a new row; the other block kinds attach to an existing
                             ' row of the same level. The returned Double is a row index.
-                            Dim Bool_new_JDB_DROIT As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), True)
-                            Insere_dans_datagridview_departs_BLOC_JDB(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Bool_new_JDB_DROIT)
+                            Dim Int_row_JDB As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), True)
+                            Insere_dans_datagridview_departs_BLOC_JDB(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Int_row_JDB)
                         End If
 
 
                         ' These tests are independent Ifs, not ElseIf, so a name containing
                         ' several of the keywords is inserted once per match.
                         If Str_Nom_block_Element.Contains("DRANERO_PROTECTION") Then
-                            Dim Bool_new_JDB_DROIT As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
-                            Insere_dans_datagridview_departs_BLOC_PROTECTION(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Bool_new_JDB_DROIT)
+                            Dim Int_row_JDB As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
+                            Insere_dans_datagridview_departs_BLOC_PROTECTION(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Int_row_JDB)
                         End If
 
                         If Str_Nom_block_Element.Contains("DRANERO_ACCESSOIRE") Then
-                            Dim Bool_new_JDB_DROIT As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
-                            Insere_dans_datagridview_departs_BLOC_ACCESSOIRE_PROTECTION(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Bool_new_JDB_DROIT)
+                            Dim Int_row_JDB As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
+                            Insere_dans_datagridview_departs_BLOC_ACCESSOIRE_PROTECTION(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Int_row_JDB)
                         End If
 
                         If Str_Nom_block_Element.Contains("DRANERO_JDB_ACCESSOIRE") Then
-                            Dim Bool_new_JDB_DROIT As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
-                            Insere_dans_datagridview_departs_BLOC_JDB_ACCESSOIRE(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Bool_new_JDB_DROIT)
+                            Dim Int_row_JDB As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
+                            Insere_dans_datagridview_departs_BLOC_JDB_ACCESSOIRE(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Int_row_JDB)
                         End If
 
                         If Str_Nom_block_Element.Contains("DRANERO_CONDUCTEURS") Then
-                            Dim Bool_new_JDB_DROIT As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
-                            Insere_dans_datagridview_departs_BLOC_JDB_CONDUCTEURS(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Bool_new_JDB_DROIT)
+                            Dim Int_row_JDB As Integer = Définir_row_datagridview_JDB(My_Form_JDB_Schema_Elec.DataGridView_JDB, Double_POS_Y_Element, (Double_POS_X_Element - Double_POS_X_Folio), False)
+                            Insere_dans_datagridview_departs_BLOC_JDB_CONDUCTEURS(db, My_Form_JDB_Schema_Elec.DataGridView_JDB, My_DataGridView_Liste_Element, I, Int_row_JDB)
                         End If
                     End If
                 End If

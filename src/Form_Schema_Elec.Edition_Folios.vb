@@ -305,7 +305,7 @@ Partial Public Class Form_Schema_Elec
 
     End Sub
 
-    Private Sub save_cluse()
+    Private Sub Remplir_affaire_depuis_nom_fichier()
 
 
         ' SafeFileName is split on '-' into fields tab(0) to tab(30). Consecutive dashes give

@@ -246,7 +246,7 @@ Partial Public Class Form_Schema_Elec
 
 #Region "CONCEPTION AUTO"
     Private Sub Button17_Click_1(sender As Object, e As EventArgs)
-        save_cluse()
+        Remplir_affaire_depuis_nom_fichier()
     End Sub
     Sub Conception_auto()
         ' The main form stays hidden while the automatic-design dialog is open. The cable-list

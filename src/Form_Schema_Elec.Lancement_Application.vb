@@ -479,7 +479,7 @@ Partial Public Class Form_Schema_Elec
     ''' typed text, then C for letters or 3 for numbers. With "-Q", letters and folio ticked, it
     ''' shows 6-QC. With neither radio button checked it shows a placeholder.
     ''' </summary>
-    Private Sub Function_exemple(ByRef RadioButton_lettre As RadioButton, ByRef CheckBox_folio As CheckBox, ByRef TextBox_Texte As TextBox, ByRef Label_exemple As Label, ByRef RadioButton_numero As RadioButton)
+    Private Sub Afficher_exemple_repere(ByRef RadioButton_lettre As RadioButton, ByRef CheckBox_folio As CheckBox, ByRef TextBox_Texte As TextBox, ByRef Label_exemple As Label, ByRef RadioButton_numero As RadioButton)
 
         If RadioButton_lettre.Checked = True Then
             If CheckBox_folio.Checked = True Then
@@ -503,20 +503,20 @@ Partial Public Class Form_Schema_Elec
     Private Sub TextBox_Texte_Prot_TextChanged(sender As Object, e As EventArgs) Handles TextBox_Texte_Prot.TextChanged
         ' All four handlers of each group pass the same controls, so any change in that group
         ' redraws the same example label.
-        Function_exemple(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
+        Afficher_exemple_repere(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
     End Sub
 
     Private Sub RadioButton_lettre_Prot_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_lettre_Prot.CheckedChanged
-        Function_exemple(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
+        Afficher_exemple_repere(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
     End Sub
 
     Private Sub RadioButton_numero_Prot_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_numero_Prot.CheckedChanged
-        Function_exemple(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
+        Afficher_exemple_repere(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
     End Sub
 
 
     Private Sub CheckBox_folio_protection_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_folio_protection.CheckedChanged
-        Function_exemple(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
+        Afficher_exemple_repere(RadioButton_lettre_Prot, CheckBox_folio_protection, TextBox_Texte_Prot, Label_exemple_Prot, RadioButton_numero_Prot)
     End Sub
 
 
@@ -526,19 +526,19 @@ Partial Public Class Form_Schema_Elec
     '********************************
     'PARAMETRE DE TELERUPTEUR
     Private Sub CheckBox_Folio_Telerupt_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Folio_Telerupt.CheckedChanged
-        Function_exemple(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
+        Afficher_exemple_repere(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
     End Sub
 
     Private Sub TextBox_texte_tel_TextChanged(sender As Object, e As EventArgs) Handles TextBox_texte_tel.TextChanged
-        Function_exemple(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
+        Afficher_exemple_repere(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
     End Sub
 
     Private Sub RadioButton_lettre_tel_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_lettre_tel.CheckedChanged
-        Function_exemple(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
+        Afficher_exemple_repere(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
     End Sub
 
     Private Sub RadioButton_numero_tel_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_numero_tel.CheckedChanged
-        Function_exemple(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
+        Afficher_exemple_repere(RadioButton_lettre_tel, CheckBox_Folio_Telerupt, TextBox_texte_tel, Label_exemple_tel, RadioButton_numero_tel)
     End Sub
 
 
@@ -547,19 +547,19 @@ Partial Public Class Form_Schema_Elec
     '********************************
     'PARAMETRE DE CONTACTEURS PRINCIPAUX / COMMANDE MOTEUR/LUMIERE
     Private Sub TextBox_texte_contacteur_TextChanged(sender As Object, e As EventArgs) Handles TextBox_texte_contacteur.TextChanged
-        Function_exemple(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
+        Afficher_exemple_repere(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
     End Sub
 
     Private Sub RadioButton_lettre_contacteur_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_lettre_contacteur.CheckedChanged
-        Function_exemple(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
+        Afficher_exemple_repere(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
     End Sub
 
     Private Sub CheckBox_Folio_Contacteur_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Folio_Contacteur.CheckedChanged
-        Function_exemple(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
+        Afficher_exemple_repere(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
     End Sub
 
     Private Sub RadioButton_numero_contacteur_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_numero_contacteur.CheckedChanged
-        Function_exemple(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
+        Afficher_exemple_repere(RadioButton_lettre_contacteur, CheckBox_Folio_Contacteur, TextBox_texte_contacteur, Label_exemple_contacteur, RadioButton_numero_contacteur)
     End Sub
 
     ' FIN PARAMETRE DE CONTACTEURS PRINCIPAUX / COMMANDE MOTEUR/LUMIERE
@@ -568,19 +568,19 @@ Partial Public Class Form_Schema_Elec
     '********************************
     'PARAMETRE DE MX
     Private Sub CheckBox_Folio_MX_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Folio_MX.CheckedChanged
-        Function_exemple(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
+        Afficher_exemple_repere(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
     End Sub
 
     Private Sub TextBox_Texte_MX_TextChanged(sender As Object, e As EventArgs) Handles TextBox_Texte_MX.TextChanged
-        Function_exemple(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
+        Afficher_exemple_repere(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
     End Sub
 
     Private Sub RadioButton_Lettre_MX_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Lettre_MX.CheckedChanged
-        Function_exemple(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
+        Afficher_exemple_repere(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
     End Sub
 
     Private Sub RadioButton_Numero_MX_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Numero_MX.CheckedChanged
-        Function_exemple(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
+        Afficher_exemple_repere(RadioButton_Lettre_MX, CheckBox_Folio_MX, TextBox_Texte_MX, Label_exemple_MX, RadioButton_Numero_MX)
     End Sub
     ' FIN PARAMETRE DE MX
 
