@@ -639,11 +639,10 @@ Public Class Class_Interface_Rochet_concept
 
                 End If
             Next
-            ' The literal 9 matches Int_nombre_de_ligne_par_folio, but changing one does not
-            ' change the other. Two lines are reserved besides the counted rows. Example: 3 rows
+            ' Two lines of the folio are reserved besides the counted rows. Example: 3 rows
             ' gives 9 - (3 + 2) = 4, and a loop "0 To 4" runs 5 times. 7 rows gives 0 (one pass);
             ' 8 rows gives -1 (no pass).
-            Int_nbr_reduction_JDB_Milieu = 9 - (Int_nombre_de_ligne_a_attendre_DEPART_jdb_milieu + 2)
+            Int_nbr_reduction_JDB_Milieu = Int_nombre_de_ligne_par_folio - (Int_nombre_de_ligne_a_attendre_DEPART_jdb_milieu + 2)
             ' Any negative result is clamped to -1 so that a "For i = 0 To" loop over it runs zero
             ' times.
             If Int_nbr_reduction_JDB_Milieu < 0 Then Int_nbr_reduction_JDB_Milieu = -1
@@ -659,7 +658,7 @@ Public Class Class_Interface_Rochet_concept
                     End If
                 End If
             Next
-            Int_nbr_reduction_JDB_Aval = 9 - (Int_nombre_de_ligne_a_attendre_DEPART_aval + 2)
+            Int_nbr_reduction_JDB_Aval = Int_nombre_de_ligne_par_folio - (Int_nombre_de_ligne_a_attendre_DEPART_aval + 2)
             If Int_nbr_reduction_JDB_Aval < 0 Then Int_nbr_reduction_JDB_Aval = -1
         End If
     End Sub
