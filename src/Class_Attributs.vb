@@ -95,7 +95,6 @@ Public Class Class_Attributs
                                         ' Form_Schema_Elec.Double_debut_schema are listed.
                                         If bref.Position.Coordinate(0) >= Form_Schema_Elec.Double_debut_schema Then
 
-                                            Dim BOOL_IDENTIFICATION_BLOC_DTATATABLE As Boolean = True
                                             Dim Str_nom_du_bloc As String = ""
 
                                             'Récupérer le nom réel du bloc imbriqué TAG_X

@@ -151,11 +151,6 @@ Erreur_importation:
                                  Microsoft.Office.Core.MsoTriState.msoCTrue,
                                  20, 20, 350, 62)
 
-        Dim int_altitude As Double = 0
-
-        int_altitude = 175
-
-        int_altitude = int_altitude + 15
 
 
         Dim Int_nombre_ligne As Integer = 0

@@ -47,9 +47,6 @@ Partial Public Class Class_DRANERO_Excel
         oSheet.Shapes.AddPicture(MY_FICHIER_INI.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO"), Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoCTrue, 20, 20, 350, 62)
 
         Dim NUM_COLUMN As Double = 0
-        Dim NB_ROW_EXCEL As Double = 175
-
-        NB_ROW_EXCEL = NB_ROW_EXCEL + 15
 
         ' Grid row i goes to sheet row 11+i, under the company block in D2:D5 and the title in A7.
         For i = 0 To MyDatagridview.RowCount - 1 'lignes

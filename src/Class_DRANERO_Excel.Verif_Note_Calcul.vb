@@ -25,11 +25,6 @@ Partial Public Class Class_DRANERO_Excel
 
         oSheet = oWB.ActiveSheet
 
-        Dim h As Double = 0
-        h = 155 + 20
-
-
-        h = h + 15
 
         Dim class_read_schema As New Class_Read_Save_Schema
         Dim datagridview_plancher_percage As DataGridView = class_read_schema.Création_datagridview_liste_bloc(db, System.ComponentModel.ListSortDirection.Ascending)

@@ -300,9 +300,6 @@ Partial Public Class Class_DRANERO_Excel
         '------------------------------------------------- Valeur a changer si besoin pour le document XL cf OXLAXA ---------------------------------------------------------------
 
 
-        Dim Orowhauteur_vli As Double = 0
-        Orowhauteur_vli = 175
-        Orowhauteur_vli = Orowhauteur_vli + 15
 
         '-------------------------------------------------Traitement de la colonne A "NUMERO" pour vli ---------------------------------------------------------------
 

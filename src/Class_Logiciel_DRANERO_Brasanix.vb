@@ -108,7 +108,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
 
         ' Bundled resources are found from the folder of this assembly, not from the working
         ' directory.
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
         'Retourne le path doù se trouve le fichier de licence xml 
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
@@ -119,7 +119,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     End Function
     Public Function Path_fichier_vide_dwg() As String
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -128,7 +128,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG() As String
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -137,7 +137,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG_UNIFILAIRE() As String
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -146,7 +146,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     End Function
     Public Function Path_Schema_Elec_SAVE_DRANERO_DWG_EXCEL() As String
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -157,7 +157,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_Fichier_version_LIGHT() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -168,7 +168,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_Schema_Elec_SAVE_DRANERO_FICHIER_MODEL_EXCEL() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -179,7 +179,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_SCHEMA_ELEC_Carnet_Cables_SAVE_DRANERO_EXCEL() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -190,7 +190,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_EXCEL_FICHIER_VIDE() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -201,7 +201,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_CARNET_CABLES_EXCEL() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -215,7 +215,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_Logo_Modele_DRANERO() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -226,7 +226,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     Public Function Path_Logo_Save_DRANERO() As String
 
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
@@ -240,7 +240,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     ''' </summary>
     Public Function Path_myplsbrasanix_SAVE_ini() As String
 
-        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
+        Dim scriptPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
 
         Dim Str_final_scriptPath As String = scriptPath.Substring(0, scriptPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 

@@ -204,8 +204,8 @@ Public Class Class_Outils
                         ' The VB "/" operator divides as floating point, so the ratios are not truncated. The
                         ' smaller ratio keeps the aspect. For example, 800x600 into 200x200 gives 0.25, drawn
                         ' at 200x150 at (0, 25).
-                        Dim percentW As Double = (CType(canvasWidth / originalW, Double))
-                        Dim percentH As Double = (CType(canvasHeight / originalH, Double))
+                        Dim percentW As Double = canvasWidth / originalW
+                        Dim percentH As Double = canvasHeight / originalH
                         If percentH < percentW Then
                             percent = percentH
                         Else

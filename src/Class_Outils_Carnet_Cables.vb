@@ -206,10 +206,9 @@ Public Class Class_Outils_Carnet_Cables
                                     ' An entity that fails to open or cast is skipped without
                                     ' notice.
                                     Try
-                                        Dim id_1 As ObjectId = CType(id, ObjectId)
                                         ' Open the entity.
 
-                                        Using ent_ As DBObject = tr.GetObject(id_1, OpenMode.ForRead, False, True)
+                                        Using ent_ As DBObject = tr.GetObject(id, OpenMode.ForRead, False, True)
 
                                             Dim Str_type_objet As String = ""
                                             Try
@@ -488,10 +487,9 @@ Public Class Class_Outils_Carnet_Cables
 
                     For Each id As ObjectId In btr
                         Try
-                            Dim id_1 As ObjectId = CType(id, ObjectId)
                             ' Open the entity.
 
-                            Using ent_ As DBObject = tr.GetObject(id_1, OpenMode.ForRead, False, True)
+                            Using ent_ As DBObject = tr.GetObject(id, OpenMode.ForRead, False, True)
 
                                 Dim Str_type_objet As String = ""
                                 Try
@@ -708,11 +706,10 @@ Public Class Class_Outils_Carnet_Cables
                     For Each id As ObjectId In btr
                         ' An entity that throws is skipped and the scan goes on.
                         Try
-                            Dim id_1 As ObjectId = CType(id, ObjectId)
                             ' Open the entity.
 
 
-                            Using ent_ As DBObject = tr.GetObject(id_1, OpenMode.ForRead, False, True)
+                            Using ent_ As DBObject = tr.GetObject(id, OpenMode.ForRead, False, True)
                                 Dim Str_type_objet As String = ""
                                 Try
                                     Str_type_objet = ent_.GetType().Name
@@ -1128,10 +1125,9 @@ Public Class Class_Outils_Carnet_Cables
                     Try
                         For Each id As ObjectId In btr
                             Try
-                                Dim id_1 As ObjectId = CType(id, ObjectId)
                                 ' Open the entity.
 
-                                Using ent_ As DBObject = tr.GetObject(id_1, OpenMode.ForRead, False, True)
+                                Using ent_ As DBObject = tr.GetObject(id, OpenMode.ForRead, False, True)
 
                                     Dim Str_type_objet As String = ""
                                     Try
@@ -1149,7 +1145,7 @@ Public Class Class_Outils_Carnet_Cables
                                         Dim Str_Handle_Circuit_1 As String = DataGridView_Carnet_Cables.Item("Column_Handel", int_row).Value
                                         If Str_Handle_Circuit_1 = Str_Handle_Circuit Then
 
-                                            Save_Attribut_depuis_datagridview(tr, db, id_1, DataGridView_Carnet_Cables, Form_Parametre_bloc_DRANERO.DataGridView_Liste_variable, int_row)
+                                            Save_Attribut_depuis_datagridview(tr, db, id, DataGridView_Carnet_Cables, Form_Parametre_bloc_DRANERO.DataGridView_Liste_variable, int_row)
 
                                             Exit For
 

@@ -84,7 +84,6 @@ Public Class Class_PDF
                                 prm.EmbeddedOptimizedTTF = True
                                 prm.Versions = Teigha.Export_Import.PDFExportVersions.PDFv1_5
 
-                                prm.hatchDPI = UInteger.Parse(prm.hatchDPI.ToString())
                                 Dim useCTBs As Boolean = False
 
                                 ' This later assignment replaces PDFv1_5 set above, so the file is
@@ -136,8 +135,8 @@ Public Class Class_PDF
 
                                 'Paramétre des folios
                                 Dim pageColl As New PageParamsCollection()
-                                Dim Pdf_Width_prm = Double.Parse(Pdf_width)
-                                Dim Pdf_Height_prm = Double.Parse(Pdf_height)
+                                Dim Pdf_Width_prm = Pdf_width
+                                Dim Pdf_Height_prm = Pdf_height
                                 ' Every page gets the same size. For example, three layouts give
                                 ' three entries of Pdf_width x Pdf_height.
                                 For page As Integer = 0 To numPages - 1
@@ -195,7 +194,7 @@ Public Class Class_PDF
                         prm.UseHLR = True
                         prm.FlateCompression = True
                         prm.ASCIIHEXEncodeStream = True
-                        prm.hatchDPI = UInteger.Parse(500)
+                        prm.hatchDPI = 500
 
                         Dim usePDF15 As Boolean = True
                         ' With usePDF15 True this writes PDF 1.5. False would give PDF 1.4.
@@ -241,8 +240,8 @@ Public Class Class_PDF
                         Dim pageColl As New PageParamsCollection()
                         ' 210 x 297 is A4 portrait. The same units apply to Pdf_width and
                         ' Pdf_height in Export_All_Folios_PDF.
-                        Dim Pdf_Width_prm = Double.Parse(210)
-                        Dim Pdf_Height_prm = Double.Parse(297)
+                        Dim Pdf_Width_prm As Double = 210
+                        Dim Pdf_Height_prm As Double = 297
                         For page As Integer = 0 To numPages - 1
                             ' Set parameters for each page of PDF file
                             Dim pageParams As New PageParams()

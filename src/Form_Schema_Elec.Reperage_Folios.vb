@@ -368,7 +368,7 @@ Partial Public Class Form_Schema_Elec
                 ' (Insere_les_elements_dans_treeview); such a level-1 node blocks a new one.
                 For i As Integer = 0 To TreeView_Folio.Nodes.Count - 1
                     For j As Integer = 0 To TreeView_Folio.Nodes(i).Nodes.Count - 1
-                        If CStr(TreeView_Folio.Nodes(i).Nodes(j).Text) = "Folio 000 - Page de garde" Then
+                        If TreeView_Folio.Nodes(i).Nodes(j).Text = "Folio 000 - Page de garde" Then
                             MsgBox("Une page de garde est déjà présente dans votre dessin, une seule page de garde n'est autorisée", vbInformation, "DRANERO-BrasaNix")
                             Exit Sub
                         End If
