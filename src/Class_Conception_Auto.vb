@@ -272,9 +272,9 @@ Public Class Class_Conception_Auto
             '5b) INSERER DEPART COMPTEUR ou PLV ou auxiliare est là
             Inserer_Depart_INFO("Auxiliaire#1", "Mono", Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Protection_Disjoncteur.Text, "10A", "30mA", Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Rac_amont_Phase_2.Text, Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_aval_protection_Aucun.Text, Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Renvois.Text)
         End If
-        ' This does not open a folio of its own. It writes at offset 3 of whichever folio was last
-        ' found, which is the AMONT GENERAL folio only when Auxiliaire 1 was also checked.
-        If My_Form_Automatique.CheckBox_Aux_2.Checked = True Then
+        ' This does not open a folio of its own. It writes at offset 3 of the AMONT GENERAL folio
+        ' opened for Auxiliaire 1, so it is drawn only with Auxiliaire 1, as the wizard offers it.
+        If My_Form_Automatique.CheckBox_Aux_2.Checked = True And My_Form_Automatique.CheckBox_Auxiliaire_1.Checked = True Then
             Int_decallage_ligne_en_cours = 3
             Inserer_Depart_INFO("Auxiliaire#2", "Mono", Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Protection_Disjoncteur.Text, "10A", "30mA", Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Rac_amont_phase_3.Text, Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_aval_protection_Aucun.Text, Form_Schema_Elec.My_Form_Parametre.TextBox_Conception_Auto_Renvois.Text)
         End If
@@ -576,6 +576,7 @@ Public Class Class_Conception_Auto
             If My_Form_Automatique.DataGridView_Départs(My_Form_Automatique.Column_JDB_du_depart.Index, i).Value = "(FOLIOS RELAYAGE)" Then
                 If Verifier_si_place_pour_BAES(i) = False Then
                     INSERER_FOLIO_et_MAJ_Handle_folio_en_cours_et_ligne_en_cours("RELAYAGE")
+                    Int_decallage_ligne_en_cours += 1
                 End If
                 Inserer_Depart_DATAGRGIVIEW_DEPART(i, True, "Mono")
 
@@ -814,10 +815,8 @@ Public Class Class_Conception_Auto
         If My_Form_Automatique.CheckBox_creer_fichier_caneco.Checked = True Then
             '1) définir le nom du fichier de CANECO et le Path_EXCEL_FICHIER_VIDE
             Dim Str_path_file_excel_caneco As String = Form_Schema_Elec.OpenFileDialog_DWG.FileName
-            ' Replace is case-sensitive and replaces every occurrence in the full path. Only
-            ' ".dwg" and ".DWG" are rewritten.
-            Str_path_file_excel_caneco = Str_path_file_excel_caneco.Replace(".dwg", "- CANECO.xlsx")
-            Str_path_file_excel_caneco = Str_path_file_excel_caneco.Replace(".DWG", "- CANECO.xlsx")
+            ' The drawing's extension, in any case, becomes "- CANECO.xlsx".
+            Str_path_file_excel_caneco = IO.Path.ChangeExtension(Str_path_file_excel_caneco, Nothing) & "- CANECO.xlsx"
             '2) vérifier que le fichier caneco existe pas en Excel
             If Class_Outils_vb_verifier_si_le_fichier_est_ouvert_dans_AUTRE_LOGICIEL.FileInUse(Str_path_file_excel_caneco) = False Then
                 '2) Création fichier EXCEL
@@ -849,10 +848,8 @@ Public Class Class_Conception_Auto
         If My_Form_Automatique.CheckBox_creer_carnet_cable.Checked = True Then
             '1) créeer le nom du fichier Carnet de cable 
             Dim Str_path_file_excel_Carnet_cable As String = Form_Schema_Elec.OpenFileDialog_DWG.FileName
-            ' Same suffix rule as the calculation sheet: only ".dwg" and ".DWG" become "-CARNET DE
-            ' CABLES.xlsx".
-            Str_path_file_excel_Carnet_cable = Str_path_file_excel_Carnet_cable.Replace(".dwg", "-CARNET DE CABLES.xlsx")
-            Str_path_file_excel_Carnet_cable = Str_path_file_excel_Carnet_cable.Replace(".DWG", "-CARNET DE CABLES.xlsx")
+            ' Same suffix rule as the calculation sheet: the extension becomes "-CARNET DE CABLES.xlsx".
+            Str_path_file_excel_Carnet_cable = IO.Path.ChangeExtension(Str_path_file_excel_Carnet_cable, Nothing) & "-CARNET DE CABLES.xlsx"
             '2) vérifier que le fichier carnet de câbles n'est pas en cours d'utilisation
             If Class_Outils_vb_verifier_si_le_fichier_est_ouvert_dans_AUTRE_LOGICIEL.FileInUse(Str_path_file_excel_Carnet_cable) = False Then
                 '3) Copier le fichier dans le chemin "Path_SCHEMA_ELEC_Carnet_Cables_SAVE_DRANERO_EXCEL"
@@ -879,8 +876,7 @@ Public Class Class_Conception_Auto
             '1) créeer le nom du fichier pdf
             Dim Str_save_pdf_folder As String = Form_Schema_Elec.OpenFileDialog_DWG.FileName
             ' Same suffix rule, producing a .pdf next to the drawing.
-            Str_save_pdf_folder = Str_save_pdf_folder.Replace(".dwg", ".pdf")
-            Str_save_pdf_folder = Str_save_pdf_folder.Replace(".DWG", ".pdf")
+            Str_save_pdf_folder = IO.Path.ChangeExtension(Str_save_pdf_folder, ".pdf")
             '2) vérifier que le fichier pdf existe/en cours d'ouverture 
             If Class_Outils_vb_verifier_si_le_fichier_est_ouvert_dans_AUTRE_LOGICIEL.FileInUse(Str_save_pdf_folder) = False Then
                 '3) Appeller la fonction de création du pdf (ou il faut créer tout les folio) "Export_All_Folios_PDF"

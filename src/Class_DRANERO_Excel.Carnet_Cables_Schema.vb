@@ -25,8 +25,7 @@ Partial Public Class Class_DRANERO_Excel
 
         Int_ligne_dans_excel = 2
 
-        ' The grid row index advances on every non-grey row, but the sheet row advances only when
-        ' a row is imported.
+        ' The export writes one sheet row per non-grey grid row, so both advance together.
         For i = 0 To MyDatagridview.RowCount - 1
             If MyDatagridview.Item("NOM_DEPART", i).Style.BackColor = Color.Gray Then Continue For
 
@@ -38,8 +37,8 @@ Partial Public Class Class_DRANERO_Excel
                 Str_valeur = ""
             End If
 
-            ' A sheet row without "Folio" in column A leaves this grid row unchanged, and the same
-            ' sheet row is read again for the next grid row.
+            ' A sheet row without "Folio" in column A leaves this grid row unchanged, and the next
+            ' grid row reads the next sheet row.
             If Str_valeur.Contains("Folio") Then
 
                 ' Sheet columns 2 to 22 map in this fixed order onto 21 grid columns, and column 1
@@ -66,9 +65,8 @@ Partial Public Class Class_DRANERO_Excel
                 Verifier_et_importation_element_depuis_excel(oSheet.Cells(Int_ligne_dans_excel, 21).Value, MyDatagridview, "REPERE_RACCORDEMENT", i)
                 Verifier_et_importation_element_depuis_excel(oSheet.Cells(Int_ligne_dans_excel, 22).Value, MyDatagridview, "Column_Nom_bornier", i)
 
-                Int_ligne_dans_excel += 1
-
             End If
+            Int_ligne_dans_excel += 1
 
         Next
 

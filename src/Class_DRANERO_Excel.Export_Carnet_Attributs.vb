@@ -21,13 +21,18 @@ Partial Public Class Class_DRANERO_Excel
 
     Public Sub Carnet_cables_dans_excel(ByRef MyDatagridview As System.Windows.Forms.DataGridView, ByVal adresse_save_excel As String, ByVal name_file_dwg As String)
         ' Errors are never raised to the caller: each failing statement is skipped and the next
-        ' one runs, so a workbook that fails to open leaves the later writes without effect.
+        ' one runs. A workbook that fails to open is reported and nothing is written.
         On Error Resume Next
         ' The drawing name is the default; if the box is cancelled, an empty string is returned
         ' and A7 is left blank.
         Dim Titre_ref As String = InputBox(My.Resources.Souhaitez_vous_intégrer_un_tit, "DRANERO-BrasaNix", name_file_dwg)
         'ouvre le nouveau classeur
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_save_excel)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "DRANERO-BRASANIX")
+            Exit Sub
+        End If
 
         'Masque excel
         oXL.Visible = False

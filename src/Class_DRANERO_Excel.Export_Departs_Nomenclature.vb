@@ -5,15 +5,21 @@ Partial Public Class Class_DRANERO_Excel
 
     ''' <summary>
     ''' Write the feeder grid to the "Les départs" sheet from row 2 down. oXL must already hold a
-    ''' running Excel instance because none is created here. With On Error Resume Next, any failing
-    ''' step is skipped and the next one still runs, so callers get no exception.
+    ''' running Excel instance because none is created here. A workbook that cannot be opened is
+    ''' reported and nothing is written; after the open, any failing step is skipped and the next
+    ''' one still runs, so callers get no exception.
     ''' </summary>
     Public Sub Liste_Départs_dans_excel(ByRef MyDatagridview As DataGridView, adresse_save_excel As String, name_file_dwg As String)
         'Declaration des variables
         On Error Resume Next
 
         'Ouverture du classeur excel
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_save_excel)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "DRANERO-BRASANIX")
+            Exit Sub
+        End If
 
         'Rendre l'application invisible
         oXL.Visible = False

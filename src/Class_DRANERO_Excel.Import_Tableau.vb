@@ -11,15 +11,20 @@ Partial Public Class Class_DRANERO_Excel
     ' Déclarer les variables
 
     Public Sub Importer_tableau_depuis_excel_SCHEMA_ELEC(ByRef MyDatagridview As DataGridView, adresse_open_excel As String, bool_creer_colonne As Boolean)
-        ' Any error here moves on to the next statement, so a failed open or read does not stop
-        ' the method and the success message is still shown.
+        ' Any error after the open moves on to the next statement, so a failed read does not stop
+        ' the method. A workbook that cannot be opened is reported instead of the success message.
         On Error Resume Next
 
         ' The grid is emptied first, so this import replaces its rows instead of adding to them.
         MyDatagridview.Rows.Clear()
 
         ' oXL must already hold an Excel instance before this call.
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_open_excel)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "DRANERO-BRASANIX")
+            Exit Sub
+        End If
         oXL.Visible = False
         oXL.UserControl = False
         ' Data is read from whichever sheet was active when the workbook was saved.
@@ -81,11 +86,17 @@ Partial Public Class Class_DRANERO_Excel
     ''' matches no HANDLE are ignored, and no row is ever added.
     ''' </summary>
     Public Sub Importer_tableau_depuis_excel(ByRef MyDatagridview As DataGridView, ByVal adresse_open_excel As String, bool_creer_colonne As Boolean)
+        ' A workbook that cannot be opened is reported instead of the success message.
         On Error Resume Next
 
         Dim i As Integer = 0
 
+        Err.Clear()
         oWB = oXL.Workbooks.Open(adresse_open_excel)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "DRANERO-BRASANIX")
+            Exit Sub
+        End If
         oXL.Visible = False
         oXL.UserControl = False
         oSheet = oWB.ActiveSheet

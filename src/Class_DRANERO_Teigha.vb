@@ -706,8 +706,12 @@ Public Class Class_DRANERO_Teigha
         'Créer un protection pour ne pas avoir à supprimer le dernier layout
         Dim lm As LayoutManager = LayoutManager.Current
         ' LayoutManager.Current acts on the working database, so db should be the database
-        ' made working in Open_DWG. The placeholder layout is never deleted by the loop below.
-        lm.CreateLayout("DRANERO BRASANIX")
+        ' made working in Open_DWG. The placeholder layout is never deleted by the loop below,
+        ' so a second call finds it already there.
+        Try
+            lm.CreateLayout("DRANERO BRASANIX")
+        Catch
+        End Try
         Using myTrans As Transaction = db.TransactionManager.StartTransaction()
             Dim myDict As DBDictionary = db.LayoutDictionaryId.GetObject(OpenMode.ForRead)
             Try
@@ -728,6 +732,7 @@ Public Class Class_DRANERO_Teigha
                     myDict.Dispose()
                 End If
             End Try
+            myTrans.Commit()
         End Using
 
     End Sub
@@ -873,6 +878,7 @@ Public Class Class_DRANERO_Teigha
                     End Using
                 End Using
             End Using
+            pTrans.Commit()
         End Using
     End Sub
 
@@ -888,6 +894,7 @@ Public Class Class_DRANERO_Teigha
                 pVpData.Dispose()
                 vpObject.Dispose()
             End Using
+            myTrans.Commit()
         End Using
     End Sub
 

@@ -313,8 +313,9 @@ Partial Public Class Class_Read_Save_Schema
                                                     For j As Integer = 0 To acBlkRef_modif.AttributeCollection.Count - 1
                                                         Using attRef As AttributeReference = acBlkRef_modif.AttributeCollection(j).GetObject(OpenMode.ForRead, False, True)
                                                             ' Attributes with empty text are skipped. An empty
-                                                            ' part 1 therefore adds nothing, and the " # " from
-                                                            ' parts 2 and 3 still marks their slots.
+                                                            ' part 1 therefore adds nothing, the " # " from
+                                                            ' parts 2 and 3 still marks their slots, and part 3
+                                                            ' adds the separator of an empty part 2.
                                                             If Not attRef.TextString = "" Then
                                                                 Using Class_BDD As New Class_BD_Schema()
 
@@ -362,6 +363,7 @@ Partial Public Class Class_Read_Save_Schema
                                                                             DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value = DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value & " # " & attRef.TextString
                                                                         End If
                                                                     ElseIf attRef.Tag = Class_BDD.Str_Attributs_BLOC_DEPART_DESCRIPTION3 Then
+                                                                        If InStr(DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value, "#") = 0 Then DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value = DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value & " # "
                                                                         If DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value = "" Then
                                                                             DataGridView_Departs.Item("DESCRIPTION", Int_Row).Value = " # " & attRef.TextString
                                                                         Else
@@ -377,6 +379,7 @@ Partial Public Class Class_Read_Save_Schema
                                                                             DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value = DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value & " # " & attRef.TextString
                                                                         End If
                                                                     ElseIf attRef.Tag = Class_BDD.Str_Attributs_BLOC_DEPART_COMMENTAIRE3 Then
+                                                                        If InStr(DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value, "#") = 0 Then DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value = DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value & " # "
                                                                         If DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value = "" Then
                                                                             DataGridView_Departs.Item("COMMENTAIRE", Int_Row).Value = " # " & attRef.TextString
                                                                         Else

@@ -34,10 +34,8 @@ Partial Public Class Form_Schema_Elec
                 For i As Integer = 0 To My_Form_AC.DataGridView_Liste.Rows.Count - 1
                     ' DEFINITION DU PATH DU DWG
                     Dim Path_dwg_folio As String = My_Form_AC.DataGridView_Liste.Item("Column_LIEN", i).Value
-                    ' String.Replace is case-sensitive even under Option Compare Text, and it
-                    ' replaces every occurrence. "F01.dwg" gives "F01.pdf" next to the drawing,
-                    ' but only the lowercase ".dwg" is rewritten.
-                    Dim Path_pdf As String = My_Form_AC.DataGridView_Liste.Item("Column_LIEN", i).Value.ToString().Replace(".dwg", ".pdf")
+                    ' "F01.dwg" gives "F01.pdf" next to the drawing, whatever the extension's case.
+                    Dim Path_pdf As String = IO.Path.ChangeExtension(My_Form_AC.DataGridView_Liste.Item("Column_LIEN", i).Value.ToString(), ".pdf")
 
                     Lancement_application(True, Class_BRASANIX.Path_Schema_Elec_Modele_Dwg, Path_dwg_folio)
 
@@ -400,8 +398,9 @@ Partial Public Class Form_Schema_Elec
         If bool_open_dwg = False Then
             Exit Sub
         End If
-        ' CInt throws InvalidCastException if the folio count is empty or not numeric. After
-        ' insertion the count goes back to 1.
+        ' A folio count that is empty or not numeric inserts nothing. After insertion the count
+        ' goes back to 1.
+        If Not IsNumeric(ToolStripTextBox_Nbre_folio.Text) Then Exit Sub
         Dim Nbre_de_folio_multiple As Integer = CInt(ToolStripTextBox_Nbre_folio.Text)
         Bool_modification_du_dwg = True
         Création_folios_ou_pdg_ou_sommaire_ou_carnet_cables(Class_Outils_Schema.Type_element_a_reperer.Carnet_cables, Nbre_de_folio_multiple)

@@ -148,7 +148,7 @@ Partial Public Class Form_Schema_Elec
         Dim Str_APRES_DISJ As String = My_class_excel.oSheet.Cells(41, 19).Value
         ' Option Compare Text makes this match case-insensitive, so "oui" or "OUI" also trigger a
         ' step. The steps run in the order of rows 38 to 41 of column 19 (S): terminals, breakers,
-        ' elements after the breaker, then accessories.
+        ' breaker accessories (RCD), then elements after the breaker.
         If Str_bornes = "Oui" Then
             Reperer_bornes()
         End If
@@ -156,10 +156,10 @@ Partial Public Class Form_Schema_Elec
             Reperer_disjoncteur()
         End If
         If Str_RCD = "Oui" Then
-            Reperer_Element_apres_disjoncteur()
+            Reperer_Accessoire_disjoncteur()
         End If
         If Str_APRES_DISJ = "Oui" Then
-            Reperer_Accessoire_disjoncteur()
+            Reperer_Element_apres_disjoncteur()
         End If
 
     End Sub

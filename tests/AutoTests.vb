@@ -27,11 +27,11 @@ Public Class AutoTests
     ''' Opens a copy of the model, puts the wizard back to its start-up state (Initialiser, as Intialiser_logiciel
     ''' does), then shows it the way the program does (Conception_auto). corps runs inside the open wizard, its
     ''' dialogs answered with Repondre; the wizard is then closed with its own menu "Fermer" unless corps closed it.
-    ''' Returns the drawing's path.
+    ''' Returns the drawing's path (file name nom).
     ''' </summary>
-    Private Shared Function Assistant(corps As Action(Of Form_AUTO)) As String
+    Private Shared Function Assistant(corps As Action(Of Form_AUTO), Optional nom As String = "Schema.dwg") As String
         Demarrage_passe()
-        Dim chemin = Ouvrir_modele()
+        Dim chemin = Ouvrir_modele(nom:=nom)
         Dim w = Fenetre.My_Form_Conception_AUTO
         w.Initialiser()
         Dim erreur As Exception = Nothing
@@ -695,7 +695,7 @@ Public Class AutoTests
                                    ' Confirm the generation, then do not save the .DRANERO.
                                    Repondre(Bouton("OK"), Bouton("No"))
                                    w.Button_Générer.PerformClick()
-                               End Sub)
+                               End Sub, "Schema.Dwg")
                      ' The PDF and the drawing are handed to the programs registered for them (none under Mono); the
                      ' generation still ends, the drawing is closed and the main window comes back.
                      Assert.Contains("Taitement terminé", Messages)
@@ -724,15 +724,15 @@ Public Class AutoTests
                      Assert.Contains(b, Function(x) x.Nom.StartsWith("DRANERO_PROTECTION") AndAlso x.Attribut("INTENSITE") = "40A")
                      Dim carnet = b.Single(Function(x) x.Nom = "DRANERO_CARNET_CABLES")
                      Assert.Equal({"BAES1", "ECL1", "PAC", "TD1"}, Enumerable.Range(0, 4).Select(Function(i) carnet.Attribut("REP_00" & i)))
-                     ' The files beside the drawing.
+                     ' The files beside the drawing, whose extension is not in lower case.
                      Dim pdf = Path.ChangeExtension(chemin, ".pdf")
                      Assert.StartsWith("%PDF", File.ReadAllText(pdf))
-                     Using classeur As New XLWorkbook(chemin.Replace(".dwg", "-CARNET DE CABLES.xlsx"))
+                     Using classeur As New XLWorkbook(Path.ChangeExtension(chemin, Nothing) & "-CARNET DE CABLES.xlsx")
                          Dim textes = classeur.Worksheets.First().CellsUsed().Select(Function(c) c.GetString()).ToArray()
                          Assert.Contains(textes, Function(t) t.Contains("ECL1"))
                          Assert.Contains(textes, Function(t) t.Contains("TD1"))
                      End Using
-                     Using classeur As New XLWorkbook(chemin.Replace(".dwg", "- CANECO.xlsx"))
+                     Using classeur As New XLWorkbook(Path.ChangeExtension(chemin, Nothing) & "- CANECO.xlsx")
                          Dim textes = classeur.Worksheets.First().CellsUsed().Select(Function(c) c.GetString()).ToArray()
                          Assert.Contains(textes, Function(t) t.Contains("TD1"))
                      End Using
@@ -785,6 +785,30 @@ Public Class AutoTests
                      Assert.Equal("Eclairages 1 Public", folios(Array.IndexOf(folios, "Les compteurs") + 1))
                      Assert.Contains(b, Function(x) x.Nom = "ELEM_DEPART" AndAlso x.Attribut("DESCRIPTION3") = "M9")
                      Assert.Contains("Taitement terminé", Messages)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A18_aux_2_without_aux_1_is_left_out_and_a_relay_departure_after_a_full_folio_keeps_its_row()
+        Executer(Sub()
+                     Dim chemin As String = Nothing
+                     Assistant(Sub(w)
+                                   chemin = Fenetre.OpenFileDialog_DWG.FileName
+                                   w.CheckBox_Aux_2.Checked = True
+                                   w.CheckBox_Auxiliaire_1.Checked = False
+                                   ' Four relay departures fill the relay folio; the fifth, with its emergency light, opens the next one.
+                                   For i = 1 To 5
+                                       Depart(w, "(FOLIOS RELAYAGE)", "R" & i, "Relais " & i)
+                                   Next
+                                   w.DataGridView_BAES.Rows.Add("BAES5", "BAES relais", Nothing, "2x1.5")
+                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage_BAES
+                                   w.DataGridView_BAES("Column_BAES_ECL", 0).Value = "R5"
+                                   Generer_le_dessin_seul(w)
+                               End Sub)
+                     Dim b = Blocs(chemin)
+                     Assert.DoesNotContain(b, Function(x) x.Attributs.ContainsValue("Auxiliaire"))
+                     Dim departs = b.Where(Function(x) x.Nom = "ELEM_DEPART").Select(Function(x) x.Attribut("NOM_DEPART")).ToArray()
+                     Assert.Equal({"R1", "R2", "R3", "R4", "R5", "BAES5"}, departs.Where(Function(n) n.StartsWith("R") OrElse n.StartsWith("BAES")))
                  End Sub)
     End Sub
 

@@ -180,6 +180,16 @@ Public Class CableBookTests
                      Assert.Empty(Sans_reponse)
                      Assert.Equal(entetes, g.Columns.Cast(Of DataGridViewColumn)().Select(Function(k) k.HeaderText))
                      Assert.Equal(avant, g.Columns.Cast(Of DataGridViewColumn)().Select(Function(k) Valeurs(g, k.Name)))
+                     ' A file that is not a workbook: its error is shown instead of "import done".
+                     Dim faux = Path.Combine(Nouveau_dossier(), "Faux.xlsx")
+                     File.WriteAllText(faux, "pas un classeur")
+                     Messages.Clear()
+                     Oublier_fenetres_fermees()
+                     Repondre(Fichier(faux), Bouton("OK"), Bouton("OK"))
+                     c.ToolStripButton_importer_excel.PerformClick()
+                     Assert.Empty(Sans_reponse)
+                     Assert.Equal(2, Messages.Count)
+                     Assert.DoesNotContain(DordeZa.My.Resources.Importation_éffectué, Messages)
                  End Sub)
     End Sub
 

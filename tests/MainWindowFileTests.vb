@@ -137,10 +137,19 @@ Public Class MainWindowFileTests
                      Dim avant = Poignees()
                      Changer_affaire(f, "AFF-M3")
                      Assert.True(Champ(f, "Bool_modification_du_dwg"))
+                     ' The preview panned before the save: the file keeps that view.
+                     Dim panneau = Controle(Of Panel)(f, "panel1")
+                     Appeler(panneau, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0))
+                     Appeler(panneau, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 150, 130, 0))
+                     Appeler(panneau, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 150, 130, 0))
+                     Dim vue = Cadre(f)
                      f.EnregistrerToolStripMenuItem1.PerformClick()
                      Assert.Empty(Sans_reponse)
                      Assert.False(Champ(f, "Bool_modification_du_dwg"))
                      Assert.Equal("AFF-M3", Affaire(chemin))
+                     Dim centre = Regex.Match(File.ReadAllText(chemin), "<view center=.([-0-9.E+]+),([-0-9.E+]+)").Groups
+                     Assert.Equal(vue(0), Double.Parse(centre(1).Value, Globalization.CultureInfo.InvariantCulture), 6)
+                     Assert.Equal(vue(1), Double.Parse(centre(2).Value, Globalization.CultureInfo.InvariantCulture), 6)
                      ' Opened again, the saved drawing gives the feeders the same handles.
                      Dim ok As Boolean
                      f.Lancement_application(ok, chemin, chemin)
@@ -238,7 +247,8 @@ Public Class MainWindowFileTests
                      Dim f = Fenetre
                      Ouvrir()
                      Dim dossier = Nouveau_dossier()
-                     Dim dessins = {Path.Combine(dossier, "A.dwg"), Path.Combine(dossier, "B.dwg")}
+                     ' B's extension in capitals: its PDF is still written beside it, not over it.
+                     Dim dessins = {Path.Combine(dossier, "A.dwg"), Path.Combine(dossier, "B.DWG")}
                      For Each dessin In dessins
                          File.Copy(Path.Combine(Ressources, "Save DRANERO", "Schema Elec.dwg"), dessin)
                      Next

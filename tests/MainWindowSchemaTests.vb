@@ -276,6 +276,16 @@ Public Class MainWindowSchemaTests
                      Assert.Equal({"", ""}, {Attribut(d2, "NOM_DEPART"), Attribut(d2, "CABLE")})
                      Assert.Equal("ECL-1", Attribut(d3, "NOM_DEPART"))
                      Assert.Equal({"", ""}, {Attribut(d4, "NOM_DEPART"), Attribut(d4, "CABLE")})
+                     ' A description with an empty middle part, read back from the saved drawing, keeps its third part
+                     ' in the third attribute when the row is written again.
+                     g.Item("DESCRIPTION", d3).Value = "Hall # # quai"
+                     Enregistrer_et_relire(chemin)
+                     Dim ok As Boolean
+                     f.Lancement_application(ok, chemin, chemin)
+                     f.bool_open_dwg = True
+                     g.Item("NOM_DEPART", d3).Value = "ECL-3"
+                     apres = Enregistrer_et_relire(chemin)
+                     Assert.Equal({"ECL-3", "Hall", "", "quai"}, {Attribut(d3, "NOM_DEPART"), Attribut(d3, "DESCRIPTION1"), Attribut(d3, "DESCRIPTION2"), Attribut(d3, "DESCRIPTION3")})
                      Assert.Empty(Sans_reponse)
                  End Sub)
     End Sub
@@ -483,6 +493,11 @@ Public Class MainWindowSchemaTests
                          End Using
                      End Using
                      Assert.Equal({"Folio 0", "Folio 1", "Folio 2", "Folio 3", "Model"}, noms.OrderBy(Function(n) n).ToArray())
+                     ' Each layout is zoomed to its sheet (A4 centred on 148.5, 105); its window keeps its folio's frame
+                     ' (420 x 297 from the folio's X).
+                     Dim Centres = Function(numero As Integer) System.Text.RegularExpressions.Regex.Matches(File.ReadAllText(chemin), "number=." & numero & ".[^>]*viewcenter=.([-0-9.E+]+,[-0-9.E+]+)").Cast(Of System.Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value)
+                     Assert.Equal(Enumerable.Repeat("148.5,105", 4), Centres(1))
+                     Assert.Equal({"210,148.5", "672,148.5", "1134,148.5", "1596,148.5"}, Centres(2))
                      Assert.Empty(Sans_reponse)
                  End Sub)
     End Sub

@@ -103,10 +103,10 @@ Public Module Programme
     End Sub
 
     ''' <summary>
-    ''' Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") in the main window, or in the window f,
-    ''' and returns its path.
+    ''' Opens a copy of a shipped model ("Schema Elec.dwg", "Unifilaire.dwg") named nom in the main window, or in the
+    ''' window f, and returns its path.
     ''' </summary>
-    Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg", Optional f As Form_Schema_Elec = Nothing) As String
+    Public Function Ouvrir_modele(Optional modele As String = "Schema Elec.dwg", Optional f As Form_Schema_Elec = Nothing, Optional nom As String = "Schema.dwg") As String
         If f Is Nothing Then
             f = Fenetre
             If Not Prepare Then
@@ -115,7 +115,7 @@ Public Module Programme
                 Prepare = True
             End If
         End If
-        Dim chemin = Path.Combine(Nouveau_dossier(), "Schema.dwg")
+        Dim chemin = Path.Combine(Nouveau_dossier(), nom)
         File.Copy(Path.Combine(Ressources, "Save DRANERO", modele), chemin)
         Dim ok As Boolean
         f.Lancement_application(ok, chemin, chemin)

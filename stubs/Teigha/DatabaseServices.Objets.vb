@@ -1403,12 +1403,15 @@ Namespace Teigha.DatabaseServices
             End Get
         End Property
 
-        ''' <summary>The first window on model space (Number above 1), else the first viewport.</summary>
+        ''' <summary>
+        ''' The viewport last made active: the paper viewport (Number 1), as no window on model space is
+        ''' ever entered here; else the first viewport.
+        ''' </summary>
         Public ReadOnly Property CurrentViewportId As ObjectId
             Get
                 Dim ids As ObjectIdCollection = GetViewports()
                 For Each oid As ObjectId In ids
-                    If DirectCast(oid.Objet, Viewport).m_numero > 1 Then Return oid
+                    If DirectCast(oid.Objet, Viewport).m_numero = 1 Then Return oid
                 Next
                 If ids.Count > 0 Then Return ids.First()
                 Return New ObjectId()
