@@ -791,20 +791,18 @@ Public Class AutoTests
     <Fact>
     Public Sub A18_aux_2_without_aux_1_is_left_out_and_a_relay_departure_after_a_full_folio_keeps_its_row()
         Executer(Sub()
-                     Dim chemin As String = Nothing
-                     Assistant(Sub(w)
-                                   chemin = Fenetre.OpenFileDialog_DWG.FileName
-                                   w.CheckBox_Aux_2.Checked = True
-                                   w.CheckBox_Auxiliaire_1.Checked = False
-                                   ' Four relay departures fill the relay folio; the fifth, with its emergency light, opens the next one.
-                                   For i = 1 To 5
-                                       Depart(w, "(FOLIOS RELAYAGE)", "R" & i, "Relais " & i)
-                                   Next
-                                   w.DataGridView_BAES.Rows.Add("BAES5", "BAES relais", Nothing, "2x1.5")
-                                   w.TabControl_Etape_gen.SelectedTab = w.TabPage_BAES
-                                   w.DataGridView_BAES("Column_BAES_ECL", 0).Value = "R5"
-                                   Generer_le_dessin_seul(w)
-                               End Sub)
+                     Dim chemin = Assistant(Sub(w)
+                                                w.CheckBox_Aux_2.Checked = True
+                                                w.CheckBox_Auxiliaire_1.Checked = False
+                                                ' Four relay departures fill the relay folio; the fifth, with its emergency light, opens the next one.
+                                                For i = 1 To 5
+                                                    Depart(w, "(FOLIOS RELAYAGE)", "R" & i, "Relais " & i)
+                                                Next
+                                                w.DataGridView_BAES.Rows.Add("BAES5", "BAES relais", Nothing, "2x1.5")
+                                                w.TabControl_Etape_gen.SelectedTab = w.TabPage_BAES
+                                                w.DataGridView_BAES("Column_BAES_ECL", 0).Value = "R5"
+                                                Generer_le_dessin_seul(w)
+                                            End Sub)
                      Dim b = Blocs(chemin)
                      Assert.DoesNotContain(b, Function(x) x.Attributs.ContainsValue("Auxiliaire"))
                      Dim departs = b.Where(Function(x) x.Nom = "ELEM_DEPART").Select(Function(x) x.Attribut("NOM_DEPART")).ToArray()
